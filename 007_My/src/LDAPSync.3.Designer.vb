@@ -1,0 +1,4 @@
+Partial Class LDAPSync
+	Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+End Class

@@ -1,0 +1,12 @@
+Imports System.DirectoryServices
+Imports MSScriptControl
+
+
+Partial Public Class Agent
+
+#Region "Public instance fields"
+
+
+#End Region
+
+End Class

@@ -1,0 +1,66 @@
+Option Compare Text
+
+Partial Public Class DNSelectorForm
+    Inherits Form
+
+    Private Sub txtServer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Option Compare Text already makes this comparison ignore case, so ToLower changes
+        ' nothing. Dirty reflects this field alone and overwrites what earlier edits set.
+        If txtServer.Text.ToLower = lastServer Then
+            Dirty = False
+        Else
+            Dirty = True
+        End If
+
+        ' Skipped while the wizard has no Next button.
+        If Not Wizard1.NextButton Is Nothing Then
+            Wizard1.NextButton.Enabled = Not txtServer.Text = ""
+        End If
+
+        txtSummaryServer.Text = txtServer.Text
+    End Sub
+
+    Private Sub txtUser_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' A user name that differs only in case counts as unchanged.
+        If txtUser.Text = lastUser Then 'Not dirty if same as last user
+            Dirty = False
+        Else
+            Dirty = True
+        End If
+
+        If Not Wizard1.NextButton Is Nothing Then
+            ' This checks the server box only, so a blank user still enables Next.
+            Wizard1.NextButton.Enabled = Not txtServer.Text = ""
+        End If
+
+        txtSummaryUser.Text = txtUser.Text
+    End Sub
+
+    Private Sub txtPWD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If txtPWD.Text = lastPWD Then
+            Dirty = False
+        Else
+            Dirty = True
+        End If
+        txtSummaryPWD.Text = txtPWD.Text
+    End Sub
+
+    Private Sub lstBindingOptions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If lstBindingOptions.Text = lastBindingMethod Then
+            Dirty = False
+        Else
+            Dirty = True
+        End If
+
+        txtSummaryBindingOptions.Text = lstBindingOptions.Text
+    End Sub
+
+    Private Sub txtPartition_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If txtPartition.Text.ToLower = lastPartition Then
+            Dirty = False
+        Else
+            Dirty = True
+        End If
+    End Sub
+
+End Class
