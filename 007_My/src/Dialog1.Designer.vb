@@ -314,7 +314,7 @@ Partial Class Dialog1
         Me.TaskFinalization.ProgressText = "Elapsed Time:"
         Me.TaskFinalization.ProgressVisible = False
         Me.TaskFinalization.Size = New System.Drawing.Size(756, 35)
-        Me.TaskFinalization.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+        Me.TaskFinalization.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
         Me.TaskFinalization.StatusExtraText = "In Progress"
         Me.TaskFinalization.StatusText = "Status:"
         Me.TaskFinalization.StatusVisible = False
@@ -357,7 +357,7 @@ Partial Class Dialog1
         Me.TaskDeprovisioning.ProgressText = ""
         Me.TaskDeprovisioning.ProgressVisible = False
         Me.TaskDeprovisioning.Size = New System.Drawing.Size(756, 94)
-        Me.TaskDeprovisioning.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+        Me.TaskDeprovisioning.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
         Me.TaskDeprovisioning.StatusExtraText = "-"
         Me.TaskDeprovisioning.StatusText = "Current Object:"
         Me.TaskDeprovisioning.StatusVisible = True
@@ -400,7 +400,7 @@ Partial Class Dialog1
         Me.TaskProvisioning.ProgressText = ""
         Me.TaskProvisioning.ProgressVisible = False
         Me.TaskProvisioning.Size = New System.Drawing.Size(756, 94)
-        Me.TaskProvisioning.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+        Me.TaskProvisioning.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
         Me.TaskProvisioning.StatusExtraText = "-"
         Me.TaskProvisioning.StatusText = "Current Object:"
         Me.TaskProvisioning.StatusVisible = True
@@ -444,7 +444,7 @@ Partial Class Dialog1
         Me.TaskPreparation.ProgressText = "Elapsed Time:"
         Me.TaskPreparation.ProgressVisible = False
         Me.TaskPreparation.Size = New System.Drawing.Size(756, 35)
-        Me.TaskPreparation.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+        Me.TaskPreparation.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
         Me.TaskPreparation.StatusExtraText = "In Progress"
         Me.TaskPreparation.StatusText = "Status:"
         Me.TaskPreparation.StatusVisible = False

@@ -18,9 +18,9 @@ Public Class Dialog1
     Public Property Status() As Norrivo.Controls.Windows.Forms.Task.enumStatus
         Set(ByVal Value As Norrivo.Controls.Windows.Forms.Task.enumStatus)
             TaskSynchronization.Status = Value
-            ' Error_ and Complete both end the run. If BREAK already set Stopped, the stop text is
+            ' FinishedWithErrors and SuccessfullyFinished both end the run. If BREAK already set Stopped, the stop text is
             ' shown. Otherwise Stopped is set here so pending timer ticks exit.
-            If Value = Error_ Or Value = Norrivo.Controls.Windows.Forms.Task.enumStatus.Complete Then
+            If Value = FinishedWithErrors Or Value = Norrivo.Controls.Windows.Forms.Task.enumStatus.SuccessfullyFinished Then
                 Timer1.Enabled = False
                 If Stopped Then
                     TaskSynchronization.StatusExtraText = "Stopped by user."
@@ -28,7 +28,7 @@ Public Class Dialog1
                 Else
                     Stopped = True
 
-                    If Value = Error_ Then
+                    If Value = FinishedWithErrors Then
                         currentTask.TaskDescription = "Finished with errors."
                     Else
                         currentTask.TaskDescription = "Finished."
@@ -50,12 +50,12 @@ Public Class Dialog1
                 TaskSynchronization.TimeText = ""
 
                 btnBreak.Enabled = False
-                TaskDeprovisioning.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
-                TaskProvisioning.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+                TaskDeprovisioning.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
+                TaskProvisioning.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
                 TaskDeprovisioning.StatusExtraText = "-"
                 TaskProvisioning.StatusExtraText = "-"
-                TaskPreparation.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
-                TaskFinalization.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+                TaskPreparation.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
+                TaskFinalization.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
 
                 ' This applies only while the log pane is hidden, since no further entries will
                 ' arrive.
@@ -80,7 +80,7 @@ Public Class Dialog1
 
         ' The outgoing step is reset before currentTask switches, so only one step shows In
         ' Progress.
-        currentTask.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+        currentTask.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
         currentTask.StepExtraText = "-"
 
         StartTime = Now
@@ -90,7 +90,7 @@ Public Class Dialog1
 
         Select Case Value
             Case Agent.enumStatus.Idle
-                currentTask.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+                currentTask.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
                 TaskSynchronization.StepExtraText = "-"
             Case Agent.enumStatus.FinalizationRunning
                 currentTask = TaskFinalization
@@ -251,7 +251,7 @@ Public Class Dialog1
         System.Windows.Forms.Application.DoEvents()
         RaiseEvent RequestingStop()
         TaskSynchronization.StatusExtraText = "Stop by user."
-        TaskSynchronization.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.NotStarted
+        TaskSynchronization.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
     End Sub
 
 

@@ -247,6 +247,25 @@ Partial Public Class LDAPSync
 
 #Region "Init GUI"
 
+    Private Sub LDAPSync_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ColorSchemeChanged()
+        RecentDocs(Me, EventArgs.Empty)
+        ' Add-ins are the AddInBase implementations in the assemblies of the program folder.
+        For Each file As String In Directory.GetFiles(My.Application.Info.DirectoryPath, "*.dll")
+            Try
+                For Each t As Type In Reflection.Assembly.LoadFrom(file).GetExportedTypes()
+                    If GetType(AddInBase).IsAssignableFrom(t) AndAlso t.IsClass AndAlso Not t.IsAbstract Then
+                        Dim addIn As AddInBase = CType(Activator.CreateInstance(t), AddInBase)
+                        AddIns.Add(addIn)
+                        addIn.Init(Me)
+                    End If
+                Next
+            Catch ex As Exception
+                SOLVERIX.Common.SOLVERIXLog.TraceException(Me.ToString, ex, 0, file)
+            End Try
+        Next
+    End Sub
+
     Private Sub LDAPSync_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' The palette handler is attached once, when the window first shows.
         AddHandler SOLVERIX.GUI.Customization.SOLVERIX_ThemeChanged, AddressOf Me.ThemeChanged

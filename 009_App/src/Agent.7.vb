@@ -180,30 +180,6 @@ Partial Public Class Agent
         Return New DirectoryEntry(Path, User, PWD, Binding)
     End Function
 
-    ''' <summary>
-    ''' Escapes LDAP filter special characters one at a time, so an inserted backslash is never
-    ''' escaped again. For example, a*(b) becomes a\2a\28b\29.
-    ''' </summary>
-    Private Shared Function EscapeLdapFilterValue(ByVal value As String) As String
-        Dim sb As New System.Text.StringBuilder(value.Length)
-        For Each c As Char In value
-            Select Case c
-                Case "\"c
-                    sb.Append("\5c")
-                Case "*"c
-                    sb.Append("\2a")
-                Case "("c
-                    sb.Append("\28")
-                Case ")"c
-                    sb.Append("\29")
-                Case ChrW(0)
-                    sb.Append("\00")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString()
-    End Function
 #End Region
 
     Public Sub DeleteOldLogFiles(ByVal LogFileDirectory As String)

@@ -21,7 +21,6 @@ Partial Public Class Agent
 #End Region
 
 #Region " Eigenschaften"
-    Public Property DebugMode As Boolean
 #End Region
 
 #Region " Public Sub "

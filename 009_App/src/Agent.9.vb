@@ -96,7 +96,7 @@ Partial Public Class Agent
         EscapeFileName = resVar
     End Function
 
-    Public Function ByteArrayToString(ByVal ByteArray() As Byte) As String
+    Public Shared Function ByteArrayToString(ByVal ByteArray() As Byte) As String
         Dim resVar As String
         Dim charCounter As Integer
         Dim currentByte As Byte

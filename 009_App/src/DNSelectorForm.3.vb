@@ -38,14 +38,14 @@ Partial Public Class DNSelectorForm
 
             ' Clearing the connection leaves the fields, the tree and Dirty as they were.
             If Me._connection Is Nothing Then Return
-            Me.txtBindDn.Text = Me._connection.User
-            Me.txtPassword.Text = Me._connection.Password
-            Me.txtBaseDn.Text = Me._connection.Partition
+            Me.txtUser.Text = Me._connection.User
+            Me.txtPWD.Text = Me._connection.Password
+            Me.txtPartition.Text = Me._connection.Partition
             Me.txtServer.Text = Me._connection.DirectoryServer
-            Me.cboBinding.Text = Me.GetAuthentificationString(Me._connection.BindingOptions)
-            Me.cboDirectoryType.Text = Me.GetDirectoryType(Me._connection.DirectoryType)
+            Me.lstBindingOptions.Text = Me.GetAuthentificationString(Me._connection.BindingOptions)
+            Me.lstDirectoryTypes.Text = Me.GetDirectoryType(Me._connection.DirectoryType)
 
-            Me.txtSummaryPath.Text = Me._connection.RootObject
+            Me.txtSummaryPath.Text = Me._connection.ConnectionRootObject
 
             waitForm = New Waiting()
 
@@ -68,15 +68,15 @@ Partial Public Class DNSelectorForm
                     ' Credentials and binding options are used only when a password is stored;
                     ' otherwise the entry binds with the current security context.
                     If Me._connection.Password <> "" Then
-                        Me.DrasaRio1.RootEntry = New DirectoryEntry(LicenseString, Me._connection.User, Me._connection.Password, Me._connection.BindingOptions)
+                        Me.DrasaRio1.RootDirectoryEntry = New DirectoryEntry(LicenseString, Me._connection.User, Me._connection.Password, Me._connection.BindingOptions)
                     Else
-                        Me.DrasaRio1.RootEntry = New DirectoryEntry(LicenseString)
+                        Me.DrasaRio1.RootDirectoryEntry = New DirectoryEntry(LicenseString)
                     End If
 
                     Me.DrasaRio1.TopNode.ExpandAll()
 
-                    If Me._connection.RootObject <> "" Then
-                        SelectedNode = Me.Find(Me.DrasaRio1, Me._connection.RootObject)
+                    If Me._connection.ConnectionRootObject <> "" Then
+                        SelectedNode = Me.Find(Me.DrasaRio1, Me._connection.ConnectionRootObject)
                         If Not SelectedNode Is Nothing Then
                             Me.DrasaRio1.SelectedNode = SelectedNode
                         End If
@@ -160,7 +160,7 @@ Partial Public Class DNSelectorForm
         ' The details list is refreshed only while its pane is open; opening the pane loads the
         ' current selection.
         If Not Me.SplitContainer1.Panel2Collapsed Then
-            CurrentEntry = CType(Me.DrasaRio1.SelectedEntry, DirectoryEntry)
+            CurrentEntry = CType(Me.DrasaRio1.SelectedDirectoryEntry, DirectoryEntry)
 
             Try
                 ' Errors here, such as no selected entry, are ignored so selection still updates
@@ -169,26 +169,26 @@ Partial Public Class DNSelectorForm
             Catch ex As Exception
             End Try
 
-            Me.SysatroListView1.RootEntry = CurrentEntry
+            Me.SysatroListView1.RootDirectoryEntry = CurrentEntry
         End If
 
         ' With no directory entry selected, the path changes only when the top node is the
         ' selection.
-        If Me.DrasaRio1.SelectedEntry Is Nothing Then
+        If Me.DrasaRio1.SelectedDirectoryEntry Is Nothing Then
             If Me.DrasaRio1.Nodes.Count > 0 Then
                 If Not Me.DrasaRio1.TopNode.IsSelected Then Exit Sub
-                Me.txtSummaryPath.Text = ResolveDnFromPath(Me.DrasaRio1.RootEntry.Path)
+                Me.txtSummaryPath.Text = ResolveDnFromPath(Me.DrasaRio1.RootDirectoryEntry.Path)
             End If
             Exit Sub
         End If
 
         Try
-            Me.txtSummaryPath.Text = ResolveDnFromPath(Me.DrasaRio1.SelectedEntry.Path)
+            Me.txtSummaryPath.Text = ResolveDnFromPath(Me.DrasaRio1.SelectedDirectoryEntry.Path)
 
             Try
                 ' Falls back to a property value when the entry path resolves to an empty DN.
                 If Me.txtSummaryPath.Text = "" Then
-                    Me.txtSummaryPath.Text = ResolveDnFromPath(CStr(Me.DrasaRio1.SelectedEntry.Properties("").Value))
+                    Me.txtSummaryPath.Text = ResolveDnFromPath(CStr(Me.DrasaRio1.SelectedDirectoryEntry.Properties("").Value))
                 End If
             Catch ex2 As Exception
             End Try
@@ -205,7 +205,7 @@ Partial Public Class DNSelectorForm
         If Me.SplitContainer1.Panel2Collapsed Then
             Me.SplitContainer1.Panel2Collapsed = False
             Me.LinkLabel1.Text = RM.GetString("T_HIDE_DETAILS")
-            Me.SysatroListView1.RootEntry = Me.DrasaRio1.SelectedEntry
+            Me.SysatroListView1.RootDirectoryEntry = Me.DrasaRio1.SelectedDirectoryEntry
         Else
             Me.SplitContainer1.Panel2Collapsed = True
             Me.LinkLabel1.Text = RM.GetString("T_SHOW_DETAILS")
@@ -215,13 +215,13 @@ Partial Public Class DNSelectorForm
 
     Public ReadOnly Property DirectoryType() As DirectoryConnection.enumDirectoryType
         Get
-            Return CType(Val(Me.cboDirectoryType.Text), DirectoryConnection.enumDirectoryType)
+            Return CType(Val(Me.lstDirectoryTypes.Text), DirectoryConnection.enumDirectoryType)
         End Get
     End Property
 
     Public ReadOnly Property BindingOptions() As System.DirectoryServices.AuthenticationTypes
         Get
-            Return CType(Val(Me.cboBinding.Text), AuthenticationTypes)
+            Return CType(Val(Me.lstBindingOptions.Text), AuthenticationTypes)
         End Get
     End Property
 

@@ -241,7 +241,7 @@ Partial Class DNSelectorForm
         Me.DrasaRio1.ImageIndex = 0
         Me.DrasaRio1.Location = New System.Drawing.Point(0, 0)
         Me.DrasaRio1.Name = "DrasaRio1"
-        Me.DrasaRio1.RootEntry = Nothing
+        Me.DrasaRio1.RootDirectoryEntry = Nothing
         Me.DrasaRio1.SchemaFilter = CType(resources.GetObject("DrasaRio1.SchemaFilter"), System.Collections.Specialized.StringCollection)
         Me.DrasaRio1.SelectedImageIndex = 0
         Me.DrasaRio1.Size = New System.Drawing.Size(409, 189)
@@ -258,7 +258,7 @@ Partial Class DNSelectorForm
         Me.SysatroListView1.Name = "SysatroListView1"
         Me.SysatroListView1.PageSize = 0
         Me.SysatroListView1.ReferralChasing = System.DirectoryServices.ReferralChasingOption.None
-        Me.SysatroListView1.RootEntry = Nothing
+        Me.SysatroListView1.RootDirectoryEntry = Nothing
         Me.SysatroListView1.SearchScope = System.DirectoryServices.SearchScope.Base
         Me.SysatroListView1.Size = New System.Drawing.Size(96, 100)
         Me.SysatroListView1.SizeLimit = 0

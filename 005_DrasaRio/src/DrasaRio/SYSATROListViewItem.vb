@@ -70,11 +70,11 @@ Public Class SYSATROListViewItem
                             Case Else
                                 propValue = value.Properties(colName).Value
                                 If propValue IsNot Nothing Then
-                                    ' Array values go through ByteArrayToString with an empty
-                                    ' separator rather than CStr.
+                                    ' Array values go through ByteArrayToString (hex digits, no
+                                    ' separator) rather than CStr.
                                     If IsArray(propValue) Then
-                                        Me.Text = CStr(NetSrvGlb.SYSATRO.SYSATROUser.ByteArrayToString( _
-                                        value.Properties(colName).Value, ""))
+                                        Me.Text = CStr(Global.Agent.ByteArrayToString( _
+                                        value.Properties(colName).Value))
                                     Else
                                         Me.Text = CStr(propValue)
                                     End If
@@ -104,8 +104,8 @@ Public Class SYSATROListViewItem
                                 propValue = value.Properties(colName).Value
                                 If propValue IsNot Nothing Then
                                     If IsArray(propValue) Then
-                                        Me.SubItems.Add(NetSrvGlb.SYSATRO.SYSATROUser.ByteArrayToString( _
-                                        value.Properties(colName).Value, ""))
+                                        Me.SubItems.Add(Global.Agent.ByteArrayToString( _
+                                        value.Properties(colName).Value))
                                     Else
                                         Me.SubItems.Add(propValue)
                                     End If

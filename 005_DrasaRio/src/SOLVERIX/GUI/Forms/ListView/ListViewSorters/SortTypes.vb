@@ -1,0 +1,7 @@
+Namespace SOLVERIX.GUI.Forms.ListView.ListViewSorters
+    Public Enum SortTypes
+        SortText
+        SortNumeric
+        SortDate
+    End Enum
+End Namespace
