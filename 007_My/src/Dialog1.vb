@@ -89,13 +89,13 @@ Public Class Dialog1
         TaskProvisioning.StatusExtraText = "-"
 
         Select Case Value
-            Case Agent.enumStatus.Idle
+            Case Agent.enumStatus.NoProcessing
                 currentTask.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.None
                 TaskSynchronization.StepExtraText = "-"
-            Case Agent.enumStatus.FinalizationRunning
+            Case Agent.enumStatus.Finalizing
                 currentTask = TaskFinalization
                 TaskSynchronization.StepExtraText = "-"
-            Case Agent.enumStatus.PreparationRunning
+            Case Agent.enumStatus.Preparing
                 currentTask = TaskPreparation
 
                 TaskProvisioning.ProgressBarVisible = False
@@ -108,7 +108,7 @@ Public Class Dialog1
                 TaskSynchronization.StepExtraText = ""
                 TaskProvisioning.TimeExtraText = "-"
                 TaskDeprovisioning.TimeExtraText = "-"
-            Case Agent.enumStatus.ProvisioningStart
+            Case Agent.enumStatus.QueryingSourceForChanges
                 currentTask = TaskProvisioning
 
                 ' This appends to the status name written at the top of this method.
@@ -116,15 +116,15 @@ Public Class Dialog1
                 currentTask.ProgressBarValue = 0
                 TaskSynchronization.StepExtraText = Description
 
-            Case Agent.enumStatus.ProvisioningRunning
+            Case Agent.enumStatus.ProvisioningSourceObjects
                 currentTask = TaskProvisioning
                 currentTask.ProgressBarVisible = True
                 TaskSynchronization.StepExtraText = Description
-            Case Agent.enumStatus.DeprovisioningRunning
+            Case Agent.enumStatus.Deprovisioning
                 currentTask = TaskDeprovisioning
                 currentTask.ProgressBarVisible = True
                 TaskSynchronization.StepExtraText = Description
-            Case Agent.enumStatus.OffboardingStart, Agent.enumStatus.DeprovisioningStart
+            Case Agent.enumStatus.QueryingSourceForDeprovisionedObjects, Agent.enumStatus.QueryingDestinationForObjectsToBeDeprovisioned
                 currentTask = TaskDeprovisioning
 
                 TaskSynchronization.StatusExtraText = TaskSynchronization.StatusExtraText & " -> Please wait - this might take several minutes..."

@@ -52,7 +52,7 @@ Partial Public Class LDAPSync
     End Sub
 
 
-    Private Sub Synch_GlobalEvent(ByVal EventID As RennoRio.Agent.enumEvent,
+    Private Sub Synch_GlobalEvent(ByVal EventID As enumEvent,
                                   ByVal Message As String,
                                   ByRef Settings As Synchronisation,
                                   ByRef srcObject As System.DirectoryServices.DirectoryEntry,
@@ -65,12 +65,12 @@ Partial Public Class LDAPSync
 
         Select Case EventID
 
-            Case Agent.enumEvent.CheckingOnline
+            Case enumEvent.CheckingOnline
                 ' The log window is told which definition is being processed as each one starts
                 ' its online check.
                 If Not LogPopUp Is Nothing Then LogPopUp.CurrentSynchronization = Settings
 
-            Case Agent.enumEvent.CommittingChanges
+            Case enumEvent.CommittingChanges
                 If Not LogPopUp Is Nothing Then LogPopUp.CommittingChanges = False
                 ' The message is shown only on the first CommittingChanges event. Later ones are
                 ' silent while DomainLicenseProblemShow stays True.

@@ -46,11 +46,11 @@ Partial Public Class Agent
 
         ' Only a missing connection list is reported. An empty list skips the per-connection
         ' checks and adds no problem.
-        If GetDestinationConnection(currentSettings) Is Nothing Then
-            AddStringEntry(sPass, NativeBridge.DecodeString(52920))
+        If currentSettings.DestinationConnection Is Nothing Then
+            sPass.Add(NativeBridge.DecodeString(52920))
             bPass = False
-        ElseIf GetDestinationConnection(currentSettings).Length <> 0 Then
-            directoryServerConnections = GetDestinationConnection(currentSettings)
+        ElseIf currentSettings.DestinationConnection.Length <> 0 Then
+            directoryServerConnections = currentSettings.DestinationConnection
 
             For iCurrentConnector = 0 To directoryServerConnections.Length - 1
 
@@ -61,75 +61,75 @@ Partial Public Class Agent
 
                 ' Check Connection
                 If directoryServerConnection.DirectoryServer = "" Then
-                    AddStringEntry(sPass, NativeBridge.DecodeString(52988) & CStr(iConnector) & NativeBridge.DecodeString(53036))
+                    sPass.Add(NativeBridge.DecodeString(52988) & CStr(iConnector) & NativeBridge.DecodeString(53036))
                     bPass = False
                 End If
 
-                If GetConnectionRootObject(directoryServerConnection) = "" Then
-                    AddStringEntry(sPass, NativeBridge.DecodeString(53224) & CStr(iConnector) & NativeBridge.DecodeString(53272))
+                If directoryServerConnection.ConnectionRootObject = "" Then
+                    sPass.Add(NativeBridge.DecodeString(53224) & CStr(iConnector) & NativeBridge.DecodeString(53272))
                     bPass = False
                 End If
 
             Next iCurrentConnector
         End If
 
-        If GetDestObjectClass(currentSettings) = "" Then
-            AddStringEntry(sPass, NativeBridge.DecodeString(53398))
+        If currentSettings.DestObjectClass = "" Then
+            sPass.Add(NativeBridge.DecodeString(53398))
             bPass = False
         End If
 
-        If GetDestObjectCategoryQualifier(currentSettings) = "" Then
-            AddStringEntry(sPass, NativeBridge.DecodeString(53494))
+        If currentSettings.DestObjectCategoryRDNQualifier = "" Then
+            sPass.Add(NativeBridge.DecodeString(53494))
             bPass = False
         End If
 
-        If GetDestObjectCategoryAttribute(currentSettings) = "" Then
-            AddStringEntry(sPass, NativeBridge.DecodeString(53616))
+        If currentSettings.DestObjectCategoryRDNAttributeName = "" Then
+            sPass.Add(NativeBridge.DecodeString(53616))
             bPass = False
         End If
 
-        If GetAttributeMappingCount(GetFieldMapping(currentSettings)) = 0 Then
-            AddStringEntry(sPass, NativeBridge.DecodeString(53770))
+        If currentSettings.FieldMapping.Count = 0 Then
+            sPass.Add(NativeBridge.DecodeString(53770))
             bPass = False
         End If
 
-        If GetDirectoryServer(GetSourceConnection(currentSettings)) = "" Then
-            AddStringEntry(sPass, NativeBridge.DecodeString(53838))
+        If currentSettings.SourceConnection.DirectoryServer = "" Then
+            sPass.Add(NativeBridge.DecodeString(53838))
             bPass = False
         End If
 
-        If GetIncludeContainerDnList(GetSourceConnection(currentSettings)) Is Nothing OrElse GetIncludeContainerDnList(currentSettings.SourceConnection).Length = 0 Then
-            AddStringEntry(sPass, NativeBridge.DecodeString(54012))
+        If currentSettings.SourceConnection.IncludeContainerDNList Is Nothing OrElse currentSettings.SourceConnection.IncludeContainerDNList.Length = 0 Then
+            sPass.Add(NativeBridge.DecodeString(54012))
             bPass = False
         End If
 
         ' Compares how many pieces the source LDAP condition splits into at "(" and at ")". Equal
         ' piece counts mean equal bracket counts; the order of the brackets is not compared.
-        If SplitText(GetSourceLdapCondition(currentSettings), New Char() {"("c}).Length <> SplitText(GetSourceLdapCondition(currentSettings), New Char() {")"c}).Length Then
-            AddStringEntry(sPass, NativeBridge.DecodeString(54170))
+        If currentSettings.SourceLDAPCondition.Split(New Char() {"("c}).Length <> currentSettings.SourceLDAPCondition.Split(New Char() {")"c}).Length Then
+            sPass.Add(NativeBridge.DecodeString(54170))
             bPass = False
         End If
 
-        If GetSourceObjectClass(currentSettings) = "" Then
+        If currentSettings.SourceObjectClass = "" Then
             sPass.Add(NativeBridge.DecodeString(54368))
             bPass = False
         End If
 
         'check if all attributes necessary to generate a consistent attribute mapping is in place
-        If HasMappingForDestinationClass(GetUniqueIdentifyingMapping(currentSettings), GetDestObjectClass(Me.Settings).ToLower()) Then
+        If currentSettings.ObjectUniqueIdentifyingAttributeMapping.ContainsMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()) Then
             ' The lookup key is the destination field name in lower case.
-            If Not CType(GetFieldMapping(currentSettings), System.Collections.ObjectModel.KeyedCollection(Of String, AttributeMapping)).Contains(CStr(GetDestinationField(GetDestinationClassMapping(GetUniqueIdentifyingMapping(currentSettings), Me.Settings.DestObjectClass.ToLower()))).ToLower()) Then
-                AddStringEntry(sPass, NativeBridge.DecodeString(54698) & CStr(GetDestinationField(GetDestinationClassMapping(GetUniqueIdentifyingMapping(currentSettings), CStr(GetDestObjectClass(Me.Settings)).ToLower()))).ToLower() & NativeBridge.DecodeString(54892))
+            If Not CType(currentSettings.FieldMapping, System.Collections.ObjectModel.KeyedCollection(Of String, AttributeMapping)).Contains(CStr(currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()).DestinationField).ToLower()) Then
+                sPass.Add(NativeBridge.DecodeString(54698) & CStr(currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(CStr(Me.Settings.DestObjectClass).ToLower()).DestinationField).ToLower() & NativeBridge.DecodeString(54892))
                 bPass = False
             End If
         Else
-            AddStringEntry(sPass, NativeBridge.DecodeString(54454) & Me.Settings.DestObjectClass & NativeBridge.DecodeString(54658))
+            sPass.Add(NativeBridge.DecodeString(54454) & Me.Settings.DestObjectClass & NativeBridge.DecodeString(54658))
             bPass = False
         End If
 
         For Each currentAttributeMapping In currentSettings.FieldMapping
-            If GetDestinationField(currentAttributeMapping) = "" Or GetSourceValue(currentAttributeMapping) = "" Then
-                AddStringEntry(sPass, NativeBridge.DecodeString(54898))
+            If currentAttributeMapping.DestinationField = "" Or currentAttributeMapping.SourceValue = "" Then
+                sPass.Add(NativeBridge.DecodeString(54898))
                 bPass = False
             End If
         Next currentAttributeMapping
@@ -137,16 +137,16 @@ Partial Public Class Agent
         For Each currentUniquenessAttributeMapping In currentSettings.FieldMapping
             ' A mapping that requires any uniqueness must also say which uniqueness is to be
             ' checked.
-            If GetUniquenessOfAttributeValue(currentUniquenessAttributeMapping) <> AttributeMapping.enumOverallSingularity.NoUniquenessRequired And ReadUniquenessToBeChecked(currentUniquenessAttributeMapping) Is Nothing Then
-                AddStringEntry(sPass, NativeBridge.DecodeString(55114))
+            If currentUniquenessAttributeMapping.UniquenessOfAttributeValue <> AttributeMapping.enumOverallSingularity.NoUniquenessRequired And currentUniquenessAttributeMapping.UniquenessToBeCheckedInFields Is Nothing Then
+                sPass.Add(NativeBridge.DecodeString(55114))
                 bPass = False
             End If
         Next currentUniquenessAttributeMapping
 
-        For Each currentUniqueObjectAttributeMapping In CType(GetUniqueIdentifyingMapping(currentSettings), System.Collections.ObjectModel.Collection(Of ObjectUniqueIdentifyingAttributeMapping))
+        For Each currentUniqueObjectAttributeMapping In CType(currentSettings.ObjectUniqueIdentifyingAttributeMapping, System.Collections.ObjectModel.Collection(Of ObjectUniqueIdentifyingAttributeMapping))
             ' An identifying mapping is incomplete if any of its four values is empty.
-            If GetDestinationField(currentUniqueObjectAttributeMapping) = "" Or currentUniqueObjectAttributeMapping.DestinationObjectClass = "" Or GetSourceValue(currentUniqueObjectAttributeMapping) = "" Or GetSourceObjectClass2(currentUniqueObjectAttributeMapping) = "" Then
-                AddStringEntry(sPass, NativeBridge.DecodeString(55378))
+            If currentUniqueObjectAttributeMapping.DestinationField = "" Or currentUniqueObjectAttributeMapping.DestinationObjectClass = "" Or currentUniqueObjectAttributeMapping.SourceValue = "" Or currentUniqueObjectAttributeMapping.SourceObjectClass = "" Then
+                sPass.Add(NativeBridge.DecodeString(55378))
                 bPass = False
             End If
         Next currentUniqueObjectAttributeMapping
@@ -157,16 +157,16 @@ Partial Public Class Agent
         If Not bPass Then
             ' The problems are written to the log before the exception is thrown, so they are
             ' recorded whatever the caller does with the exception.
-            Me.LogToFile(NativeBridge.DecodeString(55670) & JoinStrings(ConvertToArray(_licenseGuard, sPass), NativeBridge.DecodeString(55710)) & NativeBridge.DecodeString(55718))
+            Me.LogToFile(NativeBridge.DecodeString(55670) & Join(_licenseGuard.iCollToArray(sPass), NativeBridge.DecodeString(55710)) & NativeBridge.DecodeString(55718))
 
             ' Five parts, indices 0 to 4: group name, separator text, settings name, lead-in text
             ' and the joined problems.
             ReDim sError(4)
-            sError(0) = GetGroupName(Me.Settings)
+            sError(0) = Me.Settings.GroupName
             sError(1) = NativeBridge.DecodeString(55758)
             sError(2) = Me.Settings.Name
             sError(3) = NativeBridge.DecodeString(55764)
-            sError(4) = JoinStrings(ConvertToArray(_licenseGuard, sPass), NativeBridge.DecodeString(55876))
+            sError(4) = Join(_licenseGuard.iCollToArray(sPass), NativeBridge.DecodeString(55876))
             Throw New Exception(String.Concat(sError))
         End If
 

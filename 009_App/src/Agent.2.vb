@@ -41,12 +41,12 @@ Partial Public Class Agent
 
         ' The delta field is added so its value comes back with every result. An empty name adds
         ' nothing.
-        Select Case Settings.ObjectDeltaSyncFieldName.ToLower
+        Select Case Settings.ObjectDeltaSynchronizationFieldName.ToLower
             Case NativeBridge.DecodeString(2984), ""
             Case Else
-                If Not _fileMap.ContainsKey(Settings.ObjectDeltaSyncFieldName.ToLower) Then
-                    If DebugMode Then LogToFile(NativeBridge.DecodeString(2994) & Settings.ObjectDeltaSyncFieldName.ToLower)
-                    _fileMap.Add(Settings.ObjectDeltaSyncFieldName.ToLower, Settings.ObjectDeltaSyncFieldName.ToLower)
+                If Not _fileMap.ContainsKey(Settings.ObjectDeltaSynchronizationFieldName.ToLower) Then
+                    If DebugMode Then LogToFile(NativeBridge.DecodeString(2994) & Settings.ObjectDeltaSynchronizationFieldName.ToLower)
+                    _fileMap.Add(Settings.ObjectDeltaSynchronizationFieldName.ToLower, Settings.ObjectDeltaSynchronizationFieldName.ToLower)
                 End If
         End Select
 
@@ -73,7 +73,7 @@ Partial Public Class Agent
 
         ' The array is taken only after every destination field has been collected, so it must
         ' stay after both loops.
-        _commandArgs = _licenseGuard.ConvertToArray(_destinationAttributeMap.Keys)
+        _commandArgs = _licenseGuard.iCollToArray(_destinationAttributeMap.Keys)
 #End Region
 
 #Region "Apply LDAP filter"
@@ -82,10 +82,10 @@ Partial Public Class Agent
             ' The delta filter is used only for delta synchronisation without a forced full sync.
             ' It is built from the field name and the previous run's lastRunHighestCommittedUSN.
             If Settings.SourceLDAPCondition <> "" Then
-                strFilter = NativeBridge.DecodeString(3314) & Settings.ObjectDeltaSyncFieldName & NativeBridge.DecodeString(3324) & RunHistoryItem.lastRunHighestCommittedUSN & NativeBridge.DecodeString(3332) & Settings.SourceObjectClass & NativeBridge.DecodeString(3364) & Settings.SourceLDAPCondition & NativeBridge.DecodeString(3372)
+                strFilter = NativeBridge.DecodeString(3314) & Settings.ObjectDeltaSynchronizationFieldName & NativeBridge.DecodeString(3324) & RunHistoryItem.lastRunHighestCommittedUSN & NativeBridge.DecodeString(3332) & Settings.SourceObjectClass & NativeBridge.DecodeString(3364) & Settings.SourceLDAPCondition & NativeBridge.DecodeString(3372)
             Else
-                If Settings.Verbose Then LogToFile(NativeBridge.DecodeString(3380) & Settings.ObjectDeltaSyncFieldName & NativeBridge.DecodeString(3510) & RunHistoryItem.lastRunHighestCommittedUSN)
-                strFilter = NativeBridge.DecodeString(3518) & Settings.ObjectDeltaSyncFieldName & NativeBridge.DecodeString(3528) & RunHistoryItem.lastRunHighestCommittedUSN & NativeBridge.DecodeString(3536) & Settings.SourceObjectClass & NativeBridge.DecodeString(3568)
+                If Settings.Verbose Then LogToFile(NativeBridge.DecodeString(3380) & Settings.ObjectDeltaSynchronizationFieldName & NativeBridge.DecodeString(3510) & RunHistoryItem.lastRunHighestCommittedUSN)
+                strFilter = NativeBridge.DecodeString(3518) & Settings.ObjectDeltaSynchronizationFieldName & NativeBridge.DecodeString(3528) & RunHistoryItem.lastRunHighestCommittedUSN & NativeBridge.DecodeString(3536) & Settings.SourceObjectClass & NativeBridge.DecodeString(3568)
             End If
         Else
             If Settings.SourceLDAPCondition <> "" Then
@@ -121,10 +121,10 @@ Partial Public Class Agent
 
             RaiseEvent StatusChanges(enumStatus.QueryingSourceForChanges, path)
             LogToFile(NativeBridge.DecodeString(3754) & path & NativeBridge.DecodeString(3834))
-            If DebugMode Then LogToFile(NativeBridge.DecodeString(3884) & path & NativeBridge.DecodeString(3956) & strFilter & NativeBridge.DecodeString(3990) & Join(_licenseGuard.ConvertToArray(_fileMap.Keys), NativeBridge.DecodeString(4020)) & NativeBridge.DecodeString(4026) & Settings.SourceSearchScope & NativeBridge.DecodeString(4064) & Settings.SourceConnection.User)
+            If DebugMode Then LogToFile(NativeBridge.DecodeString(3884) & path & NativeBridge.DecodeString(3956) & strFilter & NativeBridge.DecodeString(3990) & Join(_licenseGuard.iCollToArray(_fileMap.Keys), NativeBridge.DecodeString(4020)) & NativeBridge.DecodeString(4026) & Settings.SourceSearchScope & NativeBridge.DecodeString(4064) & Settings.SourceConnection.User)
 
             Try
-                searcher = New DirectorySearcher(AuthDirectoryEntry(path, Settings.SourceConnection.User, Settings.SourceConnection.Password, Settings.SourceConnection.BindingOptions), strFilter, _licenseGuard.ConvertToArray(_fileMap.Keys), Settings.SourceSearchScope)
+                searcher = New DirectorySearcher(AuthDirectoryEntry(path, Settings.SourceConnection.User, Settings.SourceConnection.Password, Settings.SourceConnection.BindingOptions), strFilter, _licenseGuard.iCollToArray(_fileMap.Keys), Settings.SourceSearchScope)
                 ' Paging applies only to Active Directory, so a search can return more entries
                 ' than one server page holds.
                 If Settings.SourceConnection.DirectoryType = DirectoryConnection.enumDirectoryType.ActiveDirectory Then searcher.PageSize = 100
@@ -134,7 +134,7 @@ Partial Public Class Agent
             End Try
 
             Try
-                searcher.Asynchronous = Settings.SourceConnection.Asynchronous
+                If Settings.SourceConnection.AsynchronousQuery Then CallByName(searcher, "Asynchronous", CallType.Set, True) ' late-bound: Mono's DirectorySearcher has no Asynchronous
                 results = searcher.FindAll
             Catch ex As Exception
                 ' The critical counter is raised before the rethrow, so the run history records

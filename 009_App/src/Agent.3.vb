@@ -37,7 +37,7 @@ Partial Public Class Agent
                         ObjectDeltaChangeIndicator = SrcLastChanged.ToString
                         Return CStr(ObjectDeltaChangeIndicator)
                     Case ""
-                        LogToFile("GetSourceObjectDeltaChangeIndicator: No attribute to compare objects to is selected. Comparing to entire object is chosen as default method. Path: " & GetADsPath(searchResult))
+                        LogToFile("GetSourceObjectDeltaChangeIndicator: No attribute to compare objects to is selected. Comparing to entire object is chosen as default method. Path: " & searchResult.Path)
                         ObjectDeltaChangeIndicator = 0
                         Return CStr(ObjectDeltaChangeIndicator)
                     Case Else
@@ -53,7 +53,7 @@ Partial Public Class Agent
                                 SrcObject = searchResult.GetDirectoryEntry
                                 If Not SrcObject.Properties.Contains(LCase(Settings.ObjectDeltaSynchronizationFieldName)) Then
                                     If DebugMode Then
-                                        LogToFile("GetSourceObjectDeltaChangeIndicator: " & Settings.ObjectDeltaSynchronizationFieldName & " not found in directory entry cache, refreshing. Path: " & GetADsPath(searchResult))
+                                        LogToFile("GetSourceObjectDeltaChangeIndicator: " & Settings.ObjectDeltaSynchronizationFieldName & " not found in directory entry cache, refreshing. Path: " & searchResult.Path)
                                     End If
                                     ' Loads only this one attribute into the cache rather than
                                     ' reloading the whole object.
@@ -76,7 +76,7 @@ Partial Public Class Agent
                 End If
 
                 If ObjectDeltaChangeIndicator.ToString = "" Then
-                    LogToFile("GetSourceObjectDeltaChangeIndicator: Could not retrieve delta change indicator from " & GetADsPath(searchResult) & " (" & Settings.ObjectDeltaSynchronizationFieldName & ")")
+                    LogToFile("GetSourceObjectDeltaChangeIndicator: Could not retrieve delta change indicator from " & searchResult.Path & " (" & Settings.ObjectDeltaSynchronizationFieldName & ")")
                     ObjectDeltaChangeIndicator = 0
                 ElseIf Not IsNumeric(ObjectDeltaChangeIndicator) And SourceObjectIdentifier = "WHENCHANGED" Then
                     ObjectDeltaChangeIndicator = Date.FromFileTimeUtc(ObjectDeltaChangeIndicator.HighPart * 4294967296.0 + ObjectDeltaChangeIndicator.LowPart)
@@ -200,9 +200,9 @@ Partial Public Class Agent
             LogToFile("isObjectValueUnique - Prüfe Attribut " & Attribute.DestinationField & " in " & strSearchLocation & ": " & FieldName & " = " & Value)
         End If
 
-        strSearchfilter = "(" & FieldName & "=" & ValEx(Value) & ")"
+        strSearchfilter = "(" & FieldName & "=" & EscapeLdapFilterValue(Value) & ")"
         ' Only distinguishedName is loaded. The Split yields a one-element array.
-        searcher = New DirectorySearcher(CType(GetDirectoryEntry(strSearchLocation, TargetDirConnection.User, TargetDirConnection.Password, TargetDirConnection.BindingOptions), DirectoryEntry), strSearchfilter, "distinguishedName".Split(New Char() {","c}), DirectoryServices.SearchScope.Subtree)
+        searcher = New DirectorySearcher(CType(authDirectoryEntry(strSearchLocation, TargetDirConnection.User, TargetDirConnection.Password, TargetDirConnection.BindingOptions), DirectoryEntry), strSearchfilter, "distinguishedName".Split(New Char() {","c}), DirectoryServices.SearchScope.Subtree)
 
         If TargetDirConnection.DirectoryType = DirectoryConnection.enumDirectoryType.ActiveDirectory Then
             ' Paging lets Active Directory return more results than its per-query size limit.
@@ -210,24 +210,24 @@ Partial Public Class Agent
         End If
 
         If DebugMode Then
-            LogToFile("isObjectValueUnique - Suche in " & TargetDirConnection.ConnectionString & " (Benutzer " & TargetDirConnection.User & "): " & FieldName & " = " & ValEx(Value) & ".")
+            LogToFile("isObjectValueUnique - Suche in " & TargetDirConnection.ConnectionString & " (Benutzer " & TargetDirConnection.User & "): " & FieldName & " = " & EscapeLdapFilterValue(Value) & ".")
         End If
 
-        searcher.Asynchronous = TargetDirConnection.AsynchronousQuery
+        If TargetDirConnection.AsynchronousQuery Then CallByName(searcher, "Asynchronous", CallType.Set, True) ' late-bound: Mono's DirectorySearcher has no Asynchronous
         results = searcher.FindAll
         If DebugMode Then
             LogToFile("isObjectValueUnique - Anzahl gefundener Objekte: " & CStr(results.Count))
         End If
 
         If results.Count > 1 Then
-            LogToFile("isObjectValueUnique - Mehrere Objekte in " & strSearchLocation & " haben den Wert """ & ValEx(Value) & """ im Feld """ & FieldName & """.")
+            LogToFile("isObjectValueUnique - Mehrere Objekte in " & strSearchLocation & " haben den Wert """ & EscapeLdapFilterValue(Value) & """ im Feld """ & FieldName & """.")
             counterStat = Me.RunHistoryItem
             counterStat.CounterError += 1
             Return False
         ElseIf results.Count = 1 Then
             SearchedDirectoryEntry = results(0).GetDirectoryEntry
             If destObject Is Nothing Then
-                LogToFile("isObjectValueUnique - Objekt " & SearchedDirectoryEntry.Path & " in " & TargetDirConnection.ConnectionString & " hat bereits den Wert """ & ValEx(Value) & """ im Feld """ & FieldName & """.")
+                LogToFile("isObjectValueUnique - Objekt " & SearchedDirectoryEntry.Path & " in " & TargetDirConnection.ConnectionString & " hat bereits den Wert """ & EscapeLdapFilterValue(Value) & """ im Feld """ & FieldName & """.")
                 Return False
             ElseIf LCase(destObject.Path) = LCase(SearchedDirectoryEntry.Path) Then
                 If Settings.Verbose Then
@@ -235,7 +235,7 @@ Partial Public Class Agent
                 End If
                 Return True
             Else
-                LogToFile("isObjectValueUnique - Attribute verstößt gegen Unique Constraint. Objekt " & SearchedDirectoryEntry.Path & " in " & strSearchLocation & ": Der Wert """ & ValEx(Value) & """ ist bereits im Feld """ & FieldName & """ vorhanden.")
+                LogToFile("isObjectValueUnique - Attribute verstößt gegen Unique Constraint. Objekt " & SearchedDirectoryEntry.Path & " in " & strSearchLocation & ": Der Wert """ & EscapeLdapFilterValue(Value) & """ ist bereits im Feld """ & FieldName & """ vorhanden.")
                 Return False
             End If
         Else

@@ -22,22 +22,22 @@ Partial Public Class Agent
     Public Function AttributeSingularityFulfilled(ByVal searchResult As SearchResult, ByVal destObject As DirectoryEntry, ByVal destConnection As DirectoryConnection) As Boolean
         Dim ret As Boolean = True
 
-        For Each attributeMapping As AttributeMapping In Me.Profile.AttributeMappings
+        For Each attributeMapping As AttributeMapping In Me.Settings.FieldMapping
             If Me.StopRequested Then
                 Me.WriteEventLog(My.Resources.CancelledByUser)
-                Me.RunHistoryItem.SetRunStatus(RunHistoryItem.enumRunStatus.Aborted)
+                Me.RunHistoryItem.RunStatus = RunHistoryItem.enumRunStatus.Aborted
                 ' Nothing converts to False in a Boolean function, so a cancelled run reports that
                 ' the checks did not pass.
                 Return Nothing
             End If
 
             Dim result
-            If attributeMapping.Singularity <> AttributeMapping.enumOverallSingularity.NoUniquenessRequired Then
+            If attributeMapping.UniquenessOfAttributeValue <> AttributeMapping.enumOverallSingularity.NoUniquenessRequired Then
 
                 result = Me.GetSourceValueForAttributeMapping(attributeMapping, searchResult, destConnection)
                 If IsNothing(result) Or TypeOf (result) Is DBNull Then
-                    If Me.Profile.Verbose Then
-                        Me.WriteEventLog((My.Resources.SkippingSychronizationBecauseOfEmptyResultingAttributeValue & attributeMapping.Name) & ".")
+                    If Me.Settings.Verbose Then
+                        Me.WriteEventLog((My.Resources.SkippingSychronizationBecauseOfEmptyResultingAttributeValue & attributeMapping.DestinationField) & ".")
                     End If
                     ' An empty source value skips this mapping and does not count as a failure.
                     ret = ret And True
@@ -53,19 +53,19 @@ Partial Public Class Agent
 
 
                     For Each value As Object In result
-                        For Each attributeName As String In attributeMapping.UniquenessToBeChecked
+                        For Each attributeName As String In attributeMapping.UniquenessToBeCheckedInFields
                             ' And, not AndAlso, so every check still runs after one fails, and a
                             ' single failure makes the overall result False.
-                            ret = ret And Me.SetValueToDestinationObjectAttribute(destObject, attributeMapping, attributeName, value.ToString, destConnection)
+                            ret = ret And Me.isObjectValueUnique(destObject, attributeMapping, attributeName, value.ToString, destConnection)
                         Next
                     Next
 
                     ' Only the two singularity settings covering other directories check the value
                     ' there, and only when other connections are configured.
-                    If ((attributeMapping.Singularity = AttributeMapping.enumOverallSingularity.UniqueInDestinationAndOtherDirectoriesAndDoNotReplicate) Or (attributeMapping.Singularity = AttributeMapping.enumOverallSingularity.UniqueInDestinationAndOtherDirectoriesAndReplicate)) AndAlso (Me.Profile.OtherDirectoryConnections IsNot Nothing) Then
+                    If ((attributeMapping.UniquenessOfAttributeValue = AttributeMapping.enumOverallSingularity.UniqueInDestinationAndOtherDirectoriesAndDoNotReplicate) Or (attributeMapping.UniquenessOfAttributeValue = AttributeMapping.enumOverallSingularity.UniqueInDestinationAndOtherDirectoriesAndReplicate)) AndAlso (Me.Settings.DestAdditionalServerToCheckForMailAddresses IsNot Nothing) Then
                         'Interenterprise-Eindeutigkeit
 
-                        For Each destinationConnection As DirectoryConnection In Me.Profile.OtherDirectoryConnections
+                        For Each destinationConnection As DirectoryConnection In Me.Settings.DestAdditionalServerToCheckForMailAddresses
                             Dim value As String()
 
                             If Not IsArray(result) AndAlso result.ToString <> "" Then
@@ -74,8 +74,8 @@ Partial Public Class Agent
                             End If
 
                             For Each val2 As Object In result
-                                For Each attributeName As String In attributeMapping.UniquenessToBeChecked
-                                    ret = ret And Me.SetValueToDestinationObjectAttribute(destObject, attributeMapping, attributeName, val2.ToString, destinationConnection)
+                                For Each attributeName As String In attributeMapping.UniquenessToBeCheckedInFields
+                                    ret = ret And Me.isObjectValueUnique(destObject, attributeMapping, attributeName, val2.ToString, destinationConnection)
                                 Next
                             Next
 

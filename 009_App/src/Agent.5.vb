@@ -145,14 +145,14 @@ Partial Public Class Agent
             'get the unique identifying mapping for the class of the source object
             sSchemaClassName = srchRoot.SchemaClassName.ToLower()
             ' Objects whose class has no unique identifying mapping are skipped and not cached.
-            If Not Settings.UniqueIdentifyingMapping.HasSourceClassMapping(sSchemaClassName) Then
+            If Not Settings.ObjectUniqueIdentifyingAttributeMapping.ContainsMappingForSourceObjectClass(sSchemaClassName) Then
                 If Settings.Verbose Then
                     LogToFile(NativeBridge.DecodeString(12458) & sSchemaClassName & NativeBridge.DecodeString(12572))
                 End If
                 Continue For
             End If
 
-            ouiaDNBase = CType(Settings.UniqueIdentifyingMapping.GetSourceClassMapping(sSchemaClassName), ObjectUniqueIdentifyingAttributeMapping)
+            ouiaDNBase = CType(Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForSourceObjectClass(sSchemaClassName), ObjectUniqueIdentifyingAttributeMapping)
             ' This identifier is what links the source object to its counterpart. It is matched
             ' against ouiaDNBase.DestinationField in the destination.
             sSourceObjectIDValue = CStr(ResolveMappedSourceValue(ouiaDNBase, srchRoot, destConnection))
@@ -160,7 +160,7 @@ Partial Public Class Agent
             Try
 
                 'search the object within the destination
-                If mappingField.IsDNResolvedViaGlobalCatalog Then
+                If mappingField.ValueDNResolvingUsingGlobalCatalog Then
                     If Settings.Verbose Then
                         LogToFile(NativeBridge.DecodeString(12670))
                     End If
@@ -197,7 +197,7 @@ Partial Public Class Agent
                     LogToFile(NativeBridge.DecodeString(13054) & sDestPath & NativeBridge.DecodeString(13138) & ouiaDNBase.DestinationField & NativeBridge.DecodeString(13164) & sSourceObjectIDValue & NativeBridge.DecodeString(13170))
                 End If
 
-                searcher.Asynchronous = destConnection.AsynchronousQuery
+                If destConnection.AsynchronousQuery Then CallByName(searcher, "Asynchronous", CallType.Set, True) ' late-bound: Mono's DirectorySearcher has no Asynchronous
                 searchResultCollection = searcher.FindAll()
 
                 ' Only an unambiguous single match is accepted.
@@ -252,7 +252,7 @@ Partial Public Class Agent
 
         ' A single value is returned unwrapped rather than as a one-element array.
         If arlFoundDN.Count > 1 Then
-            oMultivalueResult = _licenseGuard.ConvertToArray(arlFoundDN)
+            oMultivalueResult = _licenseGuard.iCollToArray(arlFoundDN)
         ElseIf arlFoundDN.Count = 1 Then
             'no multiple value
             oMultivalueResult = arlFoundDN(0)

@@ -19,7 +19,7 @@ Partial Public Class Agent
         Dim sourceObject As DirectoryEntry
 
         'get the current highest committed USN
-        Select Case LCase(Me.Settings.DirectoryDeltaFieldName)
+        Select Case LCase(Me.Settings.DirectoryDeltaSynchronizationFieldName)
             Case NativeBridge.DecodeString(31414)
                 ' No server is contacted in this case; the current time is stored as the current
                 ' value.
@@ -29,13 +29,13 @@ Partial Public Class Agent
             Case Else
                 Try
                     'check, if we have a connection to the directory service
-                    sourceObject = InvokeAuthDirectoryEntry(NativeBridge.DecodeString(31440) & Me.Settings.SourceConnection.DirectoryServer & NativeBridge.DecodeString(31458), Me.Settings.SourceConnection.User, Me.Settings.SourceConnection.Password, Me.Settings.SourceConnection.BindingOptions)
+                    sourceObject = authDirectoryEntry(NativeBridge.DecodeString(31440) & Me.Settings.SourceConnection.DirectoryServer & NativeBridge.DecodeString(31458), Me.Settings.SourceConnection.User, Me.Settings.SourceConnection.Password, Me.Settings.SourceConnection.BindingOptions)
 
-                    Me.RunHistoryItem.CurrentHighestCommitedUSN = CStr(LDAPValue2(sourceObject, Me.Settings.DirectoryDeltaFieldName))
+                    Me.RunHistoryItem.CurrentHighestCommitedUSN = CStr(LDAPValue2(sourceObject, Me.Settings.DirectoryDeltaSynchronizationFieldName))
                 Catch ex As Exception
                     ' The error number is kept, and the message gets the server and field name,
                     ' but the original exception object is not passed on.
-                    Err.Raise(Err.Number, , NativeBridge.DecodeString(31478) & Me.Settings.SourceConnection.DirectoryServer & NativeBridge.DecodeString(31700) & Me.Settings.DirectoryDeltaFieldName & NativeBridge.DecodeString(31744) & Err.Description)
+                    Err.Raise(Err.Number, , NativeBridge.DecodeString(31478) & Me.Settings.SourceConnection.DirectoryServer & NativeBridge.DecodeString(31700) & Me.Settings.DirectoryDeltaSynchronizationFieldName & NativeBridge.DecodeString(31744) & Err.Description)
                 End Try
         End Select
 
@@ -45,7 +45,7 @@ Partial Public Class Agent
 
         'without a current USN value a full synch is necessary
         If Me.RunHistoryItem.CurrentHighestCommitedUSN = "" Then
-            LogToFile(NativeBridge.DecodeString(31752) & Me.Settings.DirectoryDeltaFieldName & NativeBridge.DecodeString(31922))
+            LogToFile(NativeBridge.DecodeString(31752) & Me.Settings.DirectoryDeltaSynchronizationFieldName & NativeBridge.DecodeString(31922))
             boolFullSync = True
             Exit Sub
         End If
@@ -54,7 +54,7 @@ Partial Public Class Agent
         boolFullSync = False
 
         'Only check if Synchronisation type is 'Delta'
-        If Me.Settings.SynchType <> Synchronisation.enumSynchronisationType.DeltaSynch Then Exit Sub
+        If Me.Settings.SynchronisationType <> Synchronisation.enumSynchronisationType.DeltaSynch Then Exit Sub
 
         ' A missing USN file is created empty, so this run does a full sync and the next run finds
         ' the file.
@@ -115,8 +115,8 @@ Partial Public Class Agent
 
         ' With no exclude list nothing is excluded, and the function falls through to its default
         ' False.
-        If Not Me.Settings.ExcludeGuID Is Nothing Then
-            For Each strExcludeGuID In Me.Settings.ExcludeGuID
+        If Not Me.Settings.excludeDNList Is Nothing Then
+            For Each strExcludeGuID In Me.Settings.excludeDNList
                 ' Blank entries are skipped, and the match is a case-insensitive substring test
                 ' anywhere in the path, so an entry "ab12" excludes any path containing "AB12".
                 If (Not Trim(strExcludeGuID) = "") And LCase(Path).Contains(LCase(strExcludeGuID)) Then
@@ -155,7 +155,7 @@ Partial Public Class Agent
             tmpText = tmpText & Me.RunHistoryItem.CounterChanged & NativeBridge.DecodeString(44332)
             tmpText = tmpText & NativeBridge.DecodeString(44400)
             ' Elapsed time as a TimeSpan string, for example "00:01:05.1234567".
-            tmpText = tmpText & NativeBridge.DecodeString(44492) & (Now - Me.RunHistoryItem.TimeStarted).ToString
+            tmpText = tmpText & NativeBridge.DecodeString(44492) & (Now - Me.RunHistoryItem.RunStartDate).ToString
 
             'html report
             tmpHTML = ""
@@ -176,7 +176,7 @@ Partial Public Class Agent
             tmpHTML = tmpHTML & NativeBridge.DecodeString(45818) & Me.RunHistoryItem.CounterError & NativeBridge.DecodeString(45828)
             tmpHTML = tmpHTML & NativeBridge.DecodeString(45886) & Me.RunHistoryItem.CounterCritical & NativeBridge.DecodeString(45896)
             tmpHTML = tmpHTML & NativeBridge.DecodeString(45972)
-            tmpHTML = tmpHTML & NativeBridge.DecodeString(45988) & (Now - Me.RunHistoryItem.TimeStarted).ToString & NativeBridge.DecodeString(46026)
+            tmpHTML = tmpHTML & NativeBridge.DecodeString(45988) & (Now - Me.RunHistoryItem.RunStartDate).ToString & NativeBridge.DecodeString(46026)
             tmpHTML = tmpHTML & NativeBridge.DecodeString(46038)
 
             'write logfile
@@ -219,15 +219,15 @@ Partial Public Class Agent
         End If
 
         'the change indicator value of the destination object can only be read in delta synch with a configured info field
-        If Me.Settings.SynchType = Synchronisation.enumSynchronisationType.DeltaSynch And Not Me.Settings.DestSynchInfoField = "" Then
-            destinationObjectChangeIndicatorValue = GetLdapValueFromEntry(destObject, Me.Settings.DestSynchInfoField)
+        If Me.Settings.SynchronisationType = Synchronisation.enumSynchronisationType.DeltaSynch And Not Me.Settings.DestSynchInfoField = "" Then
+            destinationObjectChangeIndicatorValue = LDAPValue2(destObject, Me.Settings.DestSynchInfoField)
 
             ' A missing destination value counts as 0, so a source value of "0" then counts as
             ' unchanged.
             If destinationObjectChangeIndicatorValue Is Nothing Then destinationObjectChangeIndicatorValue = 0
 
             If Me.Settings.Verbose Then
-                LogToFile(NativeBridge.DecodeString(32946) & Me.Settings.ObjectDeltaSyncFieldName & NativeBridge.DecodeString(33012) & sourceObjectChangeIndicatorValue & NativeBridge.DecodeString(33022) & destinationObjectChangeIndicatorValue)
+                LogToFile(NativeBridge.DecodeString(32946) & Me.Settings.ObjectDeltaSynchronizationFieldName & NativeBridge.DecodeString(33012) & sourceObjectChangeIndicatorValue & NativeBridge.DecodeString(33022) & destinationObjectChangeIndicatorValue)
             End If
         Else
             ' Any setup other than delta sync with an info field always updates, and this line is
@@ -238,7 +238,7 @@ Partial Public Class Agent
 
         'If source and destination object change indicator values are not equal
         'or a full synch is done, the object has to be synced.
-        If Not sourceObjectChangeIndicatorValue = CStr(destinationObjectChangeIndicatorValue) Or _forceFullSync Or Me.Settings.SynchType = Synchronisation.enumSynchronisationType.FullSynch Then
+        If Not sourceObjectChangeIndicatorValue = CStr(destinationObjectChangeIndicatorValue) Or _forceFullSync Or Me.Settings.SynchronisationType = Synchronisation.enumSynchronisationType.FullSynch Then
             If Me.Settings.Verbose Then LogToFile(NativeBridge.DecodeString(33106))
             Return True
         Else

@@ -13,34 +13,34 @@ Partial Public Class Agent
         Dim Attachment As String = Nothing
         Dim objMail As Mail
         Try
-            If CStr(GetMailSender(Settings)) = "" Or Settings.MailServer = "" Or Settings.MailRecipient = "" Then
+            If CStr(Settings.MailSender) = "" Or Settings.MailServer = "" Or Settings.MailRecipient = "" Then
                 ' No Mail server Info
                 LogToFile("No mail server information available, no mail sent.")
                 Exit Sub
             End If
             objMail = New Mail
             Attachment = _currentLogFile
-            ' Any compression option other than DoNotCompress is assumed to have produced the log
-            ' file with ".zip" appended.
-            If GetCompressLogFileOption(Settings) <> Synchronisation.enumCompressionOptions.DoNotCompress Then
-                Attachment = _currentLogFile & ".zip"
+            ' Any compression option other than DoNotCompress has produced the log file with ".gz"
+            ' appended (CompressionUtilities.CompressFile).
+            If Settings.CompressLogFile <> Synchronisation.enumCompressionOptions.DoNotCompress Then
+                Attachment = _currentLogFile & ".gz"
             End If
-            ' With OnlySendReportOnChanges set, a run with no creations, changes, deletions,
-            ' errors or critical events sends no mail.
-            If Not GetOnlySendReportOnChanges(Settings) Or GetCounterCreated(RunHistoryItem) > 0 Or GetCounterChanged(RunHistoryItem) > 0 Or GetCounterDelete(RunHistoryItem) > 0 Or GetCounterError(RunHistoryItem) > 0 Or GetCounterCritical(RunHistoryItem) > 0 Then
-                LogToFile("Sending mail: Server=" & Settings.MailServer & ", Sender=" & CStr(GetMailSender(Settings)) & ", Recipient=" & Settings.MailRecipient & ", Subject=" & My.Application.Info.ProductName & " - " & CStr(GetSynchronisationName(Settings)) & RunHistoryItem.Alert & ", Attachment=" & Attachment & ".")
+            ' With SendReportsOnChanges, a run with no creations, changes, deletions, errors or
+            ' critical events sends no mail; DoNotSendReports sends none.
+            If Settings.OnlySendReportOnChanges = Synchronisation.enumMailOptions.AlwaysSendReports Or (Settings.OnlySendReportOnChanges = Synchronisation.enumMailOptions.SendReportsOnChanges And (RunHistoryItem.CounterCreated > 0 Or RunHistoryItem.CounterChanged > 0 Or RunHistoryItem.CounterDelete > 0 Or RunHistoryItem.CounterError > 0 Or RunHistoryItem.CounterCritical > 0)) Then
+                LogToFile("Sending mail: Server=" & Settings.MailServer & ", Sender=" & CStr(Settings.MailSender) & ", Recipient=" & Settings.MailRecipient & ", Subject=" & My.Application.Info.ProductName & " - " & CStr(Settings.Name) & RunHistoryItem.Alert & ", Attachment=" & Attachment & ".")
                 ' Credentials are passed only when a mail user is configured. Otherwise empty
                 ' strings are sent.
-                If CStr(GetMailUser(Settings)) <> "" Then
-                    If IsLogFileAttached(Settings) Then
-                        objMail.Send(Settings.MailServer, GetMailSender(Settings), Settings.MailRecipient, My.Application.Info.ProductName & " - " & GetSynchronisationName(Settings) & RunHistoryItem.Alert, tmpText, tmpHTML, Attachment, GetMailUser(Settings), GetMailPassword(Settings))
+                If CStr(Settings.MailUser) <> "" Then
+                    If Settings.AttachLogFile Then
+                        objMail.SendMail(Settings.MailServer, Settings.MailSender, Settings.MailRecipient, My.Application.Info.ProductName & " - " & Settings.Name & RunHistoryItem.Alert, tmpText, tmpHTML, Attachment, Settings.MailUser, Settings.MailPassword)
                     Else
-                        objMail.Send(Settings.MailServer, GetMailSender(Settings), Settings.MailRecipient, My.Application.Info.ProductName & " - " & GetSynchronisationName(Settings) & RunHistoryItem.Alert, tmpText, tmpHTML, Nothing, GetMailUser(Settings), GetMailPassword(Settings))
+                        objMail.SendMail(Settings.MailServer, Settings.MailSender, Settings.MailRecipient, My.Application.Info.ProductName & " - " & Settings.Name & RunHistoryItem.Alert, tmpText, tmpHTML, Nothing, Settings.MailUser, Settings.MailPassword)
                     End If
-                ElseIf IsLogFileAttached(Settings) Then
-                    objMail.Send(Settings.MailServer, GetMailSender(Settings), Settings.MailRecipient, My.Application.Info.ProductName & " - " & GetSynchronisationName(Settings) & RunHistoryItem.Alert, tmpText, tmpHTML, Attachment, "", "")
+                ElseIf Settings.AttachLogFile Then
+                    objMail.SendMail(Settings.MailServer, Settings.MailSender, Settings.MailRecipient, My.Application.Info.ProductName & " - " & Settings.Name & RunHistoryItem.Alert, tmpText, tmpHTML, Attachment, "", "")
                 Else
-                    objMail.Send(Settings.MailServer, GetMailSender(Settings), Settings.MailRecipient, My.Application.Info.ProductName & " - " & CStr(GetSynchronisationName(Settings)) & RunHistoryItem.Alert, tmpText, tmpHTML, Nothing, "", "")
+                    objMail.SendMail(Settings.MailServer, Settings.MailSender, Settings.MailRecipient, My.Application.Info.ProductName & " - " & CStr(Settings.Name) & RunHistoryItem.Alert, tmpText, tmpHTML, Nothing, "", "")
                 End If
             End If
         Catch ex As Exception
@@ -74,15 +74,15 @@ Partial Public Class Agent
         Dim UpperDestinationField As String
 
         'Retrieve the unique identifying attribute for the destination object class
-        UniqueIdentifyAttribute = CType(GetDestinationClassMapping(GetUniqueIdentifyingMapping(Settings), GetDestObjectClass(Settings)), ObjectUniqueIdentifyingAttributeMapping)
+        UniqueIdentifyAttribute = CType(Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Settings.DestObjectClass), ObjectUniqueIdentifyingAttributeMapping)
         DestinationField = UniqueIdentifyAttribute.DestinationField
-        UpperDestinationField = CStr(ToUpperText(ToUpperCase(DestinationField)))
+        UpperDestinationField = DestinationField.ToUpper
 
         ' When the unique field is the naming attribute, the object is looked up by RDN among the
         ' direct children of destContainer only, not in a subtree search.
-        If UpperDestinationField = CStr(ToUpperText(ToUpperCase(GetDestObjectCategoryAttribute(Settings)))) Then
+        If UpperDestinationField = CStr(Settings.DestObjectCategoryRDNAttributeName).ToUpper Then
             ' The field mapping is keyed by the lower-case attribute name.
-            destValue = ResolveMappedSourceValue2(Me, CType(GetFieldMapping(Settings), KeyedCollection(Of String, AttributeMapping))(CStr(ToLowerText(GetDestObjectCategoryAttribute(Settings)))), searchResult, dirCon)
+            destValue = GetSourceValueForAttributeMapping(CType(Settings.FieldMapping, KeyedCollection(Of String, AttributeMapping))(CStr(Settings.DestObjectCategoryRDNAttributeName.ToLower)), searchResult, dirCon)
             ' Nothing is turned into an empty string so the empty check below catches it. Arrays
             ' are rejected because a single value is needed to build the RDN or filter.
             If destValue Is Nothing Then destValue = ""
@@ -94,25 +94,25 @@ Partial Public Class Agent
                 RunHistoryItem.CounterError += 1
                 Throw New Exception("The source value of the object category attribute is empty.")
             End If
-            If GetVerbose(Settings) Then
-                LogToFile("Searching object of class " & CStr(GetDestObjectClass(Settings)) & " by " & CStr(GetDestObjectCategoryAttribute(Settings)) & "=" & EscapeRDN(destValue))
+            If Settings.Verbose Then
+                LogToFile("Searching object of class " & CStr(Settings.DestObjectClass) & " by " & CStr(Settings.DestObjectCategoryRDNAttributeName) & "=" & EscapeRDN(destValue))
             End If
             Try
                 ' Children.Find throws when nothing matches, so not found becomes Nothing here.
-                objFound = CType(destContainer.Children.Find(GetDestObjectCategoryQualifier(Settings) & "=" & EscapeRDN(destValue), GetDestObjectClass(Settings)), DirectoryEntry)
+                objFound = CType(destContainer.Children.Find(Settings.DestObjectCategoryRDNQualifier & "=" & EscapeRDN(destValue), Settings.DestObjectClass), DirectoryEntry)
             Catch ex As Exception
                 objFound = Nothing
                 LogToFile("Object not found in the destination container")
             End Try
             Return objFound
         ElseIf UpperDestinationField = "DISTINGUISHEDNAME" Then
-            If GetVerbose(Settings) Then
+            If Settings.Verbose Then
                 LogToFile("Source object DN: " & ConvertPathToDN(searchResult.Path))
             End If
             Try
                 ' The source DN is reused on the target server. DirectoryEntry binds lazily, so a
                 ' returned entry does not prove the object exists.
-                objFound = authDirectoryEntry("LDAP://" & GetDirectoryServer(dirCon) & "/" & ConvertPathToDN(searchResult.Path), GetUser(dirCon), dirCon.Password, GetBindingOptions(dirCon))
+                objFound = authDirectoryEntry("LDAP://" & dirCon.DirectoryServer & "/" & ConvertPathToDN(searchResult.Path), dirCon.User, dirCon.Password, dirCon.BindingOptions)
             Catch ex As Exception
                 objFound = Nothing
                 LogToFile("Component could not be created")
@@ -120,7 +120,7 @@ Partial Public Class Agent
             Return objFound
         End If
 
-        destValue = ResolveMappedSourceValue2(Me, UniqueIdentifyAttribute, searchResult, dirCon)
+        destValue = GetSourceValueForAttributeMapping(UniqueIdentifyAttribute, searchResult, dirCon)
         If destValue Is Nothing Then
             destValue = ""
         End If
@@ -132,17 +132,17 @@ Partial Public Class Agent
             RunHistoryItem.CounterError += 1
             Throw New Exception("The source value of the unique identifying attribute is empty.")
         End If
-        If GetVerbose(Settings) Then
-            LogToFile("Searching in " & GetConnectionString(dirCon) & " for " & DestinationField & "=" & destValue)
+        If Settings.Verbose Then
+            LogToFile("Searching in " & dirCon.ConnectionString & " for " & DestinationField & "=" & destValue)
         End If
         'Create the Searcher with the searchfilter, property and scope
-        objsearch = New DirectorySearcher(authDirectoryEntry(GetConnectionString(dirCon), GetUser(dirCon), GetPassword(dirCon), GetBindingOptions(dirCon)), CStr("(" & DestinationField & "=" & EscapeLdapFilterValue(CStr(destValue)) & ")"), New String() {CStr(GetDestObjectCategoryAttribute(Settings))}, SearchScope.Subtree)
-        If GetDirectoryType(dirCon) = DirectoryConnection.enumDirectoryType.ActiveDirectory Then
+        objsearch = New DirectorySearcher(authDirectoryEntry(dirCon.ConnectionString, dirCon.User, dirCon.Password, dirCon.BindingOptions), CStr("(" & DestinationField & "=" & EscapeLdapFilterValue(CStr(destValue)) & ")"), New String() {CStr(Settings.DestObjectCategoryRDNAttributeName)}, SearchScope.Subtree)
+        If dirCon.DirectoryType = DirectoryConnection.enumDirectoryType.ActiveDirectory Then
             ' Paging lets Active Directory return results beyond the server's size limit. Other
             ' directory types search without paging.
             objsearch.PageSize = 100
         End If
-        objsearch.Asynchronous = GetAsynchronousQuery(dirCon)
+        If dirCon.AsynchronousQuery Then CallByName(objsearch, "Asynchronous", CallType.Set, True) ' late-bound: Mono's DirectorySearcher has no Asynchronous
         objSearchResults = objsearch.FindAll
         If objSearchResults.Count = 1 Then
             LogToFile("Object found: " & objSearchResults(0).Path & ".")
@@ -167,14 +167,14 @@ Partial Public Class Agent
         ' With no user name, the entry binds with the current process credentials. The debug log
         ' never includes the password.
         If User = "" Then
-            If GetDebugMode(Me) Then
+            If Me.DebugMode Then
                 LogToFile("new DirectoryEntry(" & Path & ") AuthenticationType=" & Binding.ToString)
             End If
             Destinationobjects = New DirectoryEntry(Path)
             Destinationobjects.AuthenticationType = Binding
             Return Destinationobjects
         End If
-        If GetDebugMode(Me) Then
+        If Me.DebugMode Then
             LogToFile("new DirectoryEntry(" & Path & "," & User & "," & Binding.ToString)
         End If
         Return New DirectoryEntry(Path, User, PWD, Binding)
@@ -206,12 +206,12 @@ Partial Public Class Agent
             ' KeepLogInDays = 7 a file is kept until it is at least 8 days old by creation time.
             If SpanAge.Days > Settings.KeepLogInDays Then
                 DeletedCount += 1
-                If GetVerbose(Settings) Then
+                If Settings.Verbose Then
                     LogToFile("Deleting Logfile: " & tmpFileInfo.Name & ".")
                 End If
                 ' Without CommitChanges, files are only counted and logged, which is why the
                 ' summary says "will be deleted".
-                If GetCommitChanges(Settings) Then
+                If Settings.CommitChanges Then
                     tmpFileInfo.Delete()
                 End If
             End If
@@ -219,23 +219,23 @@ Partial Public Class Agent
         LogToFile(CStr(DeletedCount) & " Log-Files will be deleted.")
 
         'Do the Cleanup of the RunHistory collection
-        If GetRunHistory(SynchronisationProject) Is Nothing Then
+        If SynchronisationProject.RunHistory Is Nothing Then
             Exit Sub
         End If
-        If GetVerbose(Settings) Then
+        If Settings.Verbose Then
             LogToFile("Removing runs older than " & CStr(Settings.KeepLogInDays) & " days.")
         End If
         ' Walk the list backwards so that removing an entry does not shift the entries still to be
         ' checked.
-        For RunIndex = CType(GetRunHistory(SynchronisationProject), List(Of RunHistoryItem)).Count - 1 To 0 Step -1
+        For RunIndex = CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem)).Count - 1 To 0 Step -1
             ' Only runs older than KeepLogInDays whole days whose SynchronisationID matches the
             ' current synchronisation name, ignoring case, are removed. Runs of other
             ' synchronisations in the same project are kept.
-            SpanAge = DateAndTime.Now - CDate(GetRunStartDate(CType(GetRunHistory(SynchronisationProject), List(Of RunHistoryItem))(RunIndex)))
+            SpanAge = DateAndTime.Now - CDate(CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem))(RunIndex).RunStartDate)
             'Check if the run belongs to the current Synchronisation
-            If SpanAge.Days > Settings.KeepLogInDays And CType(GetRunHistory(SynchronisationProject), List(Of RunHistoryItem))(RunIndex).SynchronisationID.ToLower = CStr(ToLowerText(GetSynchronisationName(Settings))) Then
-                If GetCommitChanges(Settings) Then
-                    CType(GetRunHistory(SynchronisationProject), List(Of RunHistoryItem)).Remove(CType(GetRunHistory(SynchronisationProject), List(Of RunHistoryItem))(RunIndex))
+            If SpanAge.Days > Settings.KeepLogInDays And CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem))(RunIndex).SynchronisationID.ToLower = CStr(Settings.Name.ToLower) Then
+                If Settings.CommitChanges Then
+                    CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem)).Remove(CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem))(RunIndex))
                 End If
             End If
         Next

@@ -28,20 +28,20 @@ Partial Public Class Agent
     Public Sub WriteLogFileHeader()
         Dim strVersion As String
 
-        ' The log file name is only written when BlockInteractive is set.
-        If CurSync.BlockInteractive Then
+        ' The log file name is only written when Verbose is set.
+        If Settings.Verbose Then
             LogToFile("Logdatei: " & _currentLogFile)
         End If
 
-        ' Version is written as platform version/agent assembly version.
-        strVersion = Platform.AgentStaticState.Current.Info.Version.ToString
+        ' Version is written as application version/agent assembly version.
+        strVersion = My.Application.Info.Version.ToString
         strVersion = strVersion & "/" & Me.GetType().Assembly.GetName().Version.ToString
 
         LogToFile("")
-        LogToFile(CurSync.Name & " - " & FormatDateTime(Now))
+        LogToFile(Settings.Name & " - " & FormatDateTime(Now))
         LogToFile("SCRIPT INFORMATION")
-        LogToFile(Platform.AgentStaticState.Current.Info.ProductName & " - Kennung: " & CurSync.UniqueId & " - Änderungen übernehmen: " & CStr(CurSync.CommitChanges) & " - Synchronisationstyp: " & DirectCast(CurSync, Synchronisation).SynchronisationType.ToString)
-        LogToFile("Copyright: " & Platform.AgentStaticState.Current.Info.Copyright & " - Version: " & strVersion & " - Hersteller: " & Platform.AgentStaticState.Current.Info.CompanyName)
+        LogToFile(My.Application.Info.ProductName & " - Kennung: " & Settings.UniqueId & " - Änderungen übernehmen: " & CStr(Settings.CommitChanges) & " - Synchronisationstyp: " & DirectCast(Settings, Synchronisation).SynchronisationType.ToString)
+        LogToFile("Copyright: " & My.Application.Info.Copyright & " - Version: " & strVersion & " - Hersteller: " & My.Application.Info.CompanyName)
         LogToFile("")
 
     End Sub
@@ -55,7 +55,7 @@ Partial Public Class Agent
     Public Function DetermineLogFileDirectory(ByVal SynchronisationProject As SynchronisationProject) As String
         Dim strExportDir As String
 
-        strExportDir = CurSync.LogFilePath
+        strExportDir = Settings.LogFilePath
 
         If strExportDir = "" Then
             If SynchronisationProject.CreateProjectFolder _
@@ -138,9 +138,9 @@ Partial Public Class Agent
                     Return obj.Properties(PropertyName).Value
             End Select
         Catch ex As Exception
-            ' Errors are only logged when BlockInteractive is set; the result is Nothing either
+            ' Errors are only logged when Verbose is set; the result is Nothing either
             ' way.
-            If CurSync.BlockInteractive = True Then
+            If Settings.Verbose = True Then
                 LogToFile("Fehler beim Lesen der Eigenschaft " & PropertyName & ": " & ex.GetType.ToString & " " & ex.Message & " Es wird kein Wert zurückgegeben.")
             End If
             LDAPValue2 = Nothing
@@ -269,9 +269,9 @@ Partial Public Class Agent
             Return objResult
 
         Catch ex As Exception
-            ' Errors are only logged when BlockInteractive is set; the result is Nothing either
+            ' Errors are only logged when Verbose is set; the result is Nothing either
             ' way.
-            If CurSync.BlockInteractive = True Then
+            If Settings.Verbose = True Then
                 LogToFile("Fehler beim Lesen der Eigenschaft " & PropertyName & ": " & ex.GetType.ToString & " " & ex.Message & " Es wird kein Wert zurückgegeben.")
             End If
             LDAPValue = Nothing

@@ -116,7 +116,7 @@ Partial Public Class Agent
         Dim resVar As String
         resVar = DNPart
         If IsArray(resVar) Then
-            resVar = Me.EscapeRdnValue(0)
+            resVar = DNPart(0)
         End If
         resVar = Replace(resVar, """", "")
         resVar = Replace(resVar, "+", "")

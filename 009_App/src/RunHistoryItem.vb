@@ -44,12 +44,13 @@ Public Class RunHistoryItem
     Private mCommitChanges As Boolean
     Private mHighestCommitedUSN As String
     ''' <summary>
-    ''' These four are public fields with no property wrapper, unlike the rest.
+    ''' These five are public fields with no property wrapper, unlike the rest.
     ''' </summary>
     Public USNFilePath As String
     Public LogFileDirectory As String
     Public Alert As String
     Public lastRunHighestCommittedUSN As String
+    Public CurrentHighestCommitedUSN As String
     ''' <summary>
     ''' The source and destination totals are separate from the change counters, and nothing keeps
     ''' the two consistent.

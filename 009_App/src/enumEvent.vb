@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Each member has an explicit value, so adding or reordering members leaves the existing codes
-''' unchanged. A new event needs the next unused number, which is currently 9.
+''' unchanged. A new event needs the next unused number, which is currently 11.
 ''' </summary>
 Public Enum enumEvent
     '------------------------------------------------------------------------------------------------------
@@ -23,6 +23,8 @@ Public Enum enumEvent
     Err_DestinationDirectory_ContainerRequiredDoesNotExist = 6
     FatalErr_CannotWriteLogFile = 7
     FatalErr_CannotCreateLogFolder = 8
+    CheckingOnline = 9
+    CommittingChanges = 10
 End Enum
 
 #End Region

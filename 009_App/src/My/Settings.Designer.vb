@@ -45,7 +45,7 @@ Namespace My
     End Class
 End Namespace
 
-Namespace SettingsAccess
+Namespace My
     
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _

@@ -1,0 +1,7 @@
+Namespace GUI.Forms
+
+    Public Class FormBase
+        Inherits Form
+    End Class
+
+End Namespace
