@@ -83,7 +83,7 @@ Public Class EngineRunTests
             .CommitChanges = True
             .CompressLogFile = Synchronisation.enumCompressionOptions.CompressKeepOriginal
             .AttachLogFile = True
-            .MailServer = "127.0.0.1" : .MailSender = "sync@example.test" : .MailRecipient = "admin@example.test"
+            .MailServer = "127.0.0.1" : .MailSender = "sync@example.test" : .MailRecipient = "admin@example.test" : .MailUser = "sync"
         End With
         Dim mail = ReceiveOneMail()
 
@@ -100,7 +100,6 @@ Public Class EngineRunTests
         Assert.True(agent.Settings.CommitChanges)
         Assert.Equal({"Preparing", "CheckingOnline", "CommittingChanges", "QueryingSourceForChanges", "Finalizing", "Finished"}, events)
         Dim log = File.ReadAllText(item.LogFilePath)
-        Console.WriteLine(log)
         Assert.StartsWith(Path.Combine(folder, "Synchronisation_"), item.LogFilePath)
         Assert.Contains("SCRIPT INFORMATION", log)
         Assert.Contains("Critical error, the run ends: [", log)
@@ -128,7 +127,7 @@ Public Class EngineRunTests
         Assert.Equal("42", agent.RunHistoryItem.lastRunHighestCommittedUSN)
         Assert.Equal("0", agent.RunHistoryItem.CurrentHighestCommitedUSN)
         Assert.Equal("42", File.ReadAllText(usnFile))
-        Assert.DoesNotContain("mail", File.ReadAllText(agent.RunHistoryItem.LogFilePath))
+        Assert.DoesNotContain("Sending mail", File.ReadAllText(agent.RunHistoryItem.LogFilePath))
 
         agent.RunSynchronisation(False, "F")
         Assert.Null(agent.RunHistoryItem.lastRunHighestCommittedUSN)

@@ -76,7 +76,7 @@ Public Class Mail
         End If
 
         ' N.B. Send to REAL mailServer here
-        client.UseDefaultCredentials = True
+        If User <> "" Then client.Credentials = New System.Net.NetworkCredential(User, Password) Else client.UseDefaultCredentials = True
         client.Send(mailMessage)
         Return True
 

@@ -138,7 +138,8 @@ Partial Public Class Agent
     End Function
 
     ''' <summary>
-    ''' Appends a line to the run's log file, if one is open, and passes it on as NewLogEntry.
+    ''' Appends a line to the run's log file, if one is open, and passes it on as NewLogEntry. A file that
+    ''' cannot be written is reported once and dropped.
     ''' </summary>
     Public Sub LogToFile(ByVal Text As String)
         If _currentLogFile <> "" Then
@@ -147,7 +148,6 @@ Partial Public Class Agent
             Catch ex As Exception
                 _currentLogFile = Nothing
                 RaiseGlobalEvent(enumEvent.FatalErr_CannotWriteLogFile, ex.Message)
-                Throw
             End Try
         End If
         RaiseEvent NewLogEntry(Text)

@@ -45,10 +45,9 @@ Namespace ComponentFactory.Krypton.Toolkit
         Public Property Text As String
         Public Property Image As Image
         Public Property Tag As Object
-        Public Property Enabled As Boolean = True
         Public Event Click As EventHandler
         Friend Overrides Sub AddTo(t As ToolStripItemCollection)
-            t.Add(Text, Image, AddressOf RaiseClick).Enabled = Enabled
+            t.Add(Text, Image, AddressOf RaiseClick)
         End Sub
         Private Sub RaiseClick(sender As Object, e As EventArgs)
             RaiseEvent Click(Me, EventArgs.Empty)

@@ -73,7 +73,7 @@ Namespace Common
         Friend Shared Sub ShowStatus(ByVal text As String)
             If Window Is Nothing Then Return
             StatusLabel.Text = text
-            Window.Refresh()
+            Application.DoEvents()
         End Sub
 
     End Class
