@@ -42,9 +42,6 @@ Partial Class frmConfigure
     Friend WithEvents lstUserFrom As System.Windows.Forms.ComboBox
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
-    Friend WithEvents AutoScaleDimensions As System.Drawing.SizeF
-    Friend WithEvents ClientSize As System.Drawing.Size
-    Friend WithEvents MinimumSize As System.Drawing.Size
 
     Public Sub New()
         InitializeComponent()

@@ -66,10 +66,6 @@ Partial Class frmGALSyncPro
     Friend WithEvents KryptonContextMenuItems2 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
     Friend WithEvents KryptonManager1 As ComponentFactory.Krypton.Toolkit.KryptonManager
     Friend WithEvents KryptonHeaderGroup1 As ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
-    Friend WithEvents AutoScaleDimensions As System.Drawing.SizeF
-    Friend WithEvents ClientSize As System.Drawing.Size
-    Friend WithEvents Font As System.Drawing.Font
-    Friend WithEvents MinimumSize As System.Drawing.Size
 
     Public Sub New()
         InitializeComponent()

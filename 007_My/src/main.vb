@@ -62,10 +62,12 @@ Partial Public Class LDAPSync
             Me.btnDeleteHistory.Enabled = True
             Me.btnDetails.Enabled = True
             Me.btnOpenLog.Enabled = True
+            Me.btnDelete.Enabled = True
         Else
             Me.btnDeleteHistory.Enabled = False
             Me.btnDetails.Enabled = False
             Me.btnOpenLog.Enabled = False
+            Me.btnDelete.Enabled = False
         End If
     End Sub
 

@@ -104,6 +104,11 @@ Public Class Browser
     End Sub
     Public xx As New Collections.ObjectModel.Collection(Of DirectoryConnection)
 
+    Private Sub Browser_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        lstConnections.Items.AddRange(xx.ToArray())
+        If xx.Count > 0 Then lstConnections.SelectedIndex = 0
+    End Sub
+
 
 #Region "Connections"
     ''' <summary>

@@ -27,6 +27,8 @@ Partial Public Class Agent
             OpenLogFile()
             LicenceAllowsCommit()
             RunHistoryItem.CommitChanges = Settings.CommitChanges
+            _scriptControl = New MSScriptControl.ScriptControl With {.Language = "VBScript"}
+            If result < enumProcessingOptions.StopProcessingCurrentDestinationDirectory Then result = ProcessBusinessRules(enumEvent.General_BeforeStartingSynchronizationProject, Nothing, Nothing)
             If result < enumProcessingOptions.StopProcessingCurrentDestinationDirectory Then result = RunSteps()
         Catch ex As Exception
             ' A step that already counted its failure is not counted twice.

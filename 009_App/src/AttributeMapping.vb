@@ -121,8 +121,8 @@ Public Class AttributeMapping
     End Property
     ''' <summary>
     ''' Input is normalised before storing. Each entry is trimmed of spaces and blank entries are
-    ''' dropped. The rest are joined with single spaces and then split on semicolons, so {" a ", "",
-    ''' "b;c"} is stored as {"a b", "c"}.
+    ''' dropped. The rest are joined with semicolons and then split on them, so {" a ", "",
+    ''' "b;c"} is stored as {"a", "b", "c"}.
     ''' </summary>
     <System.ComponentModel.Category("4. Value Singularity")> _
     Public Property UniquenessToBeCheckedInFields() As String()
@@ -134,10 +134,10 @@ Public Class AttributeMapping
             ' The assigned array must not be Nothing, because For Each over Nothing throws.
             For Each t As String In value
                 If t.Trim(" "c) <> "" Then
-                    s = s & " " & t.Trim(" "c)
+                    s = s & ";" & t.Trim(" "c)
                 End If
             Next
-            ' Drops the leading space added in front of the first kept entry.
+            ' Drops the leading semicolon added in front of the first kept entry.
             If s <> "" Then s = s.Remove(0, 1)
             ' An empty or all-blank array is stored as Nothing, so the getter returns Nothing
             ' rather than an empty array.

@@ -100,8 +100,12 @@ Partial Public Class DNSelectorForm
     Public Sub New()
         Me._connection = New DirectoryConnection()
         Me.InitializeComponent()
-
+        ' The designer's item texts are empty; the items get the texts the setter selects by.
+        For i As Integer = 0 To Me.lstDirectoryTypes.Items.Count - 1 : Me.lstDirectoryTypes.Items(i) = Me.GetDirectoryType(i) : Next
+        For i As Integer = 0 To Me.lstBindingOptions.Items.Count - 1 : Me.lstBindingOptions.Items(i) = Me.GetAuthentificationString(BindingValues(i)) : Next
     End Sub
+
+    Private Shared ReadOnly BindingValues() As AuthenticationTypes = [Enum].GetValues(GetType(AuthenticationTypes)).Cast(Of AuthenticationTypes)().Distinct().ToArray()
 #End Region
 
     Public Overloads Function Find(ByVal trv As TreeView, ByVal keytofind As String) As TreeNode
@@ -153,7 +157,7 @@ Partial Public Class DNSelectorForm
         Return return_node
     End Function
 
-    Private Sub DrasaRio1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub DrasaRio1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles DrasaRio1.AfterSelect
 
         Dim CurrentEntry As DirectoryEntry
 
@@ -177,18 +181,18 @@ Partial Public Class DNSelectorForm
         If Me.DrasaRio1.SelectedDirectoryEntry Is Nothing Then
             If Me.DrasaRio1.Nodes.Count > 0 Then
                 If Not Me.DrasaRio1.TopNode.IsSelected Then Exit Sub
-                Me.txtSummaryPath.Text = ResolveDnFromPath(Me.DrasaRio1.RootDirectoryEntry.Path)
+                Me.txtSummaryPath.Text = Agent.ConvertPathToDN(Me.DrasaRio1.RootDirectoryEntry.Path)
             End If
             Exit Sub
         End If
 
         Try
-            Me.txtSummaryPath.Text = ResolveDnFromPath(Me.DrasaRio1.SelectedDirectoryEntry.Path)
+            Me.txtSummaryPath.Text = Agent.ConvertPathToDN(Me.DrasaRio1.SelectedDirectoryEntry.Path)
 
             Try
                 ' Falls back to a property value when the entry path resolves to an empty DN.
                 If Me.txtSummaryPath.Text = "" Then
-                    Me.txtSummaryPath.Text = ResolveDnFromPath(CStr(Me.DrasaRio1.SelectedDirectoryEntry.Properties("").Value))
+                    Me.txtSummaryPath.Text = Agent.ConvertPathToDN(CStr(Me.DrasaRio1.SelectedDirectoryEntry.Properties("").Value))
                 End If
             Catch ex2 As Exception
             End Try
@@ -201,7 +205,7 @@ Partial Public Class DNSelectorForm
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         If Me.SplitContainer1.Panel2Collapsed Then
             Me.SplitContainer1.Panel2Collapsed = False
             Me.LinkLabel1.Text = RM.GetString("T_HIDE_DETAILS")
@@ -215,13 +219,13 @@ Partial Public Class DNSelectorForm
 
     Public ReadOnly Property DirectoryType() As DirectoryConnection.enumDirectoryType
         Get
-            Return CType(Val(Me.lstDirectoryTypes.Text), DirectoryConnection.enumDirectoryType)
+            Return CType(Math.Max(Me.lstDirectoryTypes.SelectedIndex, 0), DirectoryConnection.enumDirectoryType)
         End Get
     End Property
 
     Public ReadOnly Property BindingOptions() As System.DirectoryServices.AuthenticationTypes
         Get
-            Return CType(Val(Me.lstBindingOptions.Text), AuthenticationTypes)
+            Return BindingValues(Math.Max(Me.lstBindingOptions.SelectedIndex, 0))
         End Get
     End Property
 
@@ -273,7 +277,7 @@ Partial Public Class DNSelectorForm
 
     End Function
 
-    Private Sub DrasaRio1_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub DrasaRio1_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles DrasaRio1.AfterCheck
 
         Dim CheckedNode As TreeNode
 
@@ -308,6 +312,21 @@ Partial Public Class DNSelectorForm
             n.ForeColor = Color.Black
         Next
 
+    End Sub
+
+    Private Sub Wizard1_FinishClick() Handles Wizard1.FinishClick
+        Me._connection.DirectoryServer = Me.txtServer.Text
+        Me._connection.Partition = Me.txtPartition.Text
+        Me._connection.User = Me.txtUser.Text
+        Me._connection.Password = Me.txtPWD.Text
+        Me._connection.BindingOptions = Me.BindingOptions
+        Me._connection.DirectoryType = Me.DirectoryType
+        Me._connection.ConnectionRootObject = Me.txtSummaryPath.Text
+        Me.DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub Wizard1_CancelClick() Handles Wizard1.CancelClick
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
 End Class

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class DNSelectorForm
     Inherits Form
 
-    Private Sub txtServer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtServer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtServer.TextChanged
         ' Option Compare Text already makes this comparison ignore case, so ToLower changes
         ' nothing. Dirty reflects this field alone and overwrites what earlier edits set.
         If txtServer.Text.ToLower = lastServer Then
@@ -20,7 +20,7 @@ Partial Public Class DNSelectorForm
         txtSummaryServer.Text = txtServer.Text
     End Sub
 
-    Private Sub txtUser_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtUser_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtUser.TextChanged
         ' A user name that differs only in case counts as unchanged.
         If txtUser.Text = lastUser Then 'Not dirty if same as last user
             Dirty = False
@@ -36,7 +36,7 @@ Partial Public Class DNSelectorForm
         txtSummaryUser.Text = txtUser.Text
     End Sub
 
-    Private Sub txtPWD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtPWD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPWD.TextChanged
         If txtPWD.Text = lastPWD Then
             Dirty = False
         Else
@@ -45,7 +45,7 @@ Partial Public Class DNSelectorForm
         txtSummaryPWD.Text = txtPWD.Text
     End Sub
 
-    Private Sub lstBindingOptions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lstBindingOptions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBindingOptions.SelectedIndexChanged
         If lstBindingOptions.Text = lastBindingMethod Then
             Dirty = False
         Else
@@ -55,7 +55,7 @@ Partial Public Class DNSelectorForm
         txtSummaryBindingOptions.Text = lstBindingOptions.Text
     End Sub
 
-    Private Sub txtPartition_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtPartition_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPartition.TextChanged
         If txtPartition.Text.ToLower = lastPartition Then
             Dirty = False
         Else

@@ -56,17 +56,15 @@ Partial Class DNSelectorForm
         'Wizard1
         '
         Me.Wizard1.BackColor = System.Drawing.SystemColors.Window
-        Me.Wizard1.BannerImage = GetSharedProvider()
-        Me.Wizard1.Controls.Add(Me.WizardPage1)
-        Me.Wizard1.Controls.Add(Me.WizardPage2)
-        Me.Wizard1.Controls.Add(Me.WizardPage3)
+        ' The Norrivo wizard has no banner image or welcome page: BannerImage, WelcomeImage and WelcomeText are left out.
+        Me.Wizard1.Pages.Add(Me.WizardPage1)
+        Me.Wizard1.Pages.Add(Me.WizardPage2)
+        Me.Wizard1.Pages.Add(Me.WizardPage3)
         Me.Wizard1.Location = New System.Drawing.Point(0, 0)
         Me.Wizard1.Name = "Wizard1"
         Me.Wizard1.Size = New System.Drawing.Size(497, 360)
         Me.Wizard1.TabIndex = 10
-        Me.Wizard1.Title = ""
-        Me.Wizard1.WelcomeImage = Nothing
-        Me.Wizard1.WelcomeText = ""
+        Me.Wizard1.WizardFrameText = ""
         '
         'WizardPage1
         '
@@ -83,8 +81,9 @@ Partial Class DNSelectorForm
         Me.WizardPage1.Controls.Add(Me.Label4)
         Me.WizardPage1.Controls.Add(Me.Label10)
         Me.WizardPage1.Controls.Add(Me.Label1)
-        Me.WizardPage1.Description = Global.My.Resources.String1
-        Me.WizardPage1.Heading = Global.My.Resources.String2
+        Me.WizardPage1.SubHeaderCaption = Global.My.Resources.String1
+        Me.WizardPage1.HeaderCaption = Global.My.Resources.String2
+        Me.WizardPage1.ButtonNextEnabled = True
         Me.WizardPage1.Location = New System.Drawing.Point(21, 71)
         Me.WizardPage1.Name = "WizardPage1"
         Me.WizardPage1.Size = New System.Drawing.Size(456, 230)
@@ -195,8 +194,10 @@ Partial Class DNSelectorForm
         Me.WizardPage2.BackColor = System.Drawing.Color.White
         Me.WizardPage2.Controls.Add(Me.LinkLabel1)
         Me.WizardPage2.Controls.Add(Me.SplitContainer1)
-        Me.WizardPage2.Description = Global.My.Resources.String10
-        Me.WizardPage2.Heading = Global.My.Resources.String2
+        Me.WizardPage2.SubHeaderCaption = Global.My.Resources.String10
+        Me.WizardPage2.HeaderCaption = Global.My.Resources.String2
+        Me.WizardPage2.ButtonNextEnabled = True
+        Me.WizardPage2.ButtonPreviousEnabled = True
         Me.WizardPage2.Location = New System.Drawing.Point(21, 71)
         Me.WizardPage2.Name = "WizardPage2"
         Me.WizardPage2.Size = New System.Drawing.Size(456, 230)
@@ -291,6 +292,8 @@ Partial Class DNSelectorForm
         Me.WizardPage3.Controls.Add(Me.Label7)
         Me.WizardPage3.Controls.Add(Me.Label6)
         Me.WizardPage3.Controls.Add(Me.Label5)
+        Me.WizardPage3.ButtonPreviousEnabled = True
+        Me.WizardPage3.ButtonFinishEnabled = True
         Me.WizardPage3.Location = New System.Drawing.Point(21, 71)
         Me.WizardPage3.Name = "WizardPage3"
         Me.WizardPage3.Size = New System.Drawing.Size(456, 230)

@@ -64,5 +64,6 @@ Partial Public Class DNSelectorForm
     Public lastServer, lastUser, lastPWD, lastBindingMethod, lastPartition As String
     Private _connection As DirectoryConnection
     Private _containerSelectionEnabled As Boolean
+    Private ReadOnly RM As System.Resources.ResourceManager = My.Resources.ResourceManager
 #End Region
 End Class

@@ -60,7 +60,7 @@ Public Module ProjectFiles
 
 #Region "XML Project"
     ''' <summary>
-    ''' Loads a project, treating only names ending in "-NR.xml" as plain XML. Throws when the
+    ''' Loads a project, treating only names ending in "-NR.xml" or ".adsp" as plain XML. Throws when the
     ''' stored version or application is not accepted, unless override is set.
     ''' </summary>
     Public Function LoadProject(ByVal strFileName As String, Optional ByVal override As Boolean = False, Optional ByVal validVersions As String() = Nothing) As SynchronisationProject
@@ -68,7 +68,7 @@ Public Module ProjectFiles
 
         Dim objSP As SynchronisationProject
 
-        If Not strFileName.EndsWith("-NR.xml") Then
+        If Not strFileName.EndsWith("-NR.xml") And Not strFileName.EndsWith(".adsp") Then
             encrypted = True
         End If
 
@@ -225,13 +225,13 @@ Public Module ProjectFiles
     End Function
 
     ''' <summary>
-    ''' Writes the project encrypted unless the name ends in "-NR.xml" or "-FS.xml". LoadProject
-    ''' treats only "-NR.xml" as plain.
+    ''' Writes the project encrypted unless the name ends in "-NR.xml", "-FS.xml" or ".adsp".
+    ''' LoadProject treats only "-NR.xml" and ".adsp" as plain.
     ''' </summary>
     Public Sub SaveProject(ByVal strFileName As String, ByVal SynchronisationProject As SynchronisationProject, Optional ByVal override As Boolean = False)
         Dim encrypted As Boolean = False
 
-        If Not strFileName.EndsWith("-NR.xml") And Not strFileName.EndsWith("-FS.xml") Then
+        If Not strFileName.EndsWith("-NR.xml") And Not strFileName.EndsWith("-FS.xml") And Not strFileName.EndsWith(".adsp") Then
             encrypted = True
         End If
 

@@ -68,14 +68,11 @@ Namespace ComponentFactory.Krypton.Toolkit
         Inherits Control
         Implements ISupportInitialize
         Private ReadOnly hits As New List(Of Tuple(Of Rectangle, ButtonSpec))
-        Private bold As Font
 
         Friend Sub New()
             DoubleBuffered = True
             ResizeRedraw = True
         End Sub
-
-        Friend Overridable ReadOnly Property Collapsing As Boolean
 
         Friend Sub DrawBar(g As Graphics, r As Rectangle, primary As Boolean, v As HeaderValues, specs As IEnumerable(Of ButtonSpec))
             Using b As New Drawing2D.LinearGradientBrush(r, Color.White, If(primary, Color.LightSteelBlue, Color.Gainsboro), 90.0F)
@@ -89,13 +86,13 @@ Namespace ComponentFactory.Krypton.Toolkit
                 hits.Add(Tuple.Create(sr, CType(s, ButtonSpec)))
                 Select Case s.Type
                     Case PaletteButtonSpecStyle.ArrowUp, PaletteButtonSpecStyle.ArrowDown
-                        ControlPaint.DrawScrollButton(g, sr, If((s.Type = PaletteButtonSpecStyle.ArrowUp) Xor Collapsing, ScrollButton.Up, ScrollButton.Down), ButtonState.Flat)
+                        ControlPaint.DrawScrollButton(g, sr, If(s.Type = PaletteButtonSpecStyle.ArrowUp, ScrollButton.Up, ScrollButton.Down), ButtonState.Flat)
                     Case PaletteButtonSpecStyle.Close
                         ControlPaint.DrawCaptionButton(g, sr, CaptionButton.Close, ButtonState.Flat)
                     Case Else
                         ControlPaint.DrawButton(g, sr, ButtonState.Flat)
                         If s.Image IsNot Nothing Then g.DrawImage(s.Image, sr.X + 3, sr.Y + (sr.Height - 16) \ 2, 16, 16)
-                        TextRenderer.DrawText(g, s.Text, Font, New Rectangle(sr.Right - w + If(s.Image Is Nothing, 2, 20), sr.Y, w, sr.Height),
+                        TextRenderer.DrawText(g, s.Text, Font, New Rectangle(sr.X + If(s.Image Is Nothing, 2, 20), sr.Y, w, sr.Height),
                                               If(s.Enabled = ButtonEnabled.False, SystemColors.GrayText, ForeColor), TextFormatFlags.VerticalCenter)
                 End Select
             Next
@@ -105,11 +102,11 @@ Namespace ComponentFactory.Krypton.Toolkit
                 g.DrawImage(v.Image, lx, r.Y + 3, r.Height - 6, r.Height - 6)
                 lx += r.Height - 2
             End If
-            If bold Is Nothing Then bold = New Font(Font, FontStyle.Bold)
-            Dim f = If(primary, bold, Font)
             Const flags = TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or TextFormatFlags.SingleLine
-            TextRenderer.DrawText(g, v.Heading, f, New Rectangle(lx, r.Y, x - lx, r.Height), ForeColor, flags)
-            lx += TextRenderer.MeasureText(If(v.Heading, ""), f).Width + 6
+            Using f As New Font(Font, If(primary, FontStyle.Bold, FontStyle.Regular))
+                TextRenderer.DrawText(g, v.Heading, f, New Rectangle(lx, r.Y, x - lx, r.Height), ForeColor, flags)
+                lx += TextRenderer.MeasureText(If(v.Heading, ""), f).Width + 6
+            End Using
             TextRenderer.DrawText(g, v.Description, Font, New Rectangle(lx, r.Y, x - lx, r.Height), ForeColor, flags)
         End Sub
 
@@ -127,14 +124,8 @@ Namespace ComponentFactory.Krypton.Toolkit
             Dim h = hits.FirstOrDefault(Function(t) t.Item1.Contains(e.Location))
             If e.Button = MouseButtons.Left AndAlso h IsNot Nothing AndAlso h.Item2.Enabled <> ButtonEnabled.False Then SpecClick(h.Item2, h.Item1)
         End Sub
-        Protected Overrides Sub OnFontChanged(e As EventArgs)
-            bold = Nothing
-            MyBase.OnFontChanged(e)
-        End Sub
-        Private Sub InitBegin() Implements ISupportInitialize.BeginInit
-        End Sub
-        Friend Overridable Sub InitEnd() Implements ISupportInitialize.EndInit
-        End Sub
+        Private Sub InitBegin() Implements ISupportInitialize.BeginInit : End Sub
+        Friend Overridable Sub InitEnd() Implements ISupportInitialize.EndInit : End Sub
     End Class
 
     ' A single header bar; Text is Values.Heading.
@@ -151,7 +142,7 @@ Namespace ComponentFactory.Krypton.Toolkit
         End Sub
         Public Overrides Property Text As String
             Get
-                Return Values.Heading
+                Return If(Values.Heading, "")
             End Get
             Set(value As String)
                 Values.Heading = value
@@ -195,7 +186,7 @@ Namespace ComponentFactory.Krypton.Toolkit
 
         Public Overrides Property Text As String
             Get
-                Return ValuesPrimary.Heading
+                Return If(ValuesPrimary.Heading, "")
             End Get
             Set(value As String)
                 ValuesPrimary.Heading = value
@@ -221,12 +212,6 @@ Namespace ComponentFactory.Krypton.Toolkit
                 Invalidate()
                 RaiseEvent CollapsedChanged(Me, EventArgs.Empty)
             End Set
-        End Property
-
-        Friend Overrides ReadOnly Property Collapsing As Boolean
-            Get
-                Return mCollapsed
-            End Get
         End Property
 
         Private Function BarHeight(primary As Boolean) As Integer

@@ -142,10 +142,8 @@ Namespace ComponentFactory.Krypton.Toolkit
         Inherits System.Windows.Forms.Panel
         Implements ISupportInitialize
         Public Property PanelBackStyle As PaletteBackStyle
-        Private Sub InitBegin() Implements ISupportInitialize.BeginInit
-        End Sub
-        Private Sub InitEnd() Implements ISupportInitialize.EndInit
-        End Sub
+        Private Sub InitBegin() Implements ISupportInitialize.BeginInit : End Sub
+        Private Sub InitEnd() Implements ISupportInitialize.EndInit : End Sub
     End Class
 
     Public Class KryptonGroup
@@ -159,10 +157,8 @@ Namespace ComponentFactory.Krypton.Toolkit
             BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
             Controls.Add(Panel)
         End Sub
-        Private Sub InitBegin() Implements ISupportInitialize.BeginInit
-        End Sub
-        Private Sub InitEnd() Implements ISupportInitialize.EndInit
-        End Sub
+        Private Sub InitBegin() Implements ISupportInitialize.BeginInit : End Sub
+        Private Sub InitEnd() Implements ISupportInitialize.EndInit : End Sub
     End Class
 
     ' Shows Values.Text followed by Values.ExtraText.
@@ -181,10 +177,8 @@ Namespace ComponentFactory.Krypton.Toolkit
             TextRenderer.DrawText(e.Graphics, Trim(Text & " " & Values.ExtraText), Font, New Rectangle(x, 0, Width - x, Height), ForeColor,
                                   TextFormatFlags.WordBreak Or TextFormatFlags.EndEllipsis)
         End Sub
-        Private Sub InitBegin() Implements ISupportInitialize.BeginInit
-        End Sub
-        Private Sub InitEnd() Implements ISupportInitialize.EndInit
-        End Sub
+        Private Sub InitBegin() Implements ISupportInitialize.BeginInit : End Sub
+        Private Sub InitEnd() Implements ISupportInitialize.EndInit : End Sub
     End Class
 
     Public Class KryptonButton
@@ -236,10 +230,8 @@ Namespace ComponentFactory.Krypton.Toolkit
                 b.Checked = True
             End If
         End Sub
-        Private Sub InitBegin() Implements ISupportInitialize.BeginInit
-        End Sub
-        Private Sub InitEnd() Implements ISupportInitialize.EndInit
-        End Sub
+        Private Sub InitBegin() Implements ISupportInitialize.BeginInit : End Sub
+        Private Sub InitEnd() Implements ISupportInitialize.EndInit : End Sub
     End Class
 
     Public Class KryptonTextBox
@@ -249,10 +241,8 @@ Namespace ComponentFactory.Krypton.Toolkit
     Public Class KryptonComboBox
         Inherits ComboBox
         Implements ISupportInitialize
-        Private Sub InitBegin() Implements ISupportInitialize.BeginInit
-        End Sub
-        Private Sub InitEnd() Implements ISupportInitialize.EndInit
-        End Sub
+        Private Sub InitBegin() Implements ISupportInitialize.BeginInit : End Sub
+        Private Sub InitEnd() Implements ISupportInitialize.EndInit : End Sub
     End Class
 
     Public Class KryptonNumericUpDown

@@ -302,7 +302,7 @@ Partial Class Wizard
     Friend WithEvents ButtonPanel As ComponentFactory.Krypton.Toolkit.KryptonGroup
     Friend WithEvents KryptonBorderEdge1 As ComponentFactory.Krypton.Toolkit.KryptonBorderEdge
     Friend WithEvents PreviousButton As ComponentFactory.Krypton.Toolkit.KryptonButton
-    Friend WithEvents NextButton As ComponentFactory.Krypton.Toolkit.KryptonButton
+    Public WithEvents NextButton As ComponentFactory.Krypton.Toolkit.KryptonButton
     Friend WithEvents FinishButton As ComponentFactory.Krypton.Toolkit.KryptonButton
     Friend WithEvents WizardFrame As ComponentFactory.Krypton.Toolkit.KryptonHeader
     Friend WithEvents Header As ComponentFactory.Krypton.Toolkit.KryptonHeader

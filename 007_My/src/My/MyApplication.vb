@@ -9,8 +9,24 @@ Namespace My
         Private objectHandled As Integer
 
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As ApplicationServices.StartupEventArgs)
-            SOLVERIX.Common.SplashScreen.Show()
-            main.init()
+            Dim run() As String = Global.LDAPSync.RunArguments(e.CommandLine)
+            If run Is Nothing Then SOLVERIX.Common.SplashScreen.Show()
+            Global.main.init()
+            If run Is Nothing Then Return
+            ' /RUN: every enabled definition runs without the window; the history it adds is saved.
+            e.Cancel = True
+            Dim project As SynchronisationProject = ProjectFiles.LoadProject(run(0), False, Global.main.validVersions)
+            Synch = New Agent With {.SynchronisationProject = project}
+            For Each s As Synchronisation In project.Synchronisations
+                If s.Enabled Then
+                    Synch.Settings = s
+                    Dim result As enumProcessingOptions = Synch.RunSynchronisation(True, run(1))
+                    objectHandled += Synch.RunHistoryItem.CounterCreated + Synch.RunHistoryItem.CounterChanged + Synch.RunHistoryItem.CounterDelete
+                    If result = enumProcessingOptions.StopAll Then Exit For
+                End If
+            Next
+            ProjectFiles.SaveProject(run(0), project)
+            SOLVERIX.Common.SOLVERIXLog.TraceInformation("Run", run(0) & ": " & objectHandled & " objects handled", 0, "")
         End Sub
 
         Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As ApplicationServices.UnhandledExceptionEventArgs)

@@ -14,7 +14,7 @@ Namespace GUI.Forms
 
         Public Sub New()
             Text = "Control Panel"
-            ClientSize = New Size(660, 330)
+            ClientSize = New Size(700, 380)
             StartPosition = FormStartPosition.CenterParent
             Dim closeButton As New Button With {.Text = "Close", .Dock = DockStyle.Bottom, .DialogResult = DialogResult.Cancel}
             CancelButton = closeButton
@@ -33,7 +33,9 @@ Namespace GUI.Forms
             If AppletList.SelectedIndex < 0 Then Return
             Dim applet = Common.ControlPanelApplets(AppletList.SelectedIndex)
             Heading.Text = AppletList.Text & vbCrLf & Tag(Of Description)(applet, "")
-            Host.Controls.Add(CType(Activator.CreateInstance(applet), Control))
+            Dim page = CType(Activator.CreateInstance(applet), Control)
+            page.Dock = DockStyle.Fill
+            Host.Controls.Add(page)
         End Sub
 
         Private Shared Function Tag(Of T As TextAttribute)(ByVal type As Type, ByVal fallback As String) As String

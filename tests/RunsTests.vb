@@ -1,0 +1,51 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' Runs from the main window and the /RUN command line.
+''' </summary>
+<Collection("ldap")>
+Public Class RunsTests
+    Private ReadOnly ldap As LdapServer
+
+    Public Sub New(server As LdapServer)
+        ldap = server
+    End Sub
+
+    <Fact>
+    Public Sub TheCommandLineGivesTheProjectFileAndTheTypeOverride()
+        Assert.Equal({"C:\my projects\p.adse", "FD"}, LDAPSync.RunArguments({"/run", "C:\my projects\p.adse", "fd"}))
+        Assert.Equal({"p.adse", ""}, LDAPSync.RunArguments({"/RUN", "p.adse"}))
+        Assert.Null(LDAPSync.RunArguments({"p.adse"}))
+        Assert.Null(LDAPSync.RunArguments(New String() {}))
+    End Sub
+
+    <Fact>
+    Public Sub RunAllRunsTheEnabledDefinitionsInTheLogWindowAndListsTheirHistory()
+        Dim folder = Path.Combine(Path.GetTempPath(), "ldapsync-runs-" & Guid.NewGuid().ToString("N"))
+        Dim project As New SynchronisationProject
+        For Each name In {"On", "Off"}
+            project.Synchronisations.Add(New Synchronisation With {.Name = name, .Enabled = name = "On", .LogFilePath = folder, .SourceObjectClass = "inetOrgPerson",
+                .SourceConnection = New SourceDirectoryConnection With {.DirectoryServer = ldap.Host, .ConnectionRootObject = "ou=src,dc=example,dc=test",
+                    .User = LdapServer.Admin, .Password = LdapServer.Password, .BindingOptions = DirectoryServices.AuthenticationTypes.None},
+                .DestinationConnection = {New DestinationDirectoryConnection With {.DirectoryServer = ldap.Host, .ConnectionRootObject = "ou=dst,dc=example,dc=test",
+                    .User = LdapServer.Admin, .Password = LdapServer.Password, .BindingOptions = DirectoryServices.AuthenticationTypes.None}}})
+        Next
+        Using form As New LDAPSync
+            form.SynchronisationProject = project
+            form.Run(False)
+
+            ' The source search stops at a hidden string, so the run ends as a critical error.
+            Dim entry = project.RunHistory.Single()
+            Assert.Equal({"On", "CriticalError", "False"}, {entry.SynchronisationID, entry.RunStatus.ToString, entry.CommitChanges.ToString})
+            Assert.Contains("Critical error, the run ends", File.ReadAllText(entry.LogFilePath))
+            Assert.Equal(entry.LogFilePath, CType(form.Controls.Find("lstvwRunHistory", True).Single(), ListView).Items.Cast(Of ListViewItem).Single().SubItems(10).Text)
+            Assert.True(form.Dirty)
+            Dim log = Application.OpenForms.OfType(Of Dialog1).Single()
+            Assert.Equal({"False", "FinishedWithErrors", entry.LogFilePath}, {log.SynchRunning.ToString, log.Status.ToString, log.Controls.Find("lnkLogFile", True).Single().Text})
+            log.Close()
+        End Using
+        Directory.Delete(folder, True)
+    End Sub
+
+End Class
