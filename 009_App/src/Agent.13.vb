@@ -67,10 +67,46 @@ Partial Public Class Agent
     End Function
 
     ''' <summary>
-    ''' Deprovisioning (enumStatus 6 to 8); [provisioning] fills it in.
+    ''' Deletes the destination objects whose source object is gone or excluded, found as RedundantObjectOptions says
+    ''' (a full synchronisation looks them up in reverse), at most LimitDeletionPercentage of each destination's objects.
     ''' </summary>
     Public Function Deprovision() As enumProcessingOptions
-        Return enumProcessingOptions.ContinueAfterBusinessRuleProcessing
+        Dim result As enumProcessingOptions
+        Dim gone As List(Of String) = Nothing
+        Dim ouia As ObjectUniqueIdentifyingAttributeMapping = Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Settings.DestObjectClass)
+        Dim options As Synchronisation.enumRedundantOptions = If(Settings.SynchronisationType = Synchronisation.enumSynchronisationType.FullSynch OrElse _forceFullSync, Synchronisation.enumRedundantOptions.useReverseLookup, Settings.RedundantObjectOptions)
+        If options = Synchronisation.enumRedundantOptions.useExchange55isDeletedSearch Then
+            LogToFile("No deprovisioning: useExchange55isDeletedSearch needs an Exchange 5.5 directory, which this version does not support.")
+            Return result
+        End If
+        If options = Synchronisation.enumRedundantOptions.useActiveDirectoryTombStoneFunctionality Then gone = DeletedSourceValues(ouia)
+        For Each destConnection As DestinationDirectoryConnection In Settings.DestinationConnection
+            Dim total As Integer
+            Dim redundant = RedundantObjects(destConnection, ouia, gone, total)
+            Dim limit As Integer = Math.Floor(total * Settings.LimitDeletionPercentage)
+            RaiseEvent StatusChanges(enumStatus.Deprovisioning, destConnection.DirectoryServer)
+            If redundant.Count > limit Then LogToFile(redundant.Count & " of " & total & " objects are redundant; LimitDeletionPercentage allows " & limit & " deletions, the others are left.")
+            For Each entry In redundant.Take(limit)
+                If StopRequested Then Exit For
+                Try
+                    Dim commit As Boolean = LicenceAllowsCommit()
+                    Dim objectResult As enumProcessingOptions = ObjectEvent(enumEvent.DestinationDirectory_BeforeDeletingObject, If(commit, "Deleting ", "Test run, would delete ") & entry.Path, Nothing, entry, destConnection)
+                    If objectResult >= enumProcessingOptions.StopProcessingCurrentDestinationDirectory Then
+                        result = Math.Max(result, objectResult)
+                        Exit For
+                    End If
+                    If objectResult = enumProcessingOptions.ContinueAfterBusinessRuleProcessing Then
+                        If commit Then entry.DeleteTree() : ProjectFiles.objectHandled += 1
+                        RunHistoryItem.CounterDelete += 1
+                    End If
+                Catch ex As Exception
+                    RunHistoryItem.CounterError += 1
+                    LogToFile("Error deleting " & entry.Path & ": " & ex.Message)
+                End Try
+            Next
+            If StopRequested OrElse result >= enumProcessingOptions.StopProcessingCurrentSynchronization Then Exit For
+        Next
+        Return result
     End Function
 
     Private Sub OpenLogFile()

@@ -3,7 +3,7 @@ Partial Public Class Agent
     ''' <summary>
     ''' The DN of an ADsPath: "LDAP://server:389/cn=a,dc=b" and "LDAP://cn=a,dc=b" give "cn=a,dc=b".
     ''' </summary>
-    Public Function ConvertPathToDN(ByVal Path As String) As String
+    Public Shared Function ConvertPathToDN(ByVal Path As String) As String
         Dim dn As String = Path
         If dn.Contains("://") Then dn = dn.Substring(dn.IndexOf("://") + 3)
         ' A server part ends at a "/" that comes before the first "=".
@@ -86,7 +86,6 @@ Partial Public Class Agent
             destObject = destContainer.Children.Add(rdn, Settings.DestObjectClass)
             ' Mono sends only the attributes set, the object class too.
             destObject.Properties("objectClass").Value = Settings.DestObjectClass
-            RunHistoryItem.CounterCreated += 1
         End If
         For Each mapping As AttributeMapping In Settings.FieldMapping
             If mapping.UpdateType = AttributeMapping.enumUpdateType.OnlySetWhenCreatingNewObjects AndAlso Not isNew OrElse mapping.UpdateType = AttributeMapping.enumUpdateType.OnlySetWhenUpdatingExistingObjects AndAlso isNew Then Continue For
@@ -141,6 +140,7 @@ Partial Public Class Agent
                 End If
             End If
         End If
+        If isNew Then RunHistoryItem.CounterCreated += 1
         If changed AndAlso Not isNew Then RunHistoryItem.CounterChanged += 1
         If committed Then ProjectFiles.objectHandled += 1
         Return result
@@ -237,7 +237,7 @@ Partial Public Class Agent
             total = results.Count
             For Each result As DirectoryServices.SearchResult In results
                 Dim value As String = If(result.Properties(ouia.DestinationField).Count > 0, CStr(result.Properties(ouia.DestinationField)(0)), "")
-                If value <> "" AndAlso If(gone Is Nothing, SourceObjectGone(ouia, value), gone.Contains(value)) Then redundant.Add(result.GetDirectoryEntry)
+                If value <> "" AndAlso If(gone Is Nothing, SourceObjectGone(ouia, value), gone.Contains(value)) Then redundant.Add(authDirectoryEntry(result.Path, destConnection.User, destConnection.Password, destConnection.BindingOptions))
             Next
         End Using
         Return redundant
@@ -248,7 +248,7 @@ Partial Public Class Agent
     ''' identifying value that is not excluded.
     ''' </summary>
     Private Function SourceObjectGone(ByVal ouia As ObjectUniqueIdentifyingAttributeMapping, ByVal value As String) As Boolean
-        Dim source As DirectoryConnection = Settings.SourceConnection
+        Dim source As SourceDirectoryConnection = Settings.SourceConnection
         For Each container As String In source.IncludeContainerDnList
             Using searcher As New DirectoryServices.DirectorySearcher(authDirectoryEntry("LDAP://" & source.DirectoryServer & If(Trim(container) = "", "", "/" & container), source.User, source.Password, source.BindingOptions), "(&(objectClass=" & Settings.SourceObjectClass & ")" & Settings.SourceLDAPCondition & "(" & ouia.SourceValue & "=" & EscapeLdapFilterValue(value) & "))", {ouia.SourceValue}, Settings.SourceSearchScope)
                 For Each result As DirectoryServices.SearchResult In searcher.FindAll

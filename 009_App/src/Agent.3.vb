@@ -135,9 +135,9 @@ Partial Public Class Agent
                 destObject.RefreshCache()
             End Try
 
-            ' Makes the target available to scripts under the name destObject. False keeps its
-            ' members out of the script's global namespace.
-            _scriptControl.AddObject("destObject", destObject.NativeObject, False)
+            ' Makes the target available to scripts as destObj (Mono's DirectoryEntry has no
+            ' NativeObject), in the script control emptied for this object.
+            PrepareScript(searchResult, destObject)
 
             If AttributeSingularityFulfilled(searchResult, destObject, destConnection) Then
                 SynchronizationResult = SynchronizeObjectAttributes(True, searchResult, destObject, destContainer, destObjID, destConnection)

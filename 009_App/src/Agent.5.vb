@@ -155,7 +155,7 @@ Partial Public Class Agent
             ouiaDNBase = CType(Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForSourceObjectClass(sSchemaClassName), ObjectUniqueIdentifyingAttributeMapping)
             ' This identifier is what links the source object to its counterpart. It is matched
             ' against ouiaDNBase.DestinationField in the destination.
-            sSourceObjectIDValue = CStr(ResolveMappedSourceValue(ouiaDNBase, srchRoot, destConnection))
+            sSourceObjectIDValue = CStr(GetSourceValueForAttributeMapping(ouiaDNBase, srchRoot, destConnection))
 
             Try
 

@@ -65,6 +65,7 @@ Partial Class DNSelectorForm
         Me.Wizard1.Size = New System.Drawing.Size(497, 360)
         Me.Wizard1.TabIndex = 10
         Me.Wizard1.WizardFrameText = ""
+        Me.Wizard1.WizardNavigatorVisible = False
         '
         'WizardPage1
         '

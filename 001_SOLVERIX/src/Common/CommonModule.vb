@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports SOLVERIX.Core.Licensing
-
 Namespace Common
 
     Public Module CommonModule
@@ -28,8 +25,8 @@ Namespace Common
             End Set
         End Property
 
-        Public Function VersionAttribute(ByVal assembly As Assembly) As String
-            Dim fileVersion = assembly.GetCustomAttribute(Of AssemblyFileVersionAttribute)()
+        Public Function VersionAttribute(ByVal assembly As Reflection.Assembly) As String
+            Dim fileVersion = Reflection.CustomAttributeExtensions.GetCustomAttribute(Of Reflection.AssemblyFileVersionAttribute)(assembly)
             Return If(fileVersion Is Nothing, assembly.GetName().Version.ToString(), fileVersion.Version)
         End Function
 
@@ -43,9 +40,9 @@ Namespace Common
                     Dim folder = AppDomain.CurrentDomain.BaseDirectory
                     For Each file In IO.Directory.GetFiles(folder, "*.dll").Concat(IO.Directory.GetFiles(folder, "*.exe"))
                         Try
-                            Dim types = Assembly.Load(AssemblyName.GetAssemblyName(file)).GetTypes()
+                            Dim types = Reflection.Assembly.Load(Reflection.AssemblyName.GetAssemblyName(file)).GetTypes()
                             _applets.AddRange(types.Where(Function(t) t.IsSubclassOf(GetType(GUI.Controls.Panels.ControlPanelApplet)) AndAlso Not t.IsAbstract))
-                        Catch ex As BadImageFormatException
+                        Catch ex As BadImageFormatException ' a native library, no assembly
                         Catch ex As Exception
                             SOLVERIXLog.TraceException("ControlPanelApplets", ex, 0, file)
                         End Try
@@ -58,8 +55,8 @@ Namespace Common
         ''' <summary>
         ''' No licence file, key or validator exists, so the program's licence is always the unlicensed one.
         ''' </summary>
-        Public Function ApplicationLicense() As ILicense
-            Return New NoLicense
+        Public Function ApplicationLicense() As Core.Licensing.ILicense
+            Return New Core.Licensing.NoLicense
         End Function
 
         ''' <summary>

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Namespace Common
 
     ''' <summary>
@@ -12,7 +10,7 @@ Namespace Common
         Private Shared StatusLabel As Label
 
         Private Shared Function Create(ByVal dialog As Boolean) As Form
-            Dim info As New ApplicationServices.AssemblyInfo(If(Assembly.GetEntryAssembly(), Assembly.GetExecutingAssembly()))
+            Dim info As New ApplicationServices.AssemblyInfo(If(Reflection.Assembly.GetEntryAssembly(), Reflection.Assembly.GetExecutingAssembly()))
             Dim f As New Form With {.Text = info.Title, .ClientSize = New Size(420, 200), .StartPosition = FormStartPosition.CenterScreen, .BackColor = Color.White,
                 .FormBorderStyle = If(dialog, FormBorderStyle.FixedDialog, FormBorderStyle.FixedSingle), .ControlBox = dialog, .MaximizeBox = False, .MinimizeBox = False, .ShowInTaskbar = dialog}
             StatusLabel = New Label With {.Dock = DockStyle.Bottom, .Height = 28, .Padding = New Padding(20, 0, 0, 6), .Text = Status}

@@ -1,5 +1,3 @@
-Imports SOLVERIX.Core.ClassAttributes
-
 Namespace GUI.Forms
 
     ''' <summary>
@@ -20,7 +18,7 @@ Namespace GUI.Forms
             CancelButton = closeButton
             Controls.AddRange(New Control() {Host, Heading, AppletList, closeButton})
             For Each applet In Common.ControlPanelApplets
-                AppletList.Items.Add(Tag(Of DisplayName)(applet, applet.Name))
+                AppletList.Items.Add(AttributeText(Of Core.ClassAttributes.DisplayName)(applet, applet.Name))
             Next
             AddHandler AppletList.SelectedIndexChanged, AddressOf AppletSelected
             If AppletList.Items.Count > 0 Then AppletList.SelectedIndex = 0
@@ -32,13 +30,13 @@ Namespace GUI.Forms
             Next
             If AppletList.SelectedIndex < 0 Then Return
             Dim applet = Common.ControlPanelApplets(AppletList.SelectedIndex)
-            Heading.Text = AppletList.Text & vbCrLf & Tag(Of Description)(applet, "")
+            Heading.Text = AppletList.Text & vbCrLf & AttributeText(Of Core.ClassAttributes.Description)(applet, "")
             Dim page = CType(Activator.CreateInstance(applet), Control)
             page.Dock = DockStyle.Fill
             Host.Controls.Add(page)
         End Sub
 
-        Private Shared Function Tag(Of T As TextAttribute)(ByVal type As Type, ByVal fallback As String) As String
+        Private Shared Function AttributeText(Of T As Core.ClassAttributes.TextAttribute)(ByVal type As Type, ByVal fallback As String) As String
             Dim found = CType(Attribute.GetCustomAttribute(type, GetType(T)), T)
             Return If(found Is Nothing, fallback, found.Text)
         End Function
