@@ -21,7 +21,7 @@ Partial Public Class Agent
                     Case enumInstructionOptions.DeleteTargetObject
                         If destObject IsNot Nothing Then
                             LogToFile("Business rule " & rule.Name & ": deleting " & objectName)
-                            If Settings.CommitChanges Then destObject.DeleteTree()
+                            If LicenceAllowsCommit() Then destObject.DeleteTree() : ProjectFiles.objectHandled += 1
                             RunHistoryItem.CounterDelete += 1
                             If result < enumProcessingOptions.StopProcessingCurrentObject Then result = enumProcessingOptions.StopProcessingCurrentObject
                         End If
@@ -32,7 +32,7 @@ Partial Public Class Agent
                             Dim target As String = CStr(rule.Instruction)
                             If Not target.Contains("://") Then target = "LDAP://" & conn.DirectoryServer & "/" & target
                             LogToFile("Business rule " & rule.Name & ": moving " & objectName & " to " & target)
-                            If Settings.CommitChanges Then destObject.MoveTo(authDirectoryEntry(target, conn.User, conn.Password, conn.BindingOptions))
+                            If LicenceAllowsCommit() Then destObject.MoveTo(authDirectoryEntry(target, conn.User, conn.Password, conn.BindingOptions))
                         End If
                 End Select
                 If rule.ReportingOptions IsNot Nothing Then
