@@ -53,16 +53,60 @@ Public Class BusinessRulesTests
         Assert.Equal(1, agent.RunHistoryItem.CounterError)
     End Sub
 
+    ''' <summary>Provisions persons (cn, givenName = upper cn, sn = reversed cn) from a fresh source container into a fresh
+    ''' destination container with an empty ou=moved, licensed and committing; gives the destination.</summary>
+    Private Function Provision(agent As Agent, ParamArray persons As String()) As String
+        Dim id As String = "r" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim src As String = "ou=" & id & ",ou=src,dc=example,dc=test", dst As String = "ou=" & id & ",ou=dst,dc=example,dc=test"
+        ldap.Add("dn: " & src, "objectClass: organizationalUnit", "ou: " & id, "", "dn: " & dst, "objectClass: organizationalUnit", "ou: " & id, "",
+                 "dn: ou=moved," & dst, "objectClass: organizationalUnit", "ou: moved")
+        For Each p In persons
+            ldap.Add("dn: cn=" & p & "," & src, "objectClass: inetOrgPerson", "cn: " & p, "givenName: " & UCase(p), "sn: " & StrReverse(p))
+        Next
+        agent.Settings.DestinationConnection(0).ConnectionRootObject = dst
+        agent.Settings.CommitChanges = True
+        agent.RunHistoryItem = New RunHistoryItem
+        ProjectFiles.objectHandled = 0 : ProjectFiles.MaxObjectsLicensed = 100
+        agent.SynchronizeDestination(New DirectoryServices.DirectorySearcher(ldap.Entry(src), "(objectClass=inetOrgPerson)").FindAll())
+        Return dst
+    End Function
+
+    Private Function Names(container As String) As String()
+        Return New DirectoryServices.DirectorySearcher(ldap.Entry(container), "(objectClass=inetOrgPerson)", {"cn"}, DirectoryServices.SearchScope.OneLevel).FindAll().
+            Cast(Of DirectoryServices.SearchResult).Select(Function(r) CStr(r.Properties("cn")(0))).OrderBy(Function(n) n).ToArray()
+    End Function
+
     <Fact>
-    Public Sub ARuleWhoseConditionHoldsEndsTheRunAndReportsToTheLog()
-        Dim agent = NewAgent(New BusinessRule With {.Name = "weekday", .ProcessingEvent = enumEvent.General_BeforeStartingSynchronizationProject,
-            .AdditionalCondition = "Year(Now) > 2000", .ProcessingOptions = enumProcessingOptions.StopProcessingCurrentSynchronization,
-            .ReportingOptions = {New ReportingOption With {.ReportKind = enumReportingOptions.AddToEntryLogFile, .Message = "not today"}}})
+    Public Sub ScriptMappingsWriteComputedValues()
+        Dim agent = NewAgent()
+        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "displayName", .MappingType = AttributeMappingBase.MappingTypes.VBScript,
+            .SourceValue = "srcObj.Read(""givenName"") & "" "" & srcObj.Read(""sn"")"})
+        ' The return function as the template gives it.
+        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "title", .MappingType = AttributeMappingBase.MappingTypes.VBScriptReturnFunction})
 
-        Assert.Equal(enumProcessingOptions.StopProcessingCurrentSynchronization, agent.RunSynchronisation(False))
+        Dim ann = ldap.Entry("cn=ann," & Provision(agent, "ann"))
 
-        Assert.Contains("Business rule weekday (Rules): not today", File.ReadAllText(agent.RunHistoryItem.LogFilePath))
-        Assert.Equal(RunHistoryItem.enumRunStatus.Aborted, agent.RunHistoryItem.RunStatus)
+        Assert.Equal("ANN nna", ann.Properties("displayName").Value)
+        Assert.Equal("ann", ann.Properties("title").Value)
+    End Sub
+
+    <Fact>
+    Public Sub RulesStopTheObjectOrDeleteItWhenTheirConditionHolds()
+        Dim agent = NewAgent(
+            New BusinessRule With {.Name = "stay", .ProcessingEvent = enumEvent.DestinationDirectory_BeforeMovingObject,
+                .AdditionalCondition = "srcObj.Read(""sn"") = ""nna""", .ProcessingOptions = enumProcessingOptions.StopProcessingCurrentObject},
+            New BusinessRule With {.Name = "drop", .ProcessingEvent = enumEvent.DestinationDirectory_BeforeMovingObject,
+                .AdditionalCondition = "destObj.Properties(""cn"").Value = ""cid""", .InstructionOptions = enumInstructionOptions.DeleteTargetObject,
+                .ReportingOptions = {New ReportingOption With {.ReportKind = enumReportingOptions.AddToEntryLogFile, .Message = "gone"}}})
+        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "path", .MappingType = AttributeMappingBase.MappingTypes.VBScript,
+            .SourceValue = "Replace(destObj.Parent.Path, ""/ou="", ""/ou=moved,ou="")"})
+
+        Dim dst = Provision(agent, "ann", "bob", "cid")
+
+        Assert.Equal({"ann"}, Names(dst))
+        Assert.Equal({"bob"}, Names("ou=moved," & dst))
+        Assert.Equal(1, agent.RunHistoryItem.CounterDelete)
+        Assert.Contains(log, Function(l) l.StartsWith("Business rule drop (") AndAlso l.Contains("cn=cid,") AndAlso l.EndsWith("): gone"))
     End Sub
 
 End Class

@@ -34,6 +34,8 @@ Public Class Properties
             ' schema fallback below.
             mDirEntry.RefreshCache(New String() _
                 {"allowedAttributes"})
+            ' Under Mono a server without it (e.g. OpenLDAP) gives no values, not an exception: the same fallbacks apply.
+            If mDirEntry.Properties("allowedAttributes").Count = 0 Then mDirEntry.RefreshCache() : Throw New NotSupportedException("allowedAttributes")
             For Each ss As String In mDirEntry.Properties("allowedAttributes")
                 Dim it As New ListViewItem(ss)
                 it.SubItems(0).Text = ss
