@@ -11,9 +11,14 @@ Public Class BusinessRulesTests
     Private ReadOnly ldap As LdapServer
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "ldapsync-rules-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly log As New List(Of String)
+    Private ReadOnly id As String = "r" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly src As String = "ou=" & id & ",ou=src,dc=example,dc=test"
+    Private ReadOnly dst As String = "ou=" & id & ",ou=dst,dc=example,dc=test"
 
     Public Sub New(server As LdapServer)
         ldap = server
+        ldap.Add("dn: " & src, "objectClass: organizationalUnit", "ou: " & id, "", "dn: " & dst, "objectClass: organizationalUnit", "ou: " & id, "",
+                 "dn: ou=moved," & dst, "objectClass: organizationalUnit", "ou: moved")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -23,11 +28,12 @@ Public Class BusinessRulesTests
     Private Function NewAgent(ParamArray rules As BusinessRule()) As Agent
         Dim s As New Synchronisation With {.Name = "Rules", .LogFilePath = folder, .SynchronisationType = Synchronisation.enumSynchronisationType.FullSynch,
             .SourceObjectClass = "inetOrgPerson", .DestObjectClass = "inetOrgPerson", .DestObjectCategoryRDNQualifier = "cn", .DestObjectCategoryRDNAttributeName = "cn", .BusinessRules = rules}
-        s.SourceConnection = New SourceDirectoryConnection With {.DirectoryServer = ldap.Host, .ConnectionRootObject = "ou=src,dc=example,dc=test",
+        s.SourceConnection = New SourceDirectoryConnection With {.DirectoryServer = ldap.Host, .ConnectionRootObject = src,
             .User = LdapServer.Admin, .Password = LdapServer.Password, .BindingOptions = DirectoryServices.AuthenticationTypes.None}
-        s.DestinationConnection = {New DestinationDirectoryConnection With {.DirectoryServer = ldap.Host, .ConnectionRootObject = "ou=dst,dc=example,dc=test",
+        s.DestinationConnection = {New DestinationDirectoryConnection With {.DirectoryServer = ldap.Host, .ConnectionRootObject = dst,
             .User = LdapServer.Admin, .Password = LdapServer.Password, .BindingOptions = DirectoryServices.AuthenticationTypes.None}}
         s.FieldMapping.Add(New AttributeMapping With {.DestinationField = "cn", .SourceValue = "cn"})
+        s.FieldMapping.Add(New AttributeMapping With {.DestinationField = "sn", .SourceValue = "sn"})
         s.ObjectUniqueIdentifyingAttributeMapping.Add(New ObjectUniqueIdentifyingAttributeMapping With {
             .SourceObjectClass = "inetOrgPerson", .DestinationObjectClass = "inetOrgPerson", .SourceValue = "cn", .DestinationField = "cn"})
         Dim project As New SynchronisationProject
@@ -53,23 +59,16 @@ Public Class BusinessRulesTests
         Assert.Equal(1, agent.RunHistoryItem.CounterError)
     End Sub
 
-    ''' <summary>Provisions persons (cn, givenName = upper cn, sn = reversed cn) from a fresh source container into a fresh
-    ''' destination container with an empty ou=moved, licensed and committing; gives the destination.</summary>
-    Private Function Provision(agent As Agent, ParamArray persons As String()) As String
-        Dim id As String = "r" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim src As String = "ou=" & id & ",ou=src,dc=example,dc=test", dst As String = "ou=" & id & ",ou=dst,dc=example,dc=test"
-        ldap.Add("dn: " & src, "objectClass: organizationalUnit", "ou: " & id, "", "dn: " & dst, "objectClass: organizationalUnit", "ou: " & id, "",
-                 "dn: ou=moved," & dst, "objectClass: organizationalUnit", "ou: moved")
+    ''' <summary>Provisions persons (cn, givenName = upper cn, sn = reversed cn) from src to dst, licensed and committing.</summary>
+    Private Sub Provision(agent As Agent, ParamArray persons As String())
         For Each p In persons
             ldap.Add("dn: cn=" & p & "," & src, "objectClass: inetOrgPerson", "cn: " & p, "givenName: " & UCase(p), "sn: " & StrReverse(p))
         Next
-        agent.Settings.DestinationConnection(0).ConnectionRootObject = dst
         agent.Settings.CommitChanges = True
         agent.RunHistoryItem = New RunHistoryItem
         ProjectFiles.objectHandled = 0 : ProjectFiles.MaxObjectsLicensed = 100
         agent.SynchronizeDestination(New DirectoryServices.DirectorySearcher(ldap.Entry(src), "(objectClass=inetOrgPerson)").FindAll())
-        Return dst
-    End Function
+    End Sub
 
     Private Function Names(container As String) As String()
         Return New DirectoryServices.DirectorySearcher(ldap.Entry(container), "(objectClass=inetOrgPerson)", {"cn"}, DirectoryServices.SearchScope.OneLevel).FindAll().
@@ -84,7 +83,8 @@ Public Class BusinessRulesTests
         ' The return function as the template gives it.
         agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "title", .MappingType = AttributeMappingBase.MappingTypes.VBScriptReturnFunction})
 
-        Dim ann = ldap.Entry("cn=ann," & Provision(agent, "ann"))
+        Provision(agent, "ann")
+        Dim ann = ldap.Entry("cn=ann," & dst)
 
         Assert.Equal("ANN nna", ann.Properties("displayName").Value)
         Assert.Equal("ann", ann.Properties("title").Value)
@@ -98,10 +98,9 @@ Public Class BusinessRulesTests
             New BusinessRule With {.Name = "drop", .ProcessingEvent = enumEvent.DestinationDirectory_BeforeMovingObject,
                 .AdditionalCondition = "destObj.Properties(""cn"").Value = ""cid""", .InstructionOptions = enumInstructionOptions.DeleteTargetObject,
                 .ReportingOptions = {New ReportingOption With {.ReportKind = enumReportingOptions.AddToEntryLogFile, .Message = "gone"}}})
-        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "path", .MappingType = AttributeMappingBase.MappingTypes.VBScript,
-            .SourceValue = "Replace(destObj.Parent.Path, ""/ou="", ""/ou=moved,ou="")"})
+        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "path", .SourceValue = "ou=moved," & dst, .MappingType = AttributeMappingBase.MappingTypes.FixedValue})
 
-        Dim dst = Provision(agent, "ann", "bob", "cid")
+        Provision(agent, "ann", "bob", "cid")
 
         Assert.Equal({"ann"}, Names(dst))
         Assert.Equal({"bob"}, Names("ou=moved," & dst))

@@ -72,13 +72,15 @@ Public Class ProjectFilesTests
     <Fact>
     Public Sub TheXmlViewRefusesBrokenXmlAndAppliesWellFormedXml()
         Using form As New LDAPSync
+            form.Show()
             Dim project = FullProject()
-            form.SynchronisationProject = project
             Dim def = project.Synchronisations(0)
-            form.CurrentSynchronisation = def
+            form.SynchronisationProject = project
+            ' The list's selection, which fills the XML view, arrives through the message loop.
+            Application.DoEvents()
             Dim txtXML = form.Controls.Find("txtXML", True).Single()
-            Dim closer As New Timer With {.Interval = 200, .Enabled = True}
             Dim boxes = 0
+            Dim closer As New Timer With {.Interval = 200, .Enabled = True}
             AddHandler closer.Tick, Sub()
                                         For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
                                             boxes += 1

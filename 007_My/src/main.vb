@@ -322,7 +322,11 @@ Partial Public Class LDAPSync
 
 
     Private Sub KryptonContextMenuItem3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSupport.Click
-        System.Diagnostics.Process.Start(SOLVERIX.GUI.Customization.SupportURL)
+        Try
+            System.Diagnostics.Process.Start(SOLVERIX.GUI.Customization.SupportURL)
+        Catch ex As Exception
+            SOLVERIX.Common.MsgBox(Me, ex.Source & ":" & ex.Message, MessageBoxButtons.OK, "", Nothing, Nothing)
+        End Try
     End Sub
 
 #End Region

@@ -14,6 +14,7 @@ Partial Public Class Agent
             Try
                 Dim script = PrepareScript(searchResult, destObject)
                 If Trim(rule.AdditionalCondition) <> "" AndAlso Not CBool(script.Eval(rule.AdditionalCondition)) Then Continue For
+                If rule.ProcessingOptions > result Then result = rule.ProcessingOptions
                 Dim objectName As String = If(destObject IsNot Nothing, destObject.Path, If(searchResult IsNot Nothing, searchResult.Path, Settings.Name))
                 Select Case rule.InstructionOptions
                     Case enumInstructionOptions.ExecuteProcessingFunction
@@ -23,6 +24,7 @@ Partial Public Class Agent
                             LogToFile("Business rule " & rule.Name & ": deleting " & objectName)
                             If LicenceAllowsCommit() Then destObject.DeleteTree() : ProjectFiles.objectHandled += 1
                             RunHistoryItem.CounterDelete += 1
+                            ' A deleted object is not processed further.
                             If result < enumProcessingOptions.StopProcessingCurrentObject Then result = enumProcessingOptions.StopProcessingCurrentObject
                         End If
                     Case enumInstructionOptions.MoveTargetObjectTo
@@ -49,7 +51,6 @@ Partial Public Class Agent
                         End Select
                     Next
                 End If
-                If rule.ProcessingOptions > result Then result = rule.ProcessingOptions
             Catch ex As Exception
                 LogToFile("Business rule " & rule.Name & ": error: " & ex.Message)
                 RunHistoryItem.CounterError += 1
