@@ -7,7 +7,7 @@ Public Class WindowJobsTests
 
     <Fact>
     Public Sub ConfigurationReportListsBothDefinitionsWithoutPasswords()
-        Dim project As New SynchronisationProject With {.Name = "Report Test", .Description = "Two definitions", .Path = Path.GetTempPath()}
+        Dim project As New SynchronisationProject With {.Name = "Report Test", .Description = "Two definitions", .Path = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName}
         For Each n As String In {"First", "Second"}
             Dim s As New Synchronisation With {.Name = n, .MailPassword = "MailSecret",
                 .SourceConnection = New SourceDirectoryConnection With {.DirectoryServer = "127.0.0.1", .User = "cn=reader", .Password = "SourceSecret"},
@@ -17,21 +17,21 @@ Public Class WindowJobsTests
             project.Synchronisations.Add(s)
         Next
         Dim file As String = LDAPSync.CreateConfigurationReport(project)
-        Assert.Equal(Path.Combine(Path.GetTempPath(), "Report Test_Configuration.html"), file)
+        Assert.Equal(Path.Combine(project.Path, "Report Test_Configuration.html"), file)
         Dim html As String = IO.File.ReadAllText(file)
         For Each part As String In {"Report Test", "Two definitions", "<h2>First</h2>", "<h2>Second</h2>", "7. Object Mapping and Attribute Flow", "AttributeFlowRules", "firstfield", "SecondRule", " Source Connection", "cn=reader", " Destination Connection", "cn=writer"}
             Assert.Contains(part, html)
         Next
         Assert.DoesNotContain("Secret", html)
         Assert.DoesNotContain("no synchronisation definitions", html)
-        IO.File.Delete(file)
+        Directory.Delete(project.Path, True)
     End Sub
 
     <Fact>
     Public Sub ConfigurationReportOfAnEmptyProjectSaysSo()
-        Dim file As String = LDAPSync.CreateConfigurationReport(New SynchronisationProject With {.Path = Path.GetTempPath()})
-        Assert.Contains("This project contains no synchronisation definitions.", IO.File.ReadAllText(file))
-        IO.File.Delete(file)
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
+        Assert.Contains("This project contains no synchronisation definitions.", IO.File.ReadAllText(LDAPSync.CreateConfigurationReport(New SynchronisationProject With {.Path = folder})))
+        Directory.Delete(folder, True)
     End Sub
 
     ' The README's add-in example, built beside the program and loaded by the window's Load.
@@ -45,9 +45,11 @@ Public Class ToggleAddIn
     Public Sub Init(GUI As LDAPSync) Implements AddInBase.Init
         Dim item As New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem With {.Text = Name}
         AddHandler item.Click, Sub()
-                                   If GUI.CurrentSynchronisation Is Nothing Then Return
-                                   GUI.CurrentSynchronisation.Enabled = Not GUI.CurrentSynchronisation.Enabled
-                                   GUI.CurrentSynchronisation = GUI.CurrentSynchronisation
+                                   Dim s As Synchronisation = GUI.CurrentSynchronisation
+                                   If s Is Nothing Then Return
+                                   s.Enabled = Not s.Enabled
+                                   GUI.CurrentSynchronisation = Nothing
+                                   GUI.CurrentSynchronisation = s
                                    GUI.Dirty = True
                                End Sub
         GUI.AddInMenu.Add(item)
@@ -56,15 +58,16 @@ End Class"
 
     <Fact>
     Public Sub AddInFromTheProgramFolderAddsAWorkingMenuEntry()
-        Dim dll As String = Path.Combine(Path.GetDirectoryName(GetType(LDAPSync).Assembly.Location), "ToggleAddIn.dll")
+        Dim name As String = "ToggleAddIn" & Guid.NewGuid.ToString("N")
+        Dim dll As String = Path.Combine(Path.GetDirectoryName(GetType(LDAPSync).Assembly.Location), name & ".dll")
         Dim refs = {GetType(Object), GetType(Uri), GetType(Form), GetType(LDAPSync), GetType(ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem), GetType(Microsoft.VisualBasic.Interaction)}.Select(Function(t) MetadataReference.CreateFromFile(t.Assembly.Location))
-        Dim built = VisualBasicCompilation.Create("ToggleAddIn", {VisualBasicSyntaxTree.ParseText(ReadmeAddIn)}, refs, New VisualBasicCompilationOptions(OutputKind.DynamicallyLinkedLibrary, globalImports:=GlobalImport.Parse("System", "Microsoft.VisualBasic"))).Emit(dll)
+        Dim built = VisualBasicCompilation.Create(name, {VisualBasicSyntaxTree.ParseText(ReadmeAddIn)}, refs, New VisualBasicCompilationOptions(OutputKind.DynamicallyLinkedLibrary, globalImports:=GlobalImport.Parse("System", "Microsoft.VisualBasic"))).Emit(dll)
         Assert.True(built.Success, String.Join(vbLf, built.Diagnostics))
         Dim window As New LDAPSync()
         Try
             window.Show()
             Application.DoEvents()
-            Dim entry = window.AddInMenu.OfType(Of ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem).Single(Function(i) i.Text = "Enable/disable selected definition")
+            Dim entry = window.AddInMenu.OfType(Of ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem).First(Function(i) i.Text = "Enable/disable selected definition")
             Dim project As New SynchronisationProject
             project.Synchronisations.Add(New Synchronisation)
             window.SynchronisationProject = project

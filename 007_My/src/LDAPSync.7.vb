@@ -1,7 +1,3 @@
-Option Compare Text
-Imports System.ComponentModel
-Imports System.IO
-
 Partial Public Class LDAPSync
 
     Private Sub btnCreateReport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCreateReport.Click
@@ -31,10 +27,10 @@ Partial Public Class LDAPSync
 
         Dim folder As String = If(project.Path = "", My.Application.Info.DirectoryPath, project.Path)
         Dim name As String = New Agent().EscapeFileName(project.Name)
-        If project.CreateProjectFolder AndAlso project.Path <> "" Then folder = Path.Combine(folder, name)
-        Directory.CreateDirectory(folder)
-        Dim file As String = Path.Combine(folder, name & "_Configuration.html")
-        Dim sw As StreamWriter = IO.File.CreateText(file)
+        If project.CreateProjectFolder AndAlso project.Path <> "" Then folder = IO.Path.Combine(folder, name)
+        IO.Directory.CreateDirectory(folder)
+        Dim file As String = IO.Path.Combine(folder, name & "_Configuration.html")
+        Dim sw As IO.StreamWriter = IO.File.CreateText(file)
         sw.Write(html.ToString)
         sw.Close()
         Return file
@@ -43,8 +39,8 @@ Partial Public Class LDAPSync
     Private Shared Sub AppendProperties(ByVal html As Text.StringBuilder, ByVal obj As Object)
         Dim category As String = Nothing
         html.Append("<table border=""1"">")
-        For Each p As PropertyDescriptor In TypeDescriptor.GetProperties(obj, {BrowsableAttribute.Yes}).Cast(Of PropertyDescriptor).OrderBy(Function(d) d.Category).ThenBy(Function(d) d.DisplayName)
-            If p.Attributes.Contains(PasswordPropertyTextAttribute.Yes) Then Continue For
+        For Each p As ComponentModel.PropertyDescriptor In ComponentModel.TypeDescriptor.GetProperties(obj, {ComponentModel.BrowsableAttribute.Yes}).Cast(Of ComponentModel.PropertyDescriptor).OrderBy(Function(d) d.Category).ThenBy(Function(d) d.DisplayName)
+            If p.Attributes.Contains(ComponentModel.PasswordPropertyTextAttribute.Yes) Then Continue For
             If p.Category <> category Then
                 category = p.Category
                 html.Append("<tr><th colspan=""2"">").Append(Enc(category)).Append("</th></tr>")

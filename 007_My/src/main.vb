@@ -198,6 +198,9 @@ Partial Public Class LDAPSync
             ' Assigning the property to itself runs its setter again, this time with the reordered
             ' list.
             Me.SynchronisationProject = Me.SynchronisationProject
+            ' The moved definition stays the selected one, in place of the first that the setter selects.
+            Me.lstvwSynchronisations.SelectedItems.Clear()
+            Me.lstvwSynchronisations.Items(index).Selected = True
             Dirty = True
         Catch ex As Exception
 
@@ -217,6 +220,9 @@ Partial Public Class LDAPSync
             Me.mSynchronisationProject.Synchronisations.Insert(index, sync)
             Me.CurListPos += 1
             Me.SynchronisationProject = Me.SynchronisationProject
+            ' The moved definition stays the selected one, in place of the first that the setter selects.
+            Me.lstvwSynchronisations.SelectedItems.Clear()
+            Me.lstvwSynchronisations.Items(index).Selected = True
             Dirty = True
         Catch ex As Exception
 

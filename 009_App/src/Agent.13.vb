@@ -74,7 +74,7 @@ Partial Public Class Agent
         Dim result As enumProcessingOptions
         Dim gone As List(Of String) = Nothing
         Dim ouia As ObjectUniqueIdentifyingAttributeMapping = Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Settings.DestObjectClass)
-        Dim options As Synchronisation.enumRedundantOptions = If(Settings.SynchronisationType = Synchronisation.enumSynchronisationType.FullSynch OrElse _forceFullSync, Synchronisation.enumRedundantOptions.useReverseLookup, Settings.RedundantObjectOptions)
+        Dim options As Synchronisation.enumRedundantOptions = If(Settings.SynchronisationType <> Synchronisation.enumSynchronisationType.DeltaSynch OrElse _forceFullSync, Synchronisation.enumRedundantOptions.useReverseLookup, Settings.RedundantObjectOptions)
         If options = Synchronisation.enumRedundantOptions.useExchange55isDeletedSearch Then
             LogToFile("No deprovisioning: useExchange55isDeletedSearch needs an Exchange 5.5 directory, which this version does not support.")
             Return result

@@ -45,10 +45,10 @@ Partial Public Class Agent
                     LogToFile("LimitUpdates (" & Settings.LimitUpdates & ") reached, the other objects follow in the next run.")
                     Exit For
                 End If
-                LicenceAllowsCommit()
                 Try
                     Dim destObject As DirectoryServices.DirectoryEntry = objectExists(searchResult, destContainer, ambiguous, destConnection)
                     If ambiguous Then Continue For
+                    ' Found by distinguishedName, the object is bound without a look.
                     If destObject IsNot Nothing AndAlso Not EntryExists(destObject) Then destObject = Nothing
                     If If(destObject Is Nothing, Settings.UpdateMode = Synchronisation.enumUpdateMode.OnlyUpdate, Settings.UpdateMode = Synchronisation.enumUpdateMode.OnlyCreate) Then Continue For
                     objectResult = SynchronizeSourceToTarget(searchResult, destObject, destContainer, destConnection)
