@@ -855,7 +855,7 @@ Partial Public Class LDAPSync
         'btnDeleteHistory
         '
         Me.btnDeleteHistory.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnDeleteHistory.Location = New System.Drawing.Point(2211, 121)
+        Me.btnDeleteHistory.Location = New System.Drawing.Point(735, 121)
         Me.btnDeleteHistory.Name = "btnDeleteHistory"
         Me.btnDeleteHistory.Size = New System.Drawing.Size(186, 25)
         Me.btnDeleteHistory.TabIndex = 11
@@ -864,7 +864,7 @@ Partial Public Class LDAPSync
         'btnDelete
         '
         Me.btnDelete.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnDelete.Location = New System.Drawing.Point(2211, 81)
+        Me.btnDelete.Location = New System.Drawing.Point(735, 81)
         Me.btnDelete.Name = "btnDelete"
         Me.btnDelete.Size = New System.Drawing.Size(186, 25)
         Me.btnDelete.TabIndex = 11
@@ -873,7 +873,7 @@ Partial Public Class LDAPSync
         'btnOpenLog
         '
         Me.btnOpenLog.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnOpenLog.Location = New System.Drawing.Point(2211, 40)
+        Me.btnOpenLog.Location = New System.Drawing.Point(735, 40)
         Me.btnOpenLog.Name = "btnOpenLog"
         Me.btnOpenLog.Size = New System.Drawing.Size(186, 25)
         Me.btnOpenLog.TabIndex = 11
@@ -882,7 +882,7 @@ Partial Public Class LDAPSync
         'btnDetails
         '
         Me.btnDetails.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnDetails.Location = New System.Drawing.Point(2211, 9)
+        Me.btnDetails.Location = New System.Drawing.Point(735, 9)
         Me.btnDetails.Name = "btnDetails"
         Me.btnDetails.Size = New System.Drawing.Size(186, 25)
         Me.btnDetails.TabIndex = 11
