@@ -1,6 +1,3 @@
-Imports System.IO
-Imports Xunit
-
 ''' <summary>
 ''' Script mappings and business rules, run through the script control against the test slapd.
 ''' </summary>

@@ -1,6 +1,3 @@
-Imports System.DirectoryServices
-Imports Xunit
-
 ''' <summary>The connection editor (DNSelectorForm) and the LDAP Browser dialog, shown under Xvfb.</summary>
 Public Class ConnectionsTests
 

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports Xunit
-
 ''' <summary>
 ''' Runs of a definition through Agent.RunSynchronisation against the test slapd. The source search path
 ''' is a hidden string, so every run here ends there as a critical error.

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports Xunit
-
 ''' <summary>
 ''' A private OpenLDAP slapd on 127.0.0.1 for the tests, with dc=example,dc=test holding ou=src and ou=dst.
 ''' </summary>

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports Xunit
-
 ''' <summary>
 ''' Project files through ProjectFiles.LoadProject/SaveProject, and the XML view of the main window.
 ''' </summary>

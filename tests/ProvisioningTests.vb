@@ -1,6 +1,3 @@
-Imports System.DirectoryServices
-Imports Xunit
-
 ''' <summary>
 ''' Provisioning and deprovisioning (Agent.SynchronizeDestination, Deprovision) from a source container of the test slapd
 ''' into a destination container, each test with its own pair of containers.

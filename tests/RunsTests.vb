@@ -1,6 +1,3 @@
-Imports System.IO
-Imports Xunit
-
 ''' <summary>
 ''' Runs from the main window and the /RUN command line.
 ''' </summary>

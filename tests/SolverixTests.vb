@@ -1,7 +1,3 @@
-Imports Xunit
-Imports SOLVERIX.Common
-Imports SOLVERIX.GUI
-
 Public Class SolverixTests
 
     <Fact>

@@ -1,8 +1,3 @@
-Imports System.IO
-Imports Microsoft.CodeAnalysis
-Imports Microsoft.CodeAnalysis.VisualBasic
-Imports Xunit
-
 Public Class WindowJobsTests
 
     <Fact>

@@ -1,5 +1,3 @@
-Imports SOLVERIX
-
 Partial Public Class LDAPSync
 
     Public Sub OpenSettingsFile(ByVal file As String)

@@ -1,12 +1,10 @@
-Imports System.DirectoryServices
-
 Partial Public Class Agent
 
     ''' <summary>
     ''' Runs the definition's business rules whose ProcessingEvent is processingEvent for the current object and
     ''' returns the processing option the caller honours.
     ''' </summary>
-    Friend Function ProcessBusinessRules(ByVal processingEvent As enumEvent, ByVal searchResult As SearchResult, ByVal destObject As DirectoryEntry) As enumProcessingOptions
+    Friend Function ProcessBusinessRules(ByVal processingEvent As enumEvent, ByVal searchResult As DirectoryServices.SearchResult, ByVal destObject As DirectoryServices.DirectoryEntry) As enumProcessingOptions
         Dim result As enumProcessingOptions = enumProcessingOptions.ContinueAfterBusinessRuleProcessing
         If Settings.BusinessRules Is Nothing Then Return result
         For Each rule As BusinessRule In Settings.BusinessRules
@@ -62,7 +60,7 @@ Partial Public Class Agent
     ''' <summary>
     ''' The value of a VBScript or VBScriptReturnFunction mapping for the current object.
     ''' </summary>
-    Friend Function EvaluateScriptMapping(ByVal mapping As AttributeMappingBase, ByVal searchResult As SearchResult, ByVal destObject As DirectoryEntry) As Object
+    Friend Function EvaluateScriptMapping(ByVal mapping As AttributeMappingBase, ByVal searchResult As DirectoryServices.SearchResult, ByVal destObject As DirectoryServices.DirectoryEntry) As Object
         Try
             Dim script = PrepareScript(searchResult, destObject)
             If mapping.MappingType = AttributeMappingBase.MappingTypes.VBScript Then Return script.Eval(mapping.SourceValue)
@@ -76,7 +74,7 @@ Partial Public Class Agent
     ''' <summary>
     ''' The run's script control, emptied of the last script's code and objects, holding this object as srcObj and destObj.
     ''' </summary>
-    Private Function PrepareScript(ByVal searchResult As SearchResult, ByVal destObject As DirectoryEntry) As MSScriptControl.ScriptControl
+    Private Function PrepareScript(ByVal searchResult As DirectoryServices.SearchResult, ByVal destObject As DirectoryServices.DirectoryEntry) As MSScriptControl.ScriptControl
         If _scriptControl Is Nothing Then _scriptControl = New MSScriptControl.ScriptControl With {.Language = "VBScript"}
         _scriptControl.Reset()
         If searchResult IsNot Nothing Then _scriptControl.AddObject("srcObj", New DEWrapper(searchResult), False)

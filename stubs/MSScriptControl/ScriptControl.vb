@@ -1,9 +1,6 @@
 ' Stand-in for the Microsoft Script Control 1.0 (COM, msscript.ocx, MSScriptControl.ScriptControl). The script runs as
 ' Visual Basic compiled by Roslyn (Option Strict Off, Option Explicit Off); objects added with AddObject are reachable
 ' by their names, late bound.
-Imports System.Reflection
-Imports Microsoft.CodeAnalysis
-Imports Microsoft.CodeAnalysis.VisualBasic
 
 Namespace MSScriptControl
 
