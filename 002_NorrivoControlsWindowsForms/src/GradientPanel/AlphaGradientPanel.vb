@@ -81,6 +81,15 @@ Namespace Global.Norrivo.Controls.Windows.Form.GradientPanel
             End Get
         End Property
 
+        ' Docked children count towards the size an auto-sized panel asks for.
+        Public Overrides Function GetPreferredSize(ByVal proposedSize As Size) As Size
+            Dim size As Size = MyBase.GetPreferredSize(proposedSize)
+            For Each c As Control In Controls
+                If c.Visible AndAlso c.Dock <> DockStyle.None Then size.Width = Math.Max(size.Width, c.GetPreferredSize(Size.Empty).Width + Padding.Horizontal + c.Margin.Horizontal)
+            Next
+            Return size
+        End Function
+
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             Dim g = e.Graphics, r As New Rectangle(0, 0, Width - 1, Height - 1)
             If r.Width < 1 OrElse r.Height < 1 Then Return
