@@ -13,7 +13,7 @@ Public Class ProjectFilesTests
     End Sub
 
     Private Shared Function FullProject() As SynchronisationProject
-        Dim s As New Synchronisation With {.Name = "People", .Description = "src to dst", .DestObjectClass = "inetOrgPerson",
+        Dim s As New Synchronisation With {.Name = "People", .Description = "src to dst", .DestObjectClass = "inetOrgPerson", .SynchronisationType = Synchronisation.enumSynchronisationType.FullSynch,
             .SourceConnection = New SourceDirectoryConnection With {.DirectoryServer = "127.0.0.1:389", .ConnectionRootObject = "ou=src,dc=example,dc=test", .User = "cn=admin", .Password = "secret"},
             .DestinationConnection = {New DestinationDirectoryConnection With {.DirectoryServer = "127.0.0.1:389", .ConnectionRootObject = "ou=dst,dc=example,dc=test"}},
             .BusinessRules = {New BusinessRule With {.Name = "stop", .ProcessingEvent = enumEvent.DestinationDirectory_BeforeDeletingObject,
@@ -21,6 +21,7 @@ Public Class ProjectFilesTests
         s.FieldMapping.Add(New AttributeMapping With {.DestinationField = "mail", .SourceValue = "mail", .UniquenessToBeCheckedInFields = {"mail", "proxyAddresses"}})
         s.ObjectUniqueIdentifyingAttributeMapping.Add(New ObjectUniqueIdentifyingAttributeMapping With {
             .SourceObjectClass = "inetOrgPerson", .DestinationObjectClass = "inetOrgPerson", .SourceValue = "cn", .DestinationField = "cn"})
+        s.RedundantObjectOptions = Synchronisation.enumRedundantOptions.useActiveDirectoryTombStoneFunctionality
         Dim project As New SynchronisationProject With {.Name = "Project", .Description = "two directories", .CreateProjectFolder = True}
         project.Synchronisations.Add(s)
         project.RunHistory.Add(New RunHistoryItem With {.SynchronisationID = s.uniqueID, .CounterCreated = 3, .RunStatus = RunHistoryItem.enumRunStatus.Aborted})
@@ -44,6 +45,7 @@ Public Class ProjectFilesTests
         Assert.Equal("ou=dst,dc=example,dc=test", s.DestinationConnection.Single().ConnectionRootObject)
         Assert.Equal({"mail", "proxyAddresses"}, s.FieldMapping("mail").UniquenessToBeCheckedInFields)
         Assert.Equal("cn", s.ObjectUniqueIdentifyingAttributeMapping.Single().SourceValue)
+        Assert.Equal(Synchronisation.enumRedundantOptions.useActiveDirectoryTombStoneFunctionality, s.RedundantObjectOptions)
         Dim rule = s.BusinessRules.Single()
         Assert.Equal({"stop", "DestinationDirectory_BeforeDeletingObject", "StopProcessingCurrentObject", "x=1"},
                      {rule.Name, rule.ProcessingEvent.ToString, rule.ProcessingOptions.ToString, rule.AdditionalCondition})

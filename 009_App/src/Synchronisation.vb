@@ -314,35 +314,6 @@ Public Property CommitChanges() As Boolean
             Me.mbBlnClearTargetAttributesBeforeWrite_ = value
         End Set
     End Property
-    <Category("4. Synchronization Options"), Description("Sets the way, how searching for deleted or excluded object will be searched for. For Full Synchronizations ReverseLookUp will be carried out. - You must first set the unique identifying object mapping before changing this option.")> Public Property RedundantObjectOptions() As enumRedundantOptions
-        Get
-            Return Me.mRedundantObjectOptions
-        End Get
-        Set(ByVal value As enumRedundantOptions)
-            ' This setter depends on DestObjectClass and the identifying mappings being set first.
-            ' When no mapping exists for the destination class, the new value is dropped without
-            ' any message.
-            Dim mapping As ObjectUniqueIdentifyingAttributeMapping = Me.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.DestObjectClass)
-            If mapping Is Nothing Then
-                Exit Property
-            ElseIf value = enumRedundantOptions.useExchange55isDeletedSearch Then
-                ' Choosing useExchange55isDeletedSearch shows a message box and leaves the stored
-                ' option unchanged. Because this runs in a setter, the box can also appear while a
-                ' copy is being deserialised.
-                MsgBox("The RedundanOptionSetting: useExchange55isDeletedSearch is currently not supported by this version", MsgBoxStyle.OkOnly)
-                Exit Property
-            ElseIf Not (mapping.SourceValue.ToUpper = "cn" And Me.SynchronisationType = enumSynchronisationType.DeltaSynch) Then
-                MsgBox("The unique identifying object mapping is set to CN which in DeltaSynch is only used temporarily during the creation of the objects in the destination directory. You should change the setting to mail(ADDRESS) or distinguishedName  ( -> Select Go To Object Mapping and Attribute Flow by the property mask of the data mapping wizard from the designer)", MsgBoxStyle.OkOnly)
-                Exit Property
-            End If
-
-            If value = enumRedundantOptions.useExchange55isDeletedSearch AndAlso Me.SourceConnection.BindingOptions <> AuthenticationTypes.None Then
-                Me.mRedundantObjectOptions = enumRedundantOptions.useReverseLookup
-            Else
-                Me.mRedundantObjectOptions = value
-            End If
-        End Set
-    End Property
     <Description("Used to store the highestCommittedUSN of the Source Server for delta synchronisation"), Category("4. Synchronization Options"), Browsable(False)> _
     Public Property highestCommittedUSNFileName() As String
 
@@ -662,6 +633,35 @@ Public Property CommitChanges() As Boolean
         Set(ByVal value As String)
             msDestObjectClass = value
             RaiseEvent Changed()
+        End Set
+    End Property
+    <Category("4. Synchronization Options"), Description("Sets the way, how searching for deleted or excluded object will be searched for. For Full Synchronizations ReverseLookUp will be carried out. - You must first set the unique identifying object mapping before changing this option.")> Public Property RedundantObjectOptions() As enumRedundantOptions
+        Get
+            Return Me.mRedundantObjectOptions
+        End Get
+        Set(ByVal value As enumRedundantOptions)
+            ' This setter depends on DestObjectClass and the identifying mappings being set first.
+            ' When no mapping exists for the destination class, the new value is dropped without
+            ' any message.
+            Dim mapping As ObjectUniqueIdentifyingAttributeMapping = Me.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.DestObjectClass)
+            If mapping Is Nothing Then
+                Exit Property
+            ElseIf value = enumRedundantOptions.useExchange55isDeletedSearch Then
+                ' Choosing useExchange55isDeletedSearch shows a message box and leaves the stored
+                ' option unchanged. Because this runs in a setter, the box can also appear while a
+                ' copy is being deserialised.
+                MsgBox("The RedundanOptionSetting: useExchange55isDeletedSearch is currently not supported by this version", MsgBoxStyle.OkOnly)
+                Exit Property
+            ElseIf mapping.SourceValue.ToUpper = "cn" And Me.SynchronisationType = enumSynchronisationType.DeltaSynch Then
+                MsgBox("The unique identifying object mapping is set to CN which in DeltaSynch is only used temporarily during the creation of the objects in the destination directory. You should change the setting to mail(ADDRESS) or distinguishedName  ( -> Select Go To Object Mapping and Attribute Flow by the property mask of the data mapping wizard from the designer)", MsgBoxStyle.OkOnly)
+                Exit Property
+            End If
+
+            If value = enumRedundantOptions.useExchange55isDeletedSearch AndAlso Me.SourceConnection.BindingOptions <> AuthenticationTypes.None Then
+                Me.mRedundantObjectOptions = enumRedundantOptions.useReverseLookup
+            Else
+                Me.mRedundantObjectOptions = value
+            End If
         End Set
     End Property
 
