@@ -230,6 +230,12 @@ Namespace ComponentFactory.Krypton.Toolkit
             Return New Size(Width, BarHeight(True) + BarHeight(False) + If(mCollapsed, 0, Panel.GetPreferredSize(Size.Empty).Height))
         End Function
 
+        ' The Panel takes the group's width at once, so that controls anchored in it keep their distances.
+        Protected Overrides Sub OnSizeChanged(e As EventArgs)
+            Panel.Width = Width
+            MyBase.OnSizeChanged(e)
+        End Sub
+
         Friend Overrides Sub SpecClick(s As ButtonSpec, r As Rectangle)
             If AutoCollapseArrow AndAlso (s.Type = PaletteButtonSpecStyle.ArrowUp OrElse s.Type = PaletteButtonSpecStyle.ArrowDown) Then Collapsed = Not Collapsed
             MyBase.SpecClick(s, r)
