@@ -30,33 +30,21 @@ Public Class WindowJobsTests
     End Sub
 
     ' The README's add-in example, built beside the program and loaded by the window's Load.
-    Private Const ReadmeAddIn As String = "
-Public Class ToggleAddIn
-    Implements AddInBase
-
-    Public ReadOnly Property Name As String = ""Enable/disable selected definition"" Implements AddInBase.Name
-    Public ReadOnly Property Version As New Version(1, 0) Implements AddInBase.Version
-
-    Public Sub Init(GUI As LDAPSync) Implements AddInBase.Init
-        Dim item As New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem With {.Text = Name}
-        AddHandler item.Click, Sub()
-                                   Dim s As Synchronisation = GUI.CurrentSynchronisation
-                                   If s Is Nothing Then Return
-                                   s.Enabled = Not s.Enabled
-                                   GUI.CurrentSynchronisation = Nothing
-                                   GUI.CurrentSynchronisation = s
-                                   GUI.Dirty = True
-                               End Sub
-        GUI.AddInMenu.Add(item)
-    End Sub
-End Class"
+    Private Shared Function ReadmeAddIn() As String
+        Dim folder As New DirectoryInfo(Path.GetDirectoryName(New Uri(GetType(WindowJobsTests).Assembly.CodeBase).LocalPath))
+        Do Until System.IO.File.Exists(Path.Combine(folder.FullName, "README.md"))
+            folder = folder.Parent
+        Loop
+        Dim readme = System.IO.File.ReadAllText(Path.Combine(folder.FullName, "README.md"))
+        Return readme.Substring(readme.IndexOf("```vb", readme.IndexOf("## Writing an add-in")) + 5).Split({"```"}, StringSplitOptions.None)(0)
+    End Function
 
     <Fact>
     Public Sub AddInFromTheProgramFolderAddsAWorkingMenuEntry()
         Dim name As String = "ToggleAddIn" & Guid.NewGuid.ToString("N")
         Dim dll As String = Path.Combine(Path.GetDirectoryName(GetType(LDAPSync).Assembly.Location), name & ".dll")
         Dim refs = {GetType(Object), GetType(Uri), GetType(Form), GetType(LDAPSync), GetType(ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem), GetType(Microsoft.VisualBasic.Interaction)}.Select(Function(t) MetadataReference.CreateFromFile(t.Assembly.Location))
-        Dim built = VisualBasicCompilation.Create(name, {VisualBasicSyntaxTree.ParseText(ReadmeAddIn)}, refs, New VisualBasicCompilationOptions(OutputKind.DynamicallyLinkedLibrary, globalImports:=GlobalImport.Parse("System", "Microsoft.VisualBasic"))).Emit(dll)
+        Dim built = VisualBasicCompilation.Create(name, {VisualBasicSyntaxTree.ParseText(ReadmeAddIn())}, refs, New VisualBasicCompilationOptions(OutputKind.DynamicallyLinkedLibrary, globalImports:=GlobalImport.Parse("System", "Microsoft.VisualBasic"))).Emit(dll)
         Assert.True(built.Success, String.Join(vbLf, built.Diagnostics))
         Dim window As New LDAPSync()
         Try
