@@ -21,7 +21,7 @@ Public Class LdapServer
             "include /etc/ldap/schema/inetorgperson.schema", "modulepath /usr/lib/ldap", "moduleload back_mdb",
             "pidfile " & Folder & "/slapd.pid", "database mdb", "suffix ""dc=example,dc=test""",
             "rootdn """ & Admin & """", "rootpw " & Password, "directory " & Folder & "/db", "index objectClass eq", ""))
-        server = Process.Start(New ProcessStartInfo("/usr/sbin/slapd", "-d 0 -f " & Folder & "/slapd.conf -h ldap://127.0.0.1:" & Port & "/") With {.UseShellExecute = False, .RedirectStandardError = True})
+        server = Process.Start(New ProcessStartInfo("/usr/sbin/slapd", "-d 0 -f " & Folder & "/slapd.conf -h ldap://127.0.0.1:" & Port & "/") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
         For i = 1 To 100
             Try
                 Using c As New Net.Sockets.TcpClient("127.0.0.1", Port)

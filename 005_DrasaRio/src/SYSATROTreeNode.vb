@@ -38,12 +38,12 @@ Public Class SYSATROTreeNode
                 Me.Nodes.Add(node)
                 node.DirectoryEntry = de
 
-                ' Pass the parent's schema filter on to the child entry. It comes only from the
-                ' tree's SchemaFilter; Mono's DirectoryEntries.SchemaFilter throws when read.
+                ' Pass the parent's schema filter on to the child entry, when the tree has one
+                ' (Mono's DirectoryEntries.SchemaFilter throws when read).
                 If CType(Me.TreeView, DrasaRio.DrasaRio).SchemaFilter.Count > 0 Then
-                For Each s In Me._de.Children.SchemaFilter
-                    de.Children.SchemaFilter.Add(s)
-                Next
+                    For Each s In Me._de.Children.SchemaFilter
+                        de.Children.SchemaFilter.Add(s)
+                    Next
                 End If
                 ' Every 100 children, pump messages so the window stays responsive.
                 If nStep Mod 100 = 0 Then

@@ -25,11 +25,11 @@ Partial Public Class LDAPSync
         Next
         html.Append("<p>").Append(Enc(My.Application.Info.Title & " " & My.Application.Info.Version.ToString & " - " & Now)).Append("</p></body></html>")
 
-        Dim folder As String = If(project.Path = "", My.Application.Info.DirectoryPath, project.Path)
-        Dim name As String = New Agent().EscapeFileName(project.Name)
-        If project.CreateProjectFolder AndAlso project.Path <> "" Then folder = IO.Path.Combine(folder, name)
+        Dim agent As New Agent With {.Settings = New Synchronisation With {.LogFilePath = ""}}
+        Dim folder As String = agent.DetermineLogFileDirectory(project)
+        If folder = "" Then folder = My.Application.Info.DirectoryPath
         IO.Directory.CreateDirectory(folder)
-        Dim file As String = IO.Path.Combine(folder, name & "_Configuration.html")
+        Dim file As String = IO.Path.Combine(folder, agent.EscapeFileName(project.Name) & "_Configuration.html")
         Dim sw As IO.StreamWriter = IO.File.CreateText(file)
         sw.Write(html.ToString)
         sw.Close()

@@ -328,11 +328,7 @@ Partial Public Class LDAPSync
 
 
     Private Sub KryptonContextMenuItem3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSupport.Click
-        Try
-            System.Diagnostics.Process.Start(SOLVERIX.GUI.Customization.SupportURL)
-        Catch ex As Exception
-            SOLVERIX.Common.MsgBox(Me, ex.Source & ":" & ex.Message, MessageBoxButtons.OK, "", Nothing, Nothing)
-        End Try
+        System.Diagnostics.Process.Start(SOLVERIX.GUI.Customization.SupportURL)
     End Sub
 
 #End Region

@@ -27,7 +27,6 @@ Partial Public Class Agent
             OpenLogFile()
             LicenceAllowsCommit()
             RunHistoryItem.CommitChanges = Settings.CommitChanges
-            _scriptControl = New MSScriptControl.ScriptControl With {.Language = "VBScript"}
             If result < enumProcessingOptions.StopProcessingCurrentDestinationDirectory Then result = ProcessBusinessRules(enumEvent.General_BeforeStartingSynchronizationProject, Nothing, Nothing)
             If result < enumProcessingOptions.StopProcessingCurrentDestinationDirectory Then result = RunSteps()
         Catch ex As Exception
@@ -152,10 +151,14 @@ Partial Public Class Agent
             LogToFile(ex.Message)
         End Try
         SendMail(tmpText, tmpHTML)
-        If Settings.CompressLogFile = Synchronisation.enumCompressionOptions.CompressDeleteOriginal AndAlso _currentLogFile <> "" Then
-            IO.File.Delete(_currentLogFile)
-            RunHistoryItem.LogFilePath = _currentLogFile & ".gz"
-        End If
+        Try
+            If Settings.CompressLogFile = Synchronisation.enumCompressionOptions.CompressDeleteOriginal AndAlso IO.File.Exists(_currentLogFile & ".gz") Then
+                IO.File.Delete(_currentLogFile)
+                RunHistoryItem.LogFilePath = _currentLogFile & ".gz"
+            End If
+        Catch ex As Exception
+            LogToFile(ex.Message)
+        End Try
         SynchronisationProject.RunHistory.Add(RunHistoryItem)
         _currentLogFile = Nothing
         RaiseEvent StatusChanges(enumStatus.Finished, Settings.Name)

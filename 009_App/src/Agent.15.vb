@@ -32,7 +32,7 @@ Partial Public Class Agent
                             Dim target As String = CStr(rule.Instruction)
                             If Not target.Contains("://") Then target = "LDAP://" & conn.DirectoryServer & "/" & target
                             LogToFile("Business rule " & rule.Name & ": moving " & objectName & " to " & target)
-                            If LicenceAllowsCommit() Then destObject.MoveTo(authDirectoryEntry(target, conn.User, conn.Password, conn.BindingOptions))
+                            If LicenceAllowsCommit() Then destObject.MoveTo(authDirectoryEntry(target, conn.User, conn.Password, conn.BindingOptions)) : ProjectFiles.objectHandled += 1
                         End If
                 End Select
                 If rule.ReportingOptions IsNot Nothing Then

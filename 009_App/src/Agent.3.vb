@@ -136,7 +136,8 @@ Partial Public Class Agent
             End Try
 
             ' Makes the target available to scripts as destObj (Mono's DirectoryEntry has no
-            ' NativeObject), in the script control emptied for this object.
+            ' NativeObject), in the script control emptied for this object. False keeps its
+            ' members out of the script's global namespace.
             PrepareScript(searchResult, destObject)
 
             If AttributeSingularityFulfilled(searchResult, destObject, destConnection) Then

@@ -21,7 +21,7 @@ Namespace My
                 If s.Enabled Then
                     Synch.Settings = s
                     Dim result As enumProcessingOptions = Synch.RunSynchronisation(True, run(1))
-                    objectHandled += Synch.RunHistoryItem.CounterCreated + Synch.RunHistoryItem.CounterChanged + Synch.RunHistoryItem.CounterDelete
+                    objectHandled = ProjectFiles.objectHandled
                     If result = enumProcessingOptions.StopAll Then Exit For
                 End If
             Next
