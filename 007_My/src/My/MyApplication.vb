@@ -32,6 +32,8 @@ Namespace My
         Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As ApplicationServices.UnhandledExceptionEventArgs)
             SOLVERIX.Common.SOLVERIXLog.TraceException("Application", e.Exception, 0, "")
             MessageBox.Show(e.Exception.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The user goes on with the open project.
+            e.ExitApplication = False
         End Sub
 
     End Class
