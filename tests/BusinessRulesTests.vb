@@ -79,12 +79,18 @@ Public Class BusinessRulesTests
             .SourceValue = "srcObj.Read(""givenName"") & "" "" & srcObj.Read(""sn"")"})
         ' The return function as the template gives it.
         agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "title", .MappingType = AttributeMappingBase.MappingTypes.VBScriptReturnFunction})
+        ' The target under both of its names, holding the values mapped before.
+        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "description", .MappingType = AttributeMappingBase.MappingTypes.VBScript,
+            .SourceValue = "destObject.Properties(""cn"").Value & ""/"""})
+        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "initials", .MappingType = AttributeMappingBase.MappingTypes.VBScript,
+            .SourceValue = "UCase(destObj.Properties(""sn"").Value)"})
 
         Provision(agent, "ann")
         Dim ann = ldap.Entry("cn=ann," & dst)
 
         Assert.Equal("ANN nna", ann.Properties("displayName").Value)
         Assert.Equal("ann", ann.Properties("title").Value)
+        Assert.Equal({"ann/", "NNA"}, {ann.Properties("description").Value, ann.Properties("initials").Value})
     End Sub
 
     <Fact>

@@ -72,13 +72,16 @@ Partial Public Class Agent
     End Function
 
     ''' <summary>
-    ''' The run's script control, emptied of the last script's code and objects, holding this object as srcObj and destObj.
+    ''' The run's script control, emptied of the last script's code and objects, holding this object as srcObj, and the target as destObject and destObj.
     ''' </summary>
     Private Function PrepareScript(ByVal searchResult As DirectoryServices.SearchResult, ByVal destObject As DirectoryServices.DirectoryEntry) As MSScriptControl.ScriptControl
         If _scriptControl Is Nothing Then _scriptControl = New MSScriptControl.ScriptControl With {.Language = "VBScript"}
         _scriptControl.Reset()
         If searchResult IsNot Nothing Then _scriptControl.AddObject("srcObj", New DEWrapper(searchResult), False)
-        If destObject IsNot Nothing Then _scriptControl.AddObject("destObj", destObject, False)
+        If destObject IsNot Nothing Then
+            _scriptControl.AddObject("destObject", destObject, False)
+            _scriptControl.AddObject("destObj", destObject, False)
+        End If
         Return _scriptControl
     End Function
 

@@ -135,9 +135,9 @@ Partial Public Class Agent
                 destObject.RefreshCache()
             End Try
 
-            ' Makes the target available to scripts as destObj (Mono's DirectoryEntry has no
-            ' NativeObject), in the script control emptied for this object. False keeps its
-            ' members out of the script's global namespace.
+            ' Makes the target available to scripts as destObject and destObj (the entry itself: Mono's
+            ' NativeObject throws NotImplementedException), in the script control emptied for this
+            ' object. False keeps its members out of the script's global namespace.
             PrepareScript(searchResult, destObject)
 
             If AttributeSingularityFulfilled(searchResult, destObject, destConnection) Then
