@@ -51,7 +51,7 @@ Partial Public Class LDAPSync
     ''' The project file and type override ("", F, D or FD) of a command line "/RUN "project file" [F|D|FD]",
     ''' or Nothing for any other command line.
     ''' </summary>
-    Public Shared Function RunArguments(ByVal args As IList(Of String)) As String()
+    Friend Shared Function RunArguments(ByVal args As IList(Of String)) As String()
         If args.Count < 2 OrElse args(0) <> "/RUN" Then Return Nothing
         Return {args(1), If(args.Count > 2, UCase(args(2)), "")}
     End Function
