@@ -109,6 +109,8 @@ Public Class EngineRunTests
         Assert.True(mail.Wait(20000))
         Assert.Contains("People - CriticalError", mail.Result)
         Assert.Contains(Path.GetFileName(item.LogFilePath) & ".gz", mail.Result)
+        ' The sent mail has let go of its attachment.
+        File.Open(item.LogFilePath & ".gz", FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
     End Sub
 
     <Fact>

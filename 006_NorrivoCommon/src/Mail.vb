@@ -46,7 +46,7 @@ Public Class Mail
 
         ' Add recipients...
         For Each currentRecipientTo In RecipientTo
-            mailMessage.To.Add(currentRecipientTo)
+            If currentRecipientTo.Trim() <> "" Then mailMessage.To.Add(currentRecipientTo)
         Next
 
         mailMessage.Subject = Subject
@@ -77,7 +77,13 @@ Public Class Mail
 
         ' N.B. Send to REAL mailServer here
         If User <> "" Then client.Credentials = New System.Net.NetworkCredential(User, Password) Else client.UseDefaultCredentials = True
-        client.Send(mailMessage)
+        Try
+            client.Send(mailMessage)
+        Finally
+            mailMessage.Attachments.Dispose()
+            mailMessage.Dispose()
+            client.Dispose()
+        End Try
         Return True
 
     End Function 'SendMail
