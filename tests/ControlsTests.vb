@@ -29,4 +29,13 @@ Public Class ControlsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SettingCheckedOnATriStateNodeShowsTheStateImageOfItsState()
+        Dim node As New Norrivo.Common.TriStateTreeNode With {.CheckState = CheckState.Indeterminate}
+        node.Checked = True
+        Assert.Equal(CInt(CheckState.Checked), node.StateImageIndex)
+        node.Checked = False
+        Assert.Equal(CInt(CheckState.Unchecked), node.StateImageIndex)
+    End Sub
+
 End Class
