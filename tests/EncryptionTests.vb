@@ -16,4 +16,22 @@ Public Class EncryptionTests
         Assert.Equal("", encryption.DecryptData(noCipher, ""))
     End Sub
 
+    <Fact>
+    Public Sub APreferenceFirstKeptInMemoryAndThenSavedToPersistIsWrittenToTheFile()
+        Dim prefs = Path.Combine(Path.GetTempPath(), "prefs-" & Guid.NewGuid().ToString("N") & ".dat")
+        Try
+            Norrivo.Common.UserPreferences.FetchPreferences(prefs)
+            Norrivo.Common.UserPreferences.SavePreference("Window", "left", False)
+            Norrivo.Common.UserPreferences.SavePreference("Window", "left", True)
+            Norrivo.Common.UserPreferences.SavePreference("Size", 1, False)
+            Norrivo.Common.UserPreferences.SavePreference("Size", 2, True)
+            Norrivo.Common.UserPreferences.SavePreferences(prefs)
+            Norrivo.Common.UserPreferences.FetchPreferences(prefs)
+            Assert.Equal("left", Norrivo.Common.UserPreferences.GetPreference("Window", ""))
+            Assert.Equal(2, Norrivo.Common.UserPreferences.GetPreference("Size", 0))
+        Finally
+            File.Delete(prefs)
+        End Try
+    End Sub
+
 End Class

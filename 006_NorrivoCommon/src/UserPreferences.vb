@@ -167,6 +167,7 @@ Public Class UserPreferences
             If m_Preferences.ContainsKey(hash) Then
                 'Existing setting
                 setting = CType(m_Preferences(hash), SettingData)
+                If Persist Then setting.Persist = True
                 If setting.Value = strValue Then
                     'Already same as current value, nothing to do.
                     Return
@@ -250,6 +251,7 @@ Public Class UserPreferences
             Try
                 data = CType(formatter.Deserialize(fs), UserPreferences.PersistData())
             Catch ex As Exception
+                fs.Close()
                 Throw New Exception("Unable to deserialize: " & ex.Message, ex)
             End Try
 
