@@ -36,31 +36,31 @@ Public Class TreeStateTreeView
     Dim rct As New Rectangle(0, 0, StateImageList.ImageSize.Width, StateImageList.ImageSize.Height)
     With StateImageList.ImageSize
       Dim bmp As New Bitmap(.Width, StateImageList.ImageSize.Height)
-      Using grfx As Graphics = Graphics.FromImage(bmp)
-        ' Without visual styles, classic check boxes are drawn, with the pushed look standing in for
-        ' the mixed state.
-        If rndr Is Nothing Then
-          ControlPaint.DrawMixedCheckBox(grfx, rct, ButtonState.Normal)
-        Else
-          rndr.SetParameters(VisualStyles.VisualStyleElement.Button.CheckBox.UncheckedNormal)
-          rndr.DrawBackground(grfx, rct)
-        End If
-        StateImageList.Images.Add(bmp, Color.Transparent)
-        If rndr Is Nothing Then
-          ControlPaint.DrawMixedCheckBox(grfx, rct, ButtonState.Checked)
-        Else
-          rndr.SetParameters(VisualStyles.VisualStyleElement.Button.CheckBox.CheckedNormal)
-          rndr.DrawBackground(grfx, rct)
-        End If
-        StateImageList.Images.Add(bmp, Color.Transparent)
-        If rndr Is Nothing Then
-          ControlPaint.DrawMixedCheckBox(grfx, rct, ButtonState.Pushed)
-        Else
-          rndr.SetParameters(VisualStyles.VisualStyleElement.Button.CheckBox.MixedNormal)
-          rndr.DrawBackground(grfx, rct)
-        End If
-        StateImageList.Images.Add(bmp, Color.Transparent)
-      End Using
+      Dim grfx As Graphics = Graphics.FromImage(bmp)
+      ' Without visual styles, classic check boxes are drawn, with the pushed look standing in for
+      ' the mixed state.
+      If rndr Is Nothing Then
+        ControlPaint.DrawMixedCheckBox(grfx, rct, ButtonState.Normal)
+      Else
+        rndr.SetParameters(VisualStyles.VisualStyleElement.Button.CheckBox.UncheckedNormal)
+        rndr.DrawBackground(grfx, rct)
+      End If
+      StateImageList.Images.Add(bmp, Color.Transparent)
+      If rndr Is Nothing Then
+        ControlPaint.DrawMixedCheckBox(grfx, rct, ButtonState.Checked)
+      Else
+        rndr.SetParameters(VisualStyles.VisualStyleElement.Button.CheckBox.CheckedNormal)
+        rndr.DrawBackground(grfx, rct)
+      End If
+      StateImageList.Images.Add(bmp, Color.Transparent)
+      If rndr Is Nothing Then
+        ControlPaint.DrawMixedCheckBox(grfx, rct, ButtonState.Pushed)
+      Else
+        rndr.SetParameters(VisualStyles.VisualStyleElement.Button.CheckBox.MixedNormal)
+        rndr.DrawBackground(grfx, rct)
+      End If
+      StateImageList.Images.Add(bmp, Color.Transparent)
+      grfx.Dispose()
     End With
   End Sub
 
