@@ -140,6 +140,8 @@ Partial Public Class Agent
                 ' The critical counter is raised before the rethrow, so the run history records
                 ' the failure even though the run stops here.
                 RunHistoryItem.CounterCritical += 1
+                searcher.SearchRoot.Dispose()
+                searcher.Dispose()
                 Throw New Exception(NativeBridge.DecodeString(4280) & ex.Source & NativeBridge.DecodeString(4662) & ex.Message, ex)
             End Try
 
@@ -150,11 +152,15 @@ Partial Public Class Agent
             LogToFile(NativeBridge.DecodeString(4726))
 
             RaiseEvent StatusChanges(enumStatus.ProvisioningSourceObjects, path)
-            result = SynchronizeDestination(results)
-
-            ' Results and searcher are released before the next container is queried.
-            results.Dispose()
-            searcher.Dispose()
+            Try
+                result = SynchronizeDestination(results)
+            Finally
+                ' Results, searcher and its bound root are released before the next container is
+                ' queried, also when the destination fails.
+                results.Dispose()
+                searcher.SearchRoot.Dispose()
+                searcher.Dispose()
+            End Try
 
             If DebugMode Then LogToFile(NativeBridge.DecodeString(4834))
             GC.Collect()

@@ -227,18 +227,20 @@ Partial Public Class Agent
             Return False
         ElseIf results.Count = 1 Then
             SearchedDirectoryEntry = results(0).GetDirectoryEntry
-            If destObject Is Nothing Then
-                LogToFile("isObjectValueUnique - Objekt " & SearchedDirectoryEntry.Path & " in " & TargetDirConnection.ConnectionString & " hat bereits den Wert """ & EscapeLdapFilterValue(Value) & """ im Feld """ & FieldName & """.")
-                Return False
-            ElseIf LCase(destObject.Path) = LCase(SearchedDirectoryEntry.Path) Then
-                If Settings.Verbose Then
-                    LogToFile("isObjectValueUnique - In " & strSearchLocation & " ist der Wert """ & Value & """ im Feld """ & FieldName & """ nur am Zielobjekt vorhanden.")
+            Using SearchedDirectoryEntry
+                If destObject Is Nothing Then
+                    LogToFile("isObjectValueUnique - Objekt " & SearchedDirectoryEntry.Path & " in " & TargetDirConnection.ConnectionString & " hat bereits den Wert """ & EscapeLdapFilterValue(Value) & """ im Feld """ & FieldName & """.")
+                    Return False
+                ElseIf LCase(destObject.Path) = LCase(SearchedDirectoryEntry.Path) Then
+                    If Settings.Verbose Then
+                        LogToFile("isObjectValueUnique - In " & strSearchLocation & " ist der Wert """ & Value & """ im Feld """ & FieldName & """ nur am Zielobjekt vorhanden.")
+                    End If
+                    Return True
+                Else
+                    LogToFile("isObjectValueUnique - Attribute verstößt gegen Unique Constraint. Objekt " & SearchedDirectoryEntry.Path & " in " & strSearchLocation & ": Der Wert """ & EscapeLdapFilterValue(Value) & """ ist bereits im Feld """ & FieldName & """ vorhanden.")
+                    Return False
                 End If
-                Return True
-            Else
-                LogToFile("isObjectValueUnique - Attribute verstößt gegen Unique Constraint. Objekt " & SearchedDirectoryEntry.Path & " in " & strSearchLocation & ": Der Wert """ & EscapeLdapFilterValue(Value) & """ ist bereits im Feld """ & FieldName & """ vorhanden.")
-                Return False
-            End If
+            End Using
         Else
             If Settings.Verbose Then
                 LogToFile("isObjectValueUnique - In " & TargetDirConnection.ConnectionString & " ist der Wert """ & Value & """ im Feld """ & FieldName & """ eindeutig.")

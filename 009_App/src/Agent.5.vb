@@ -115,6 +115,7 @@ Partial Public Class Agent
 
                 searcherDNBase.Dispose()
                 searcherDNBase = Nothing
+                srchRoot.Dispose()
                 searchresultcollectionDNBase.Dispose()
                 searchresultcollectionDNBase = Nothing
             End If

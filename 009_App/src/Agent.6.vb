@@ -36,6 +36,8 @@ Partial Public Class Agent
                     ' The error number is kept, and the message gets the server and field name,
                     ' but the original exception object is not passed on.
                     Err.Raise(Err.Number, , NativeBridge.DecodeString(31478) & Me.Settings.SourceConnection.DirectoryServer & NativeBridge.DecodeString(31700) & Me.Settings.DirectoryDeltaSynchronizationFieldName & NativeBridge.DecodeString(31744) & Err.Description)
+                Finally
+                    If sourceObject IsNot Nothing Then sourceObject.Dispose()
                 End Try
         End Select
 
@@ -152,7 +154,7 @@ Partial Public Class Agent
             End If
             tmpText = tmpText & Me.RunHistoryItem.CounterUniquenessConflicts & NativeBridge.DecodeString(44116)
             tmpText = tmpText & Me.RunHistoryItem.CounterError & NativeBridge.DecodeString(44282)
-            tmpText = tmpText & Me.RunHistoryItem.CounterChanged & NativeBridge.DecodeString(44332)
+            tmpText = tmpText & Me.RunHistoryItem.CounterCritical & NativeBridge.DecodeString(44332)
             tmpText = tmpText & NativeBridge.DecodeString(44400)
             ' Elapsed time as a TimeSpan string, for example "00:01:05.1234567".
             tmpText = tmpText & NativeBridge.DecodeString(44492) & (Now - Me.RunHistoryItem.RunStartDate).ToString

@@ -18,16 +18,18 @@ Public Class DirectoyConnectionDesigner
         ' is returned unedited.
         If value Is Nothing OrElse value.GetType.BaseType Is GetType(DirectoryConnection) Then
             frm = New DNSelectorForm()
-            frm.DirectoryConnection = CType(value, DirectoryConnection)
-            ' Only source connections allow container selection.
-            If TypeOf value Is SourceDirectoryConnection Then
-                frm.ContainerSelectionEnabled = True
-            End If
-            If frm.ShowDialog() = DialogResult.OK Then
-                Return frm.DirectoryConnection
-            End If
-            ' If the dialog is cancelled, the original value is kept.
-            Return value
+            Using frm
+                frm.DirectoryConnection = CType(value, DirectoryConnection)
+                ' Only source connections allow container selection.
+                If TypeOf value Is SourceDirectoryConnection Then
+                    frm.ContainerSelectionEnabled = True
+                End If
+                If frm.ShowDialog() = DialogResult.OK Then
+                    Return frm.DirectoryConnection
+                End If
+                ' If the dialog is cancelled, the original value is kept.
+                Return value
+            End Using
         End If
 
         Return value

@@ -21,18 +21,19 @@ Friend Class Helper
 
     Public Shared Sub CompressFile(ByVal path As String)
         Dim buffer As Byte()
-        Dim target As FileStream
         Dim gzip As GZipStream
-        Dim source As FileStream = File.OpenRead(path)
-        target = File.Create(path & ".gz")
-        buffer = New Byte(CInt(source.Length) - 1) {}
-        source.Read(buffer, 0, buffer.Length)
-        gzip = New GZipStream(target, CompressionMode.Compress)
-        gzip.Write(buffer, 0, buffer.Length)
-        ' Closing the gzip stream flushes the compressed data and the gzip footer.
-        gzip.Close()
-        source.Close()
-        target.Close()
+        Using source As FileStream = File.OpenRead(path)
+            Using target As FileStream = File.Create(path & ".gz")
+                buffer = New Byte(CInt(source.Length) - 1) {}
+                source.Read(buffer, 0, buffer.Length)
+                gzip = New GZipStream(target, CompressionMode.Compress)
+                gzip.Write(buffer, 0, buffer.Length)
+                ' Closing the gzip stream flushes the compressed data and the gzip footer.
+                gzip.Close()
+                source.Close()
+                target.Close()
+            End Using
+        End Using
     End Sub
 
     Public Class DNList

@@ -58,21 +58,23 @@ Friend Class CompressionUtilities
     ' Compress File With GZip
     Public Shared Sub CompressFile(ByVal path As String)
 
-        Dim sourceFile As FileStream = File.OpenRead(path)
-        Dim destinationFile As FileStream = File.Create(path & ".gz")
+        Using sourceFile As FileStream = File.OpenRead(path)
+            Using destinationFile As FileStream = File.Create(path & ".gz")
 
-        Dim buffer(CInt(sourceFile.Length - 1)) As Byte
-        sourceFile.Read(buffer, 0, buffer.Length)
+                Dim buffer(CInt(sourceFile.Length - 1)) As Byte
+                sourceFile.Read(buffer, 0, buffer.Length)
 
-        Dim output As New GZipStream(destinationFile, CompressionMode.Compress)
+                Dim output As New GZipStream(destinationFile, CompressionMode.Compress)
 
-        output.Write(buffer, 0, buffer.Length)
+                output.Write(buffer, 0, buffer.Length)
 
-        ' Closing the GZip stream first writes its final block and trailer into the destination
-        ' file.
-        output.Close()
-        sourceFile.Close()
-        destinationFile.Close()
+                ' Closing the GZip stream first writes its final block and trailer into the
+                ' destination file.
+                output.Close()
+                sourceFile.Close()
+                destinationFile.Close()
+            End Using
+        End Using
 
     End Sub
 
