@@ -98,9 +98,10 @@ Partial Public Class Agent
                 LogToFile("Searching object of class " & CStr(Settings.DestObjectClass) & " by " & CStr(Settings.DestObjectCategoryRDNAttributeName) & "=" & EscapeRDN(destValue))
             End If
             Try
-                ' Children.Find throws when nothing matches, so not found becomes Nothing here.
+                ' Children.Find throws when nothing matches (Mono returns Nothing), so not found
+                ' becomes Nothing here; a server, network or access error goes to the caller.
                 objFound = CType(destContainer.Children.Find(Settings.DestObjectCategoryRDNQualifier & "=" & EscapeRDN(destValue), Settings.DestObjectClass), DirectoryEntry)
-            Catch ex As Exception
+            Catch ex As DirectoryServicesCOMException When ex.ErrorCode = &H80072030
                 objFound = Nothing
                 LogToFile("Object not found in the destination container")
             End Try

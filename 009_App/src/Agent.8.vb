@@ -253,7 +253,7 @@ Partial Public Class Agent
                             End If
                             objResult = GetAllAttributeValues(obj.GetDirectoryEntry(), PropertyName)
                             If DebugMode Then
-                                LogToFile("Anzahl gelesener Werte: " & CStr(UBound(objResult) + 1) & ".")
+                                LogToFile("Anzahl gelesener Werte: " & CStr(objResult.Count) & ".")
                             End If
                         ElseIf obj.Properties(PropertyName).Count > 1 Then
                             ReDim values(obj.Properties(PropertyName).Count - 1)

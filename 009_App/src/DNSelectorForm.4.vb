@@ -37,7 +37,8 @@ Partial Public Class DNSelectorForm
     End Sub
 
     Private Sub txtPWD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPWD.TextChanged
-        If txtPWD.Text = lastPWD Then
+        ' Binary comparison: a password that differs only in case is a change.
+        If StrComp(txtPWD.Text, lastPWD, CompareMethod.Binary) = 0 Then
             Dirty = False
         Else
             Dirty = True

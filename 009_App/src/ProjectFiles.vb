@@ -189,8 +189,9 @@ Public Module ProjectFiles
                 Else
                     Dim _appFound As Boolean = False
 
-                    ' validVersions also serves as the list of accepted application names.
-                    For Each _application As String In validVersions
+                    ' validVersions also serves as the list of accepted application names; without
+                    ' it no other name is accepted.
+                    For Each _application As String In If(validVersions, New String() {})
                         If objSP.Synchronisations(0).Application.ToLower = _application.ToLower Then
                             _appFound = True
                             Exit For

@@ -27,6 +27,13 @@ Public Class Synchronisations
 
     End Sub
 
+    Protected Overrides Sub SetItem(ByVal index As Integer, ByVal item As Synchronisation)
+
+        MyBase.SetItem(index, item)
+        RaiseEvent Changed()
+
+    End Sub
+
     ''' <summary>
     ''' Re-keying raises no Changed event.
     ''' </summary>
