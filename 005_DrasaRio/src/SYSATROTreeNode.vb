@@ -52,9 +52,16 @@ Public Class SYSATROTreeNode
             Next
         Catch e2 As Exception
             Me.TreeView.Cursor = Cursors.Default
+            ' A failed enumeration is shown; the node keeps only its placeholder, stays closed and
+            ' unloaded, so the next expand loads it again.
+            MsgBox(e2.Message)
+            Do While Me.Nodes.Count > 1
+                Me.LastNode.Remove()
+            Loop
+            e.Cancel = True
+            Exit Sub
         End Try
-        ' Drops the "Empty" placeholder, which the setter added before any real child. This also
-        ' runs after a failed enumeration, so the node is still marked loaded.
+        ' Drops the "Empty" placeholder, which the setter added before any real child.
         Me.FirstNode.Remove()
         Me._boLoaded = True
         Me.TreeView.Cursor = Cursors.Default

@@ -104,13 +104,15 @@ Public Class SYSATROListView
             Me.Items.Clear()
             Dim srcItem As System.DirectoryServices.SearchResult
 
-            For Each srcItem In mySearcher.FindAll()
-                mCount += 1
+            Using results As System.DirectoryServices.SearchResultCollection = mySearcher.FindAll()
+                For Each srcItem In results
+                    mCount += 1
 
-                newItem = New SYSATROListViewItem()
-                Me.Items.Add(newItem)
-                newItem.DirectoryEntry = srcItem.GetDirectoryEntry
-            Next
+                    newItem = New SYSATROListViewItem()
+                    Me.Items.Add(newItem)
+                    newItem.DirectoryEntry = srcItem.GetDirectoryEntry
+                Next
+            End Using
         Catch ex As System.Exception
             MsgBox(ex.Message)
         End Try
