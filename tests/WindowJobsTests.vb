@@ -66,4 +66,62 @@ Public Class WindowJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub HistoryButtonsAreDisabledWhenTheListIsEmptiedOrRebuilt()
+        Using form As New LDAPSync
+            form.Show()
+            Dim project As New SynchronisationProject
+            project.RunHistory.Add(New RunHistoryItem)
+            project.RunHistory.Add(New RunHistoryItem)
+            form.SynchronisationProject = project
+            CallByName(form.Controls.Find("grpHistory", True).Single(), "Collapsed", CallType.Let, False)
+            Dim list = CType(form.Controls.Find("lstvwRunHistory", True).Single(), ListView)
+            Dim buttons = {"btnDetails", "btnOpenLog", "btnDelete", "btnDeleteHistory"}.Select(Function(n) CType(form.Controls.Find(n, True).Single(), Button)).ToArray()
+            Dim yes As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler yes.Tick, Sub()
+                                     For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
+                                         box.DialogResult = DialogResult.Yes
+                                     Next
+                                 End Sub
+            list.Items(0).Selected = True
+            Assert.True(buttons.All(Function(b) b.Enabled))
+            buttons(3).PerformClick()
+            Assert.Empty(project.RunHistory)
+            Assert.False(buttons.Any(Function(b) b.Enabled))
+            ' A run rebuilds the list (UpdateRunHistory) with no row selected.
+            project.RunHistory.Add(New RunHistoryItem)
+            form.UpdateRunHistory()
+            list.Items(0).Selected = True
+            form.UpdateRunHistory()
+            Assert.False(buttons.Any(Function(b) b.Enabled))
+            yes.Dispose()
+        End Using
+    End Sub
+
+    Private Shared Function Buttons(c As Control) As IEnumerable(Of Button)
+        Return c.Controls.OfType(Of Button).Concat(c.Controls.Cast(Of Control).SelectMany(AddressOf Buttons))
+    End Function
+
+    <Fact>
+    Public Sub NewProjectKeepsTheChangedProjectOpenWhenSavingItFails()
+        Using form As New LDAPSync
+            form.Show()
+            Dim project As New SynchronisationProject With {.Name = "Unsaved"}
+            form.SynchronisationProject = project
+            form.FilePath = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"), "project.adsp")
+            form.Dirty = True
+            Dim yes As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler yes.Tick, Sub()
+                                     For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
+                                         box.DialogResult = DialogResult.Yes
+                                     Next
+                                 End Sub
+            ' Yes to "save the changes?", then the save fails in the missing folder.
+            Buttons(form).First(Function(b) b.Text = "New" & vbLf & "sync project").PerformClick()
+            Assert.Same(project, form.SynchronisationProject)
+            Assert.True(form.Dirty)
+            yes.Dispose()
+        End Using
+    End Sub
+
 End Class

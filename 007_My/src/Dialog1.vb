@@ -45,7 +45,7 @@ Public Class Dialog1
                     TaskSynchronization.TaskDescription = "1 of 1"
                 End If
 
-                currentTask.TaskDescription = "Finished."
+                If currentTask.TaskDescription <> "Finished with errors." Then currentTask.TaskDescription = "Finished."
                 TaskSynchronization.ProgressBarVisible = False
                 TaskSynchronization.TimeText = ""
 
@@ -132,7 +132,7 @@ Public Class Dialog1
                 TaskSynchronization.StepExtraText = Description
 
         End Select
-        currentTask.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.InProgress
+        If Value <> Agent.enumStatus.NoProcessing Then currentTask.Status = Norrivo.Controls.Windows.Forms.Task.enumStatus.InProgress
 
 
     End Sub

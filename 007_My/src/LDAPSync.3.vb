@@ -116,7 +116,10 @@ Partial Public Class LDAPSync
             Dim ser As System.Xml.Serialization.XmlSerializer
             ser = New System.Xml.Serialization.XmlSerializer(GetType(Synchronisation))
 
-            Dim NewSynch As Synchronisation = CType(ser.Deserialize(System.Xml.XmlReader.Create(FileName)), Synchronisation)
+            Dim NewSynch As Synchronisation
+            Using reader As System.Xml.XmlReader = System.Xml.XmlReader.Create(FileName)
+                NewSynch = CType(ser.Deserialize(reader), Synchronisation)
+            End Using
 
             ' A clash is checked in both the project collection and the list view keys, because
             ' the list item added below is keyed by uniqueID.
@@ -157,7 +160,7 @@ Partial Public Class LDAPSync
 
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             SaveSettingsFiles(SaveFileDialog1.FileName)
-            Return True
+            Return Not Dirty
         Else
 
             Return False
@@ -342,14 +345,16 @@ Partial Public Class LDAPSync
 
                     If Result = MsgBoxResult.Yes Then
                         SaveSettingsFiles(FilePath)
+                        ' A failed save leaves the project dirty, and it stays open with its changes.
+                        If Dirty Then Return False
                     ElseIf Result = MsgBoxResult.Cancel Then
                         Return False
                     End If
                 Else
                     Result = Common.MsgBox(Me, "Your Synchronisation Project File has been changed. Do you want to save the changes?".Translate, MessageBoxButtons.YesNoCancel)
                     If Result = MsgBoxResult.Yes Then
-                        ' The save dialog's result decides the close. Cancelling it returns False
-                        ' and the project stays open.
+                        ' The save dialog's result decides the close. Cancelling it or a failed
+                        ' save returns False and the project stays open.
                         Return SaveAs()
 
                     ElseIf Result = MsgBoxResult.Cancel Then
@@ -365,7 +370,8 @@ Partial Public Class LDAPSync
     End Function
 
     Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing is cancelled when the user cancels the save prompt or the Save As dialog.
+        ' Closing is cancelled when the user cancels the save prompt or the Save As dialog, or
+        ' when the save fails.
         e.Cancel = Not CloseFile()
 
 

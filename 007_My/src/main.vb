@@ -30,8 +30,10 @@ Partial Public Class LDAPSync
 
 #Region "Run History"
     Public Sub UpdateRunHistory()
-        ' Rows are cleared first so rebuilding does not duplicate entries.
+        ' Rows are cleared first so rebuilding does not duplicate entries. Clear raises no
+        ' SelectedIndexChanged, so the row buttons are set for the now empty selection here.
         lstvwRunHistory.Items.Clear()
+        lstvwRunHistory_SelectedIndexChanged(Nothing, New System.EventArgs)
 
         Dim i As ListViewItem
         For Each HistItem As RunHistoryItem In Me.mSynchronisationProject.RunHistory
@@ -91,6 +93,7 @@ Partial Public Class LDAPSync
             ' The project collection and the list view are cleared together so they stay aligned.
             Me.SynchronisationProject.RunHistory.Clear()
             Me.lstvwRunHistory.Items.Clear()
+            lstvwRunHistory_SelectedIndexChanged(Nothing, New System.EventArgs)
             Me.Dirty = True
         End If
     End Sub
@@ -154,7 +157,7 @@ Partial Public Class LDAPSync
             If Not (LogPopUp Is Nothing) Then
                 LogPopUp.CurrentObject = objectpath
             End If
-        Else
+        ElseIf Not LogPopUp Is Nothing Then
             ' A total of 0 or less is shown as 0 of 0, with only the object path updated.
             LogPopUp.Maximum = 0
             LogPopUp.Value = 0
