@@ -45,4 +45,13 @@ Public Class ConnectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BrowserConnectWithNoConnectionSelectedDoesNothing()
+        Using b As New Browser.Browser()
+            b.Show()
+            Ctl(Of ToolStrip)(b, "ToolStrip1").Items("btnConnect").PerformClick()
+            Assert.Null(b.CurrentConnection)
+        End Using
+    End Sub
+
 End Class

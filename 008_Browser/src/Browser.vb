@@ -47,9 +47,10 @@ Public Class Browser
     ''' </summary>
     Private Sub SysatroListView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SysatroListView1.DoubleClick
         If SysatroListView1.SelectedDirectoryEntry IsNot Nothing Then
-            Dim P As New Properties()
-            P.DirEntry = SysatroListView1.SelectedDirectoryEntry
-            P.ShowDialog()
+            Using P As New Properties()
+                P.DirEntry = SysatroListView1.SelectedDirectoryEntry
+                P.ShowDialog()
+            End Using
 
         End If
 
@@ -98,7 +99,8 @@ Public Class Browser
 
     Private Sub btnConnect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnConnect.Click
         ' xx is read at the combo box's SelectedIndex, so its items must be kept in the same order
-        ' as lstConnections. With nothing selected the index is -1.
+        ' as lstConnections. With nothing selected the index is -1 and there is nothing to connect to.
+        If lstConnections.SelectedIndex = -1 Then Exit Sub
         CurrentConnection = New Connection(xx.Item(lstConnections.SelectedIndex).ConnectionString, xx.Item(lstConnections.SelectedIndex).User, xx.Item(lstConnections.SelectedIndex).Password, xx.Item(lstConnections.SelectedIndex).BindingOptions)
 
     End Sub

@@ -64,33 +64,34 @@ Public Class Properties
                 Dim s2 As String = Mid(mDirEntry.Path, 1, start_must - 1) & "/cn="
                 Dim s3 As String = ",cn=Microsoft DMD," & Mid(mDirEntry.Path, ou_start, Len(mDirEntry.Path))
                 Dim s As String = s2 & mDirEntry.SchemaClassName & s3
-                Dim de As New DirectoryEntry(s, mDirEntry.Username, "<password>", AuthenticationTypes.None)
+                Using de As New DirectoryEntry(s, mDirEntry.Username, "<password>", AuthenticationTypes.None)
 
-                ' mShowValues is not consulted in either fallback, so every schema attribute is
-                ' listed. Mandatory ones are coloured blue.
-                For Each ss As String In de.Properties("must-contain")
-                    Dim it As New ListViewItem(ss)
-                    it.SubItems(0).Text = ss
-                    it.ForeColor = Drawing.Color.Blue
+                    ' mShowValues is not consulted in either fallback, so every schema attribute is
+                    ' listed. Mandatory ones are coloured blue.
+                    For Each ss As String In de.Properties("must-contain")
+                        Dim it As New ListViewItem(ss)
+                        it.SubItems(0).Text = ss
+                        it.ForeColor = Drawing.Color.Blue
 
-                    Try
+                        Try
 
-                        ' If the value cannot be read, the row keeps only its name column.
-                        it.SubItems.Add(GetValue(ss, mDirEntry))
-                    Catch ex2 As Exception
-                    End Try
-                    Me.ListView1.Items.Add(it)
-                Next
-                For Each ss As String In de.Properties("may-contain")
-                    Dim it As New ListViewItem(ss)
-                    it.SubItems(0).Text = ss
-                    Try
+                            ' If the value cannot be read, the row keeps only its name column.
+                            it.SubItems.Add(GetValue(ss, mDirEntry))
+                        Catch ex2 As Exception
+                        End Try
+                        Me.ListView1.Items.Add(it)
+                    Next
+                    For Each ss As String In de.Properties("may-contain")
+                        Dim it As New ListViewItem(ss)
+                        it.SubItems(0).Text = ss
+                        Try
 
-                        it.SubItems.Add(GetValue(ss, mDirEntry))
-                    Catch ex2 As Exception
-                    End Try
-                    Me.ListView1.Items.Add(it)
-                Next
+                            it.SubItems.Add(GetValue(ss, mDirEntry))
+                        Catch ex2 As Exception
+                        End Try
+                        Me.ListView1.Items.Add(it)
+                    Next
+                End Using
                 Exit Sub
             Catch ex2 As Exception
                 Try
@@ -132,11 +133,12 @@ Public Class Properties
 
         Dim o As Object = dirEntry.Properties(propertyName).Value
         If o Is Nothing Then Return o
-        ' This is late bound. COM values with HighPart and LowPart are combined, e.g. HighPart 1,
-        ' LowPart 5 gives 4294967301. Any other COM object gives "__comObject".
+        ' This is late bound. COM values with HighPart and LowPart are combined as a whole number,
+        ' LowPart unsigned, e.g. HighPart 1, LowPart 5 gives 4294967301. Any other COM object gives
+        ' "__comObject".
         If o.GetType.IsMarshalByRef = True Then
             Try
-                Return (o.HighPart * 2 ^ 32 + o.LowPart)
+                Return ((CLng(o.HighPart) << 32) Or (CLng(o.LowPart) And &HFFFFFFFFL))
             Catch ex As Exception
                 Return "__comObject"
             End Try
@@ -189,7 +191,7 @@ Public Class Properties
             ElseIf IsArray(o) = True Then
                 If TypeOf o(0) Is String Then
                     x = New StringArray(ListView1.SelectedItems(0).Text)
-                    x.Value = Split(Join(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value, "*"), "*")
+                    x.Value = CType(o, System.Array).Cast(Of Object).Select(Function(v) CStr(v)).ToArray()
                 ElseIf TypeOf o(0) Is Boolean Then
                     x = New BoolArrayProp(ListView1.SelectedItems(0).Text)
                     Dim ob(CType(o, System.Array).Length - 1) As Boolean
