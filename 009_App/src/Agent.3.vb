@@ -162,8 +162,8 @@ Partial Public Class Agent
             ' update.
             If Settings.SynchronisationType <> Synchronisation.enumSynchronisationType.FullSynch Then
                 ' Val compares numerically. For example, "1000" beats "999", which a string
-                ' comparison would reverse.
-                If Val(destObjID) > Val(Me.RunHistoryItem.HighestCommitedUSN) Then
+                ' comparison would reverse. Date markers (whenChanged) compare as dates.
+                If If(IsDate(destObjID) AndAlso IsDate(Me.RunHistoryItem.HighestCommitedUSN), CDate(destObjID) > CDate(Me.RunHistoryItem.HighestCommitedUSN), Val(destObjID) > Val(Me.RunHistoryItem.HighestCommitedUSN)) Then
                     If DebugMode Then
                         LogToFile("SynchronizeSourceToTarget: Delta change indicator " & destObjID & " is higher than highest committed USN " & Me.RunHistoryItem.HighestCommitedUSN & ", storing new value.")
                     End If

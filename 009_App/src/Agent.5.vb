@@ -142,22 +142,22 @@ Partial Public Class Agent
                                               Settings.SourceConnection.BindingOptions)
             End If
 
-            'get the unique identifying mapping for the class of the source object
-            sSchemaClassName = srchRoot.SchemaClassName.ToLower()
-            ' Objects whose class has no unique identifying mapping are skipped and not cached.
-            If Not Settings.ObjectUniqueIdentifyingAttributeMapping.ContainsMappingForSourceObjectClass(sSchemaClassName) Then
-                If Settings.Verbose Then
-                    LogToFile(NativeBridge.DecodeString(12458) & sSchemaClassName & NativeBridge.DecodeString(12572))
-                End If
-                Continue For
-            End If
-
-            ouiaDNBase = CType(Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForSourceObjectClass(sSchemaClassName), ObjectUniqueIdentifyingAttributeMapping)
-            ' This identifier is what links the source object to its counterpart. It is matched
-            ' against ouiaDNBase.DestinationField in the destination.
-            sSourceObjectIDValue = CStr(GetSourceValueForAttributeMapping(ouiaDNBase, srchRoot, destConnection))
-
             Try
+
+                'get the unique identifying mapping for the class of the source object
+                sSchemaClassName = srchRoot.SchemaClassName.ToLower()
+                ' Objects whose class has no unique identifying mapping are skipped and not cached.
+                If Not Settings.ObjectUniqueIdentifyingAttributeMapping.ContainsMappingForSourceObjectClass(sSchemaClassName) Then
+                    If Settings.Verbose Then
+                        LogToFile(NativeBridge.DecodeString(12458) & sSchemaClassName & NativeBridge.DecodeString(12572))
+                    End If
+                    Continue For
+                End If
+
+                ouiaDNBase = CType(Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForSourceObjectClass(sSchemaClassName), ObjectUniqueIdentifyingAttributeMapping)
+                ' This identifier is what links the source object to its counterpart. It is matched
+                ' against ouiaDNBase.DestinationField in the destination.
+                sSourceObjectIDValue = CStr(GetSourceValueForAttributeMapping(ouiaDNBase, srchRoot, destConnection))
 
                 'search the object within the destination
                 If mappingField.ValueDNResolvingUsingGlobalCatalog Then

@@ -114,10 +114,11 @@ Partial Public Class Agent
 
     Public Function EscapeRDN(ByVal DNPart As Object) As String
         Dim resVar As String
-        resVar = DNPart
-        If IsArray(resVar) Then
-            resVar = DNPart(0)
+        ' A multi-valued attribute gives an array; its first value names the object.
+        If IsArray(DNPart) Then
+            DNPart = DNPart(0)
         End If
+        resVar = DNPart
         resVar = Replace(resVar, """", "")
         resVar = Replace(resVar, "+", "")
         resVar = Replace(resVar, ",", "")
