@@ -92,6 +92,17 @@ Public Class ProvisioningTests
     End Sub
 
     <Fact>
+    Public Sub ADestinationAttributeWithAThousandValuesIsReadOnceAndReplaced()
+        Person(src, "pia", "sn: P", "description: new")
+        Person(dst, "pia", Enumerable.Range(0, 1000).Select(Function(i) "description: d" & i).Append("sn: P").ToArray())
+        Dim agent = NewAgent(True)
+        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "description", .SourceValue = "description"})
+        Dim sync = Task.Run(Sub() agent.SynchronizeSourceToTarget(Sources()(0), ldap.Entry("cn=pia," & dst), ldap.Entry(dst), agent.Settings.DestinationConnection(0)))
+        Assert.True(sync.Wait(30000))
+        Assert.Equal({"new"}, ldap.Entry("cn=pia," & dst).Properties("description").Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub PathMappingMovesTheObjectAfterBeforeMovingObject()
         Person(src, "dora", "sn: D")
         ldap.Add("dn: ou=moved," & dst, "objectClass: organizationalUnit", "ou: moved")

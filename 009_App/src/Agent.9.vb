@@ -44,7 +44,8 @@ Partial Public Class Agent
         End If
 
         ret = New ArrayList(1000)
-        ' The only exit is RefreshCache throwing. Values gathered up to that point are returned.
+        ' The loop ends when RefreshCache reports the range past the last value (currentValueVersion,
+        ' 0x80072020); any other error is passed on rather than returning part of the values.
         Do While (True)
             previousHighIndex = currentStepCount * stepWidth
             newHighIndex = ((currentStepCount + 1) * stepWidth) - 1
@@ -52,7 +53,7 @@ Partial Public Class Agent
             rangedRetrieval = [String].Format("{0};range={1}-{2}", attributeName, previousHighIndex, newHighIndex)
             Try
                 entry.RefreshCache((New String() {rangedRetrieval}))
-            Catch ex As System.Exception
+            Catch ex As System.Runtime.InteropServices.COMException When ex.ErrorCode = currentValueVersion
                 Exit Do
             End Try
             ' The values of the requested range are read back under the plain attribute name.
@@ -60,6 +61,9 @@ Partial Public Class Agent
             For Each value In currentRange
                 ret.Add(value)
             Next
+            ' A server or provider without ranged retrieval (Mono's) leaves the plain read in place,
+            ' and that read held every value.
+            If currentRange Is rangedCollection Then Exit Do
             currentStepCount = currentStepCount + 1
             ' Grows the capacity ahead of the next chunk so the list does not reallocate inside
             ' the loop.
