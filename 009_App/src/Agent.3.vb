@@ -78,8 +78,10 @@ Partial Public Class Agent
                 If ObjectDeltaChangeIndicator.ToString = "" Then
                     LogToFile("GetSourceObjectDeltaChangeIndicator: Could not retrieve delta change indicator from " & searchResult.Path & " (" & Settings.ObjectDeltaSynchronizationFieldName & ")")
                     ObjectDeltaChangeIndicator = 0
-                ElseIf Not IsNumeric(ObjectDeltaChangeIndicator) And SourceObjectIdentifier = "WHENCHANGED" Then
-                    ObjectDeltaChangeIndicator = Date.FromFileTimeUtc(ObjectDeltaChangeIndicator.HighPart * 4294967296.0 + ObjectDeltaChangeIndicator.LowPart)
+                ElseIf Runtime.InteropServices.Marshal.IsComObject(ObjectDeltaChangeIndicator) Then
+                    ' A large integer read from the entry (such as usnChanged) becomes the number the
+                    ' search result gives for it; its LowPart is signed.
+                    ObjectDeltaChangeIndicator = CLng(ObjectDeltaChangeIndicator.HighPart) * 4294967296L + (ObjectDeltaChangeIndicator.LowPart And &HFFFFFFFFL)
                 End If
 
             Catch ex As Exception
