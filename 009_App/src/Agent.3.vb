@@ -218,6 +218,7 @@ Partial Public Class Agent
 
         If TargetDirConnection.AsynchronousQuery Then CallByName(searcher, "Asynchronous", CallType.Set, True) ' late-bound: Mono's DirectorySearcher has no Asynchronous
         results = searcher.FindAll
+        Try
         If DebugMode Then
             LogToFile("isObjectValueUnique - Anzahl gefundener Objekte: " & CStr(results.Count))
         End If
@@ -247,6 +248,11 @@ Partial Public Class Agent
             End If
             Return True
         End If
+        Finally
+            results.Dispose()
+            searcher.SearchRoot.Dispose()
+            searcher.Dispose()
+        End Try
 
     End Function
 #End Region

@@ -242,6 +242,10 @@ Partial Public Class Agent
                     Me.RunHistoryItem.CounterError += 1
                 End If
 
+                searchResultCollection.Dispose()
+                searcher.SearchRoot.Dispose()
+                searcher.Dispose()
+
             Catch ex As Exception
                 ' Catching per reference lets one failing lookup leave the other references
                 ' unaffected.
