@@ -31,10 +31,11 @@ Public Class ProjectFilesTests
     <Theory>
     <InlineData("p.adse")>
     <InlineData("p.adsp")>
+    <InlineData("p-FS.xml")>
     Public Sub AFullProjectComesBackFromItsFile(name As String)
         Dim file = Path.Combine(folder, name)
         ProjectFiles.SaveProject(file, FullProject())
-        Assert.Equal(name.EndsWith(".adsp"), System.IO.File.ReadAllText(file).Contains("<Synchronisations>"))
+        Assert.Equal(Not name.EndsWith(".adse"), System.IO.File.ReadAllText(file).Contains("<Synchronisations>"))
 
         Dim p = ProjectFiles.LoadProject(file, False, validVersions)
         Assert.Equal({"Project", "two directories", "True"}, {p.Name, p.Description, p.CreateProjectFolder.ToString})
@@ -51,6 +52,10 @@ Public Class ProjectFilesTests
                      {rule.Name, rule.ProcessingEvent.ToString, rule.ProcessingOptions.ToString, rule.AdditionalCondition})
         Dim run = p.RunHistory.Single()
         Assert.Equal({s.uniqueID, "3", "Aborted"}, {run.SynchronisationID, run.CounterCreated.ToString, run.RunStatus.ToString})
+        ' A rename changes the uniqueID; RefreshKeys keys the definition by the new one.
+        s.Name = "Staff"
+        p.Synchronisations.RefreshKeys()
+        Assert.Same(s, p.Synchronisations(s.uniqueID))
     End Sub
 
     <Fact>

@@ -24,20 +24,20 @@ Public Module ProjectFiles
 
         strDN = Path
 
-        ' Contains is case-sensitive, unlike the lowered StartsWith checks below.
-        If Not strDN.Contains(_LDAP) Then
+        ' The prefixes are compared without regard to case, as the lowered path is.
+        If Not strDN.ToLower.Contains(_LDAP.ToLower) Then
             Return ""
         End If
 
-        If strDN.ToLower.StartsWith(_LDAP) Then
+        If strDN.ToLower.StartsWith(_LDAP.ToLower) Then
             strDN = strDN.Substring(_LDAP.Length)
         End If
 
-        If strDN.ToLower.StartsWith(_ADSPATH1) Then
+        If strDN.ToLower.StartsWith(_ADSPATH1.ToLower) Then
             strDN = strDN.Substring(_ADSPATH1.Length)
         End If
 
-        If strDN.ToLower.StartsWith(_ADSPATH2) Then
+        If strDN.ToLower.StartsWith(_ADSPATH2.ToLower) Then
             strDN = strDN.Substring(_ADSPATH2.Length)
         End If
 
@@ -60,15 +60,15 @@ Public Module ProjectFiles
 
 #Region "XML Project"
     ''' <summary>
-    ''' Loads a project, treating only names ending in "-NR.xml" or ".adsp" as plain XML. Throws when the
-    ''' stored version or application is not accepted, unless override is set.
+    ''' Loads a project, treating names ending in "-NR.xml", "-FS.xml" or ".adsp" as plain XML, as SaveProject
+    ''' writes them. Throws when the stored version or application is not accepted, unless override is set.
     ''' </summary>
     Public Function LoadProject(ByVal strFileName As String, Optional ByVal override As Boolean = False, Optional ByVal validVersions As String() = Nothing) As SynchronisationProject
         Dim encrypted As Boolean = False
 
         Dim objSP As SynchronisationProject
 
-        If Not strFileName.EndsWith("-NR.xml") And Not strFileName.EndsWith(".adsp") Then
+        If Not strFileName.EndsWith("-NR.xml") And Not strFileName.EndsWith("-FS.xml") And Not strFileName.EndsWith(".adsp") Then
             encrypted = True
         End If
 
@@ -226,7 +226,6 @@ Public Module ProjectFiles
 
     ''' <summary>
     ''' Writes the project encrypted unless the name ends in "-NR.xml", "-FS.xml" or ".adsp".
-    ''' LoadProject treats only "-NR.xml" and ".adsp" as plain.
     ''' </summary>
     Public Sub SaveProject(ByVal strFileName As String, ByVal SynchronisationProject As SynchronisationProject, Optional ByVal override As Boolean = False)
         Dim encrypted As Boolean = False

@@ -38,10 +38,12 @@ Public Class Synchronisations
 
     Public Overloads Sub RefreshKeys()
 
+        ' ChangeItemKey would look an item up by its new id, so the keys are built anew.
+        If Dictionary IsNot Nothing Then Dictionary.Clear()
         For Each tmp As Synchronisation In Me
             ' Keys do not follow a changed uniqueID until re-keyed here; a duplicate id makes
-            ' ChangeItemKey throw.
-            ChangeItemKey(tmp, tmp.uniqueID)
+            ' Add throw.
+            Dictionary.Add(tmp.uniqueID, tmp)
         Next
 
     End Sub
