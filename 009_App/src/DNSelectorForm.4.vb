@@ -5,9 +5,9 @@ Partial Public Class DNSelectorForm
 
     Private Sub txtServer_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtServer.TextChanged
         ' Option Compare Text already makes this comparison ignore case, so ToLower changes
-        ' nothing. Dirty reflects this field alone and overwrites what earlier edits set.
+        ' nothing. A field back at its last value leaves Dirty set while another field differs.
         If txtServer.Text.ToLower = lastServer Then
-            Dirty = False
+            Dirty = txtUser.Text <> lastUser Or txtPWD.Text <> lastPWD Or lstBindingOptions.Text <> lastBindingMethod Or txtPartition.Text.ToLower <> lastPartition
         Else
             Dirty = True
         End If
@@ -22,8 +22,8 @@ Partial Public Class DNSelectorForm
 
     Private Sub txtUser_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtUser.TextChanged
         ' A user name that differs only in case counts as unchanged.
-        If txtUser.Text = lastUser Then 'Not dirty if same as last user
-            Dirty = False
+        If txtUser.Text = lastUser Then 'Not dirty if same as last user and the other fields are unchanged
+            Dirty = txtServer.Text.ToLower <> lastServer Or txtPWD.Text <> lastPWD Or lstBindingOptions.Text <> lastBindingMethod Or txtPartition.Text.ToLower <> lastPartition
         Else
             Dirty = True
         End If
@@ -47,7 +47,7 @@ Partial Public Class DNSelectorForm
 
     Private Sub lstBindingOptions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBindingOptions.SelectedIndexChanged
         If lstBindingOptions.Text = lastBindingMethod Then
-            Dirty = False
+            Dirty = txtServer.Text.ToLower <> lastServer Or txtUser.Text <> lastUser Or txtPWD.Text <> lastPWD Or txtPartition.Text.ToLower <> lastPartition
         Else
             Dirty = True
         End If
@@ -57,7 +57,7 @@ Partial Public Class DNSelectorForm
 
     Private Sub txtPartition_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPartition.TextChanged
         If txtPartition.Text.ToLower = lastPartition Then
-            Dirty = False
+            Dirty = txtServer.Text.ToLower <> lastServer Or txtUser.Text <> lastUser Or txtPWD.Text <> lastPWD Or lstBindingOptions.Text <> lastBindingMethod
         Else
             Dirty = True
         End If
