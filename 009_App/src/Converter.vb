@@ -76,13 +76,16 @@ Public Class Converter
                     childNode.InnerText = ""
                     parentNode.AppendChild(childNode)
                 ElseIf (PropertyName = "logonhours") Then
+                    ' The logon hours come as a byte array (as text under Mono), written as base64 like
+                    ' other binary values.
                     Dim childNode As XmlElement = DOC.CreateNode(XmlNodeType.Element, "", "Value", "")
-                    childNode.InnerText = CStr(fieldValue)
+                    childNode.InnerText = If(TypeOf fieldValue Is Byte(), System.Convert.ToBase64String(CType(fieldValue, Byte())), CStr(fieldValue))
                     parentNode.AppendChild(childNode)
                 Else
                     ' Values failing this test are treated as byte arrays and stored as base64,
-                    ' and any other type makes the cast throw.
-                    If (TypeOf fieldValue Is [String] Or TypeOf fieldValue Is System.Int32 Or IsNumeric(fieldValue)) Or fieldValue.ToString = fieldValue Then
+                    ' and any other type makes the cast throw. A byte array skips the last
+                    ' comparison, which cannot compare it with a string.
+                    If (TypeOf fieldValue Is [String] Or TypeOf fieldValue Is System.Int32 Or IsNumeric(fieldValue)) OrElse (Not TypeOf fieldValue Is Byte() AndAlso fieldValue.ToString = fieldValue) Then
                         Dim childNode As XmlElement = DOC.CreateNode(XmlNodeType.Element, "", "Value", "")
                         childNode.InnerText = CStr(fieldValue)
                         parentNode.AppendChild(childNode)
