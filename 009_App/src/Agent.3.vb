@@ -78,8 +78,10 @@ Partial Public Class Agent
                 If ObjectDeltaChangeIndicator.ToString = "" Then
                     LogToFile("GetSourceObjectDeltaChangeIndicator: Could not retrieve delta change indicator from " & searchResult.Path & " (" & Settings.ObjectDeltaSynchronizationFieldName & ")")
                     ObjectDeltaChangeIndicator = 0
-                ElseIf Not IsNumeric(ObjectDeltaChangeIndicator) And SourceObjectIdentifier = "WHENCHANGED" Then
-                    ObjectDeltaChangeIndicator = Date.FromFileTimeUtc(ObjectDeltaChangeIndicator.HighPart * 4294967296.0 + ObjectDeltaChangeIndicator.LowPart)
+                ElseIf Runtime.InteropServices.Marshal.IsComObject(ObjectDeltaChangeIndicator) Then
+                    ' A large integer read from the entry (such as usnChanged) becomes the number the
+                    ' search result gives for it; its LowPart is signed.
+                    ObjectDeltaChangeIndicator = CLng(ObjectDeltaChangeIndicator.HighPart) * 4294967296L + (ObjectDeltaChangeIndicator.LowPart And &HFFFFFFFFL)
                 End If
 
             Catch ex As Exception
@@ -162,8 +164,8 @@ Partial Public Class Agent
             ' update.
             If Settings.SynchronisationType <> Synchronisation.enumSynchronisationType.FullSynch Then
                 ' Val compares numerically. For example, "1000" beats "999", which a string
-                ' comparison would reverse.
-                If Val(destObjID) > Val(Me.RunHistoryItem.HighestCommitedUSN) Then
+                ' comparison would reverse. Date markers (whenChanged) compare as dates.
+                If If(IsDate(destObjID) AndAlso IsDate(Me.RunHistoryItem.HighestCommitedUSN), CDate(destObjID) > CDate(Me.RunHistoryItem.HighestCommitedUSN), Val(destObjID) > Val(Me.RunHistoryItem.HighestCommitedUSN)) Then
                     If DebugMode Then
                         LogToFile("SynchronizeSourceToTarget: Delta change indicator " & destObjID & " is higher than highest committed USN " & Me.RunHistoryItem.HighestCommitedUSN & ", storing new value.")
                     End If
@@ -216,6 +218,7 @@ Partial Public Class Agent
 
         If TargetDirConnection.AsynchronousQuery Then CallByName(searcher, "Asynchronous", CallType.Set, True) ' late-bound: Mono's DirectorySearcher has no Asynchronous
         results = searcher.FindAll
+        Try
         If DebugMode Then
             LogToFile("isObjectValueUnique - Anzahl gefundener Objekte: " & CStr(results.Count))
         End If
@@ -247,6 +250,11 @@ Partial Public Class Agent
             End If
             Return True
         End If
+        Finally
+            results.Dispose()
+            searcher.SearchRoot.Dispose()
+            searcher.Dispose()
+        End Try
 
     End Function
 #End Region
