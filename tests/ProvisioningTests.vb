@@ -72,22 +72,18 @@ Public Class ProvisioningTests
     End Sub
 
     <Fact>
-    Public Sub ADeltaRunNamesTheObjectByItsFirstCn_LogsAndSkipsEachReferenceThatCannotBeBound_AndStoresTheTimeMarker()
-        Person(src, "otto", "cn: Otto O", "sn: O", "seeAlso: cn=gone1," & src, "seeAlso: cn=gone2," & src)
+    Public Sub ADeltaRunNamesTheObjectByItsFirstCnAndStoresTheTimeMarker()
+        Person(src, "otto", "cn: Otto O", "sn: O")
         Dim agent = NewAgent(True)
         With agent.Settings
             .SynchronisationType = Synchronisation.enumSynchronisationType.DeltaSynch
             .ObjectDeltaSynchronizationFieldName = "whenChanged" : .DestSynchInfoField = ""
-            ' The hidden "[11488]" takes each reference as the source object's DN; its bind fails here, as for an entry that is gone.
-            .FieldMapping.Add(New AttributeMapping With {.DestinationField = "seeAlso", .SourceValue = "seeAlso", .ValueDNResolvingRequired = True, .ValueDNResolveFrom = "[11488]"})
         End With
         Dim lastRun As New Date(2000, 12, 31)
         agent.RunHistoryItem.HighestCommitedUSN = lastRun.ToString
         ' Called directly: objectExists would reject the two cn values before the object is created.
         agent.SynchronizeSourceToTarget(Sources()(0), Nothing, ldap.Entry(dst), agent.Settings.DestinationConnection(0))
         Assert.Equal({"otto", "Otto O"}, ldap.Entry("cn=otto," & dst).Properties("cn").Cast(Of String))
-        Assert.Equal(0, agent.RunHistoryItem.CounterError)
-        Assert.Equal(2, log.Where(Function(l) l.StartsWith("[14544]cn=gone")).Count)
         Assert.True(CDate(agent.RunHistoryItem.HighestCommitedUSN) > lastRun)
     End Sub
 

@@ -219,18 +219,17 @@ Partial Public Class Agent
         If TargetDirConnection.AsynchronousQuery Then CallByName(searcher, "Asynchronous", CallType.Set, True) ' late-bound: Mono's DirectorySearcher has no Asynchronous
         results = searcher.FindAll
         Try
-        If DebugMode Then
-            LogToFile("isObjectValueUnique - Anzahl gefundener Objekte: " & CStr(results.Count))
-        End If
+            If DebugMode Then
+                LogToFile("isObjectValueUnique - Anzahl gefundener Objekte: " & CStr(results.Count))
+            End If
 
-        If results.Count > 1 Then
-            LogToFile("isObjectValueUnique - Mehrere Objekte in " & strSearchLocation & " haben den Wert """ & EscapeLdapFilterValue(Value) & """ im Feld """ & FieldName & """.")
-            counterStat = Me.RunHistoryItem
-            counterStat.CounterError += 1
-            Return False
-        ElseIf results.Count = 1 Then
-            SearchedDirectoryEntry = results(0).GetDirectoryEntry
-            Using SearchedDirectoryEntry
+            If results.Count > 1 Then
+                LogToFile("isObjectValueUnique - Mehrere Objekte in " & strSearchLocation & " haben den Wert """ & EscapeLdapFilterValue(Value) & """ im Feld """ & FieldName & """.")
+                counterStat = Me.RunHistoryItem
+                counterStat.CounterError += 1
+                Return False
+            ElseIf results.Count = 1 Then
+                SearchedDirectoryEntry = results(0).GetDirectoryEntry
                 If destObject Is Nothing Then
                     LogToFile("isObjectValueUnique - Objekt " & SearchedDirectoryEntry.Path & " in " & TargetDirConnection.ConnectionString & " hat bereits den Wert """ & EscapeLdapFilterValue(Value) & """ im Feld """ & FieldName & """.")
                     Return False
@@ -243,14 +242,14 @@ Partial Public Class Agent
                     LogToFile("isObjectValueUnique - Attribute verstößt gegen Unique Constraint. Objekt " & SearchedDirectoryEntry.Path & " in " & strSearchLocation & ": Der Wert """ & EscapeLdapFilterValue(Value) & """ ist bereits im Feld """ & FieldName & """ vorhanden.")
                     Return False
                 End If
-            End Using
-        Else
-            If Settings.Verbose Then
-                LogToFile("isObjectValueUnique - In " & TargetDirConnection.ConnectionString & " ist der Wert """ & Value & """ im Feld """ & FieldName & """ eindeutig.")
+            Else
+                If Settings.Verbose Then
+                    LogToFile("isObjectValueUnique - In " & TargetDirConnection.ConnectionString & " ist der Wert """ & Value & """ im Feld """ & FieldName & """ eindeutig.")
+                End If
+                Return True
             End If
-            Return True
-        End If
         Finally
+            If SearchedDirectoryEntry IsNot Nothing Then SearchedDirectoryEntry.Dispose()
             results.Dispose()
             searcher.SearchRoot.Dispose()
             searcher.Dispose()

@@ -7,7 +7,7 @@ Partial Public Class DNSelectorForm
         ' Option Compare Text already makes this comparison ignore case, so ToLower changes
         ' nothing. A field back at its last value leaves Dirty set while another field differs.
         If txtServer.Text.ToLower = lastServer Then
-            Dirty = txtUser.Text <> lastUser Or txtPWD.Text <> lastPWD Or lstBindingOptions.Text <> lastBindingMethod Or txtPartition.Text.ToLower <> lastPartition
+            Dirty = txtUser.Text <> lastUser Or StrComp(txtPWD.Text, lastPWD, CompareMethod.Binary) <> 0 Or lstBindingOptions.Text <> lastBindingMethod Or txtPartition.Text.ToLower <> lastPartition
         Else
             Dirty = True
         End If
@@ -23,7 +23,7 @@ Partial Public Class DNSelectorForm
     Private Sub txtUser_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtUser.TextChanged
         ' A user name that differs only in case counts as unchanged.
         If txtUser.Text = lastUser Then 'Not dirty if same as last user and the other fields are unchanged
-            Dirty = txtServer.Text.ToLower <> lastServer Or txtPWD.Text <> lastPWD Or lstBindingOptions.Text <> lastBindingMethod Or txtPartition.Text.ToLower <> lastPartition
+            Dirty = txtServer.Text.ToLower <> lastServer Or StrComp(txtPWD.Text, lastPWD, CompareMethod.Binary) <> 0 Or lstBindingOptions.Text <> lastBindingMethod Or txtPartition.Text.ToLower <> lastPartition
         Else
             Dirty = True
         End If
@@ -39,7 +39,7 @@ Partial Public Class DNSelectorForm
     Private Sub txtPWD_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPWD.TextChanged
         ' Binary comparison: a password that differs only in case is a change.
         If StrComp(txtPWD.Text, lastPWD, CompareMethod.Binary) = 0 Then
-            Dirty = False
+            Dirty = txtServer.Text.ToLower <> lastServer Or txtUser.Text <> lastUser Or lstBindingOptions.Text <> lastBindingMethod Or txtPartition.Text.ToLower <> lastPartition
         Else
             Dirty = True
         End If
@@ -48,7 +48,7 @@ Partial Public Class DNSelectorForm
 
     Private Sub lstBindingOptions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstBindingOptions.SelectedIndexChanged
         If lstBindingOptions.Text = lastBindingMethod Then
-            Dirty = txtServer.Text.ToLower <> lastServer Or txtUser.Text <> lastUser Or txtPWD.Text <> lastPWD Or txtPartition.Text.ToLower <> lastPartition
+            Dirty = txtServer.Text.ToLower <> lastServer Or txtUser.Text <> lastUser Or StrComp(txtPWD.Text, lastPWD, CompareMethod.Binary) <> 0 Or txtPartition.Text.ToLower <> lastPartition
         Else
             Dirty = True
         End If
@@ -58,7 +58,7 @@ Partial Public Class DNSelectorForm
 
     Private Sub txtPartition_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPartition.TextChanged
         If txtPartition.Text.ToLower = lastPartition Then
-            Dirty = txtServer.Text.ToLower <> lastServer Or txtUser.Text <> lastUser Or txtPWD.Text <> lastPWD Or lstBindingOptions.Text <> lastBindingMethod
+            Dirty = txtServer.Text.ToLower <> lastServer Or txtUser.Text <> lastUser Or StrComp(txtPWD.Text, lastPWD, CompareMethod.Binary) <> 0 Or lstBindingOptions.Text <> lastBindingMethod
         Else
             Dirty = True
         End If
