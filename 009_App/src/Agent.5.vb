@@ -246,6 +246,7 @@ Partial Public Class Agent
                 searchResultCollection.Dispose()
                 searcher.SearchRoot.Dispose()
                 searcher.Dispose()
+                srchRoot.Dispose()
 
             Catch ex As Exception
                 ' Catching per reference lets one failing lookup leave the other references
