@@ -29,4 +29,52 @@ Public Class ControlsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheWizardCollectionRaisesAddedOnceAndPassesOnTheButtonsOfAnInsertedPage()
+        Dim pages As New Norrivo.Controls.Windows.Forms.Wizard.WizardPageCollection
+        Dim added = 0, nexts = 0
+        AddHandler pages.Added, Sub(p) added += 1
+        AddHandler pages.NextButtonStateChange, Sub(p, enabled, visible) nexts += 1
+        pages.Add(New Norrivo.Controls.Windows.Forms.Wizard.WizardPage)
+        Dim inserted As New Norrivo.Controls.Windows.Forms.Wizard.WizardPage
+        pages.Insert(0, inserted)
+        inserted.ButtonNextEnabled = True
+        Assert.Equal(2, added)
+        Assert.Equal(1, nexts)
+    End Sub
+
+    <Fact>
+    Public Sub TheWizardMovesNextOnceAndStaysOnItsPages()
+        Using window As New Form()
+            Dim wizard As New Norrivo.Controls.Windows.Forms.Wizard.Wizard With {.Dock = DockStyle.Fill}
+            For i = 1 To 3
+                wizard.Pages.Add(New Norrivo.Controls.Windows.Forms.Wizard.WizardPage With {.Name = "Page" & i, .ButtonNextEnabled = True, .ButtonPreviousEnabled = True})
+            Next
+            window.Controls.Add(wizard)
+            window.Show()
+            Dim moves = 0, boxes = 0
+            AddHandler wizard.OnMoveNext, Sub(p) moves += 1
+            Dim closer As New Timer With {.Interval = 200, .Enabled = True}
+            AddHandler closer.Tick, Sub()
+                                        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot window).ToList()
+                                            boxes += 1
+                                            box.Close()
+                                        Next
+                                    End Sub
+            ' Next raises OnMoveNext once; Previous raises none, also with the navigator tree shown.
+            window.Controls.Find("NextButton", True).OfType(Of Button).Single().PerformClick()
+            Assert.Equal(1, wizard.CurrentPageIndex)
+            window.Controls.Find("PreviousButton", True).OfType(Of Button).Single().PerformClick()
+            Assert.Equal(0, wizard.CurrentPageIndex)
+            Assert.Equal(1, moves)
+            ' A page index past the last leaves the page; a start index past it starts on the last page.
+            wizard.GotoPage(3)
+            Assert.Equal(0, wizard.CurrentPageIndex)
+            wizard.StartItemIndex = 3
+            Assert.Same(wizard.Pages(2), wizard.CurrentPage)
+            closer.Dispose()
+            Assert.Equal(0, boxes)
+        End Using
+    End Sub
+
 End Class

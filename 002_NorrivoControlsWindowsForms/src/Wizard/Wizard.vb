@@ -810,7 +810,7 @@ Public Property WizardFramePreviousButtonText() As String
         Set(ByVal value As Integer)
             m_lStartItem = value
 
-            If m_lStartItem >= Pages.Count Then m_lStartItem = Pages.Count
+            If m_lStartItem >= Pages.Count Then m_lStartItem = Pages.Count - 1
             If m_lStartItem < 0 Then m_lStartItem = 0
 
             m_lCurrentItem = m_lStartItem
@@ -870,10 +870,10 @@ Public Property WizardFramePreviousButtonText() As String
     ''' </summary>
     Public Sub GotoPage(ByVal Index As Integer)
         Try
-            If Index < 0 Or Index > Pages.Count Then Throw New Exception("No panel with that index exists!")
+            If Index < 0 Or Index >= Pages.Count Then Throw New Exception("No panel with that index exists!")
             m_lCurrentItem = Index
 
-            If m_lCurrentItem >= Pages.Count Then m_lCurrentItem = Pages.Count
+            If m_lCurrentItem >= Pages.Count Then m_lCurrentItem = Pages.Count - 1
             If m_lCurrentItem < 0 Then m_lCurrentItem = 0
 
             DisplayCurrentPage()
@@ -1312,8 +1312,9 @@ Public Property WizardFramePreviousButtonText() As String
         Dim currentIndex As Integer
         For Each itm As WizardPage In Pages
             ' DimGray nodes are skipped, in case one gets selected without going through
-            ' BeforeSelect.
-            If CType(itm, WizardPage).Name.ToLower() = e.Node.Name.ToLower() And e.Node.ForeColor <> Color.DimGray Then
+            ' BeforeSelect. The current page's node is skipped too: DisplayCurrentPage selects it
+            ' after Next, Previous and GotoPage, which is no pick by the user.
+            If CType(itm, WizardPage).Name.ToLower() = e.Node.Name.ToLower() And e.Node.ForeColor <> Color.DimGray And currentIndex <> m_lCurrentItem Then
                 GotoPage(currentIndex)
                 RaiseEvent OnMoveNext(itm)
                 Return

@@ -25,8 +25,8 @@ Namespace Wizard
             End Set
         End Property
         ''' <summary>
-        ''' The page goes into the list first, then its events are hooked so its button requests are
-        ''' passed on, then Changed and Added are raised.
+        ''' The page goes into the list first (OnInsertComplete raises Added), then its events are
+        ''' hooked so its button requests are passed on, then Changed is raised.
         ''' </summary>
         Public Function Add(ByVal value As WizardPage) As Integer
             Dim result As Integer
@@ -40,7 +40,6 @@ Namespace Wizard
                 AddHandler value.CancelButtonStateChange, New WizardPage.CancelButtonStateChangeEventHandler(AddressOf OnCancelButtonStateChange)
                 AddHandler value.PreviousButtonStateChange, New WizardPage.PreviousButtonStateChangeEventHandler(AddressOf OnPreviousButtonStateChange)
                 OnChanged(Me, New EventArgs)
-                OnAdded(value)
             Catch exp As System.Exception
             End Try
             Return result
@@ -89,6 +88,11 @@ Namespace Wizard
         ''' </summary>
         Public Sub Insert(ByVal index As Integer, ByVal value As WizardPage)
             Me.List.Insert(index, value)
+            AddHandler value.ItemChanged, New WizardPage.ItemChangedEventHandler(AddressOf OnChanged)
+            AddHandler value.FinishButtonStateChange, New WizardPage.FinishButtonStateChangeEventHandler(AddressOf OnFinishButtonStateChange)
+            AddHandler value.NextButtonStateChange, New WizardPage.NextButtonStateChangeEventHandler(AddressOf OnNextButtonStateChange)
+            AddHandler value.CancelButtonStateChange, New WizardPage.CancelButtonStateChangeEventHandler(AddressOf OnCancelButtonStateChange)
+            AddHandler value.PreviousButtonStateChange, New WizardPage.PreviousButtonStateChangeEventHandler(AddressOf OnPreviousButtonStateChange)
             OnChanged(Me, New EventArgs)
         End Sub
         Public Sub Remove(ByVal value As WizardPage)
