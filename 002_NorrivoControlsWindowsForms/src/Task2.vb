@@ -57,13 +57,14 @@ Public Class Task2
                 Me.TimeVisible = Me.wasTimeVisible
                 Me.PanelVisible = Me.wasPanelVisible
             Else
+                ' Collapsing records what was visible so that expanding can restore it. Only an
+                ' expanded task records it, so collapsing twice in a row keeps what the first saw.
+                If Me.IsExpanded Then
+                    Me.wasStatusVisible = Me.StatusVisible
+                    Me.wasTimeVisible = Me.TimeVisible
+                    Me.wasPanelVisible = Me.PanelVisible
+                End If
                 Me.Expand.Type = ComponentFactory.Krypton.Toolkit.PaletteButtonSpecStyle.ArrowDown
-                ' Collapsing records what was visible so that expanding can restore it. Collapsing
-                ' twice in a row records False for all three, and a later expand then leaves them
-                ' hidden.
-                Me.wasStatusVisible = Me.StatusVisible
-                Me.wasTimeVisible = Me.TimeVisible
-                Me.wasPanelVisible = Me.PanelVisible
                 Me.StatusVisible = False
                 Me.TimeVisible = False
                 Me.PanelVisible = False
@@ -566,10 +567,10 @@ Public Class Task2
 
     Private Sub Task_ControlAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles MyBase.ControlAdded
         Try
-            If Me.Panels.Contains(sender) Then
+            If Me.Panels.Contains(e.Control) Then
 
             Else
-                Me.Panels.Add(sender)
+                Me.Panels.Add(e.Control)
             End If
         Catch error1 As Exception
 

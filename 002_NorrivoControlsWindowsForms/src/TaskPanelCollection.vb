@@ -37,16 +37,13 @@ Public Class TaskPanelCollection
 
     ' Add a new item to the collection
     Public Function Add(ByVal value As TaskPanel) As Integer
-        Dim index As Integer
-        ' Any failure is swallowed and 0 is returned, the same as a real first slot.
+        Dim index As Integer = -1
+        ' Any failure is swallowed; -1 is returned when the panel did not go into the list.
         Try
-            ' Add the item and return its index
+            ' Add the item and return its index; OnInsertComplete fires the Added event
             index = List.Add(value)
             ' Fire the Changed event
             OnChanged(Me, New System.EventArgs)
-
-            ' Fire the Added event
-            OnAdded(value)
         Catch ex As Exception
 
         End Try
@@ -96,9 +93,10 @@ Public Class TaskPanelCollection
 
     ' Remove an item based on its actual object
     Public Sub Remove(ByVal value As TaskPanel)
-        ' Exceptions here are swallowed, so Remove never throws; the removal events fire even for
-        ' Nothing or a panel not in the list.
+        ' Exceptions here are swallowed, so Remove never throws; Nothing or a panel not in the list
+        ' is left alone and fires no removal events.
         Try
+            If Not List.Contains(value) Then Return
             Dim container As Control = Nothing
             Try
                 If Not value Is Nothing Then

@@ -940,7 +940,7 @@ Public Property WizardFramePreviousButtonText() As String
                     PreviousButton.Enabled = m_lCurrentItem > 0 And SelectedPane.ButtonPreviousEnabled
                 End If
                 If NextButton.Enabled Then
-                    NextButton.Enabled = m_lCurrentItem <= Pages.Count
+                    NextButton.Enabled = m_lCurrentItem < Pages.Count - 1
                 End If
             Else
                 FinishButton.Enabled = False
@@ -1011,6 +1011,7 @@ Public Property WizardFramePreviousButtonText() As String
     End Sub
 
     Protected Overrides Sub OnControlAdded(ByVal e As ControlEventArgs)
+        MyBase.OnControlAdded(e)
         Try
             DisplayCurrentPage()
             Invalidate()
@@ -1025,6 +1026,7 @@ Public Property WizardFramePreviousButtonText() As String
     ''' are not matched.
     ''' </summary>
     Protected Overrides Sub OnControlRemoved(ByVal e As ControlEventArgs)
+        MyBase.OnControlRemoved(e)
         If e.Control.GetType() Is GetType(WizardPage) Then
             ' Removing the current page steps back one page, never below 0.
             If Me.Pages.IndexOf(CType(e.Control, WizardPage)) = m_lCurrentItem Then
@@ -1051,6 +1053,7 @@ Public Property WizardFramePreviousButtonText() As String
     ''' Passes focus on to the current page.
     ''' </summary>
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+        MyBase.OnGotFocus(e)
         If Not (SelectedPane Is Nothing) Then
             CType(SelectedPane, Control).Focus()
         End If
@@ -1225,11 +1228,11 @@ Public Property WizardFramePreviousButtonText() As String
                                         ' Colouring a later step DimGray is what stops
                                         ' BeforeSelect from letting the user jump ahead through
                                         ' the tree.
-                                        thisNode.ImageIndex = pg.WizardNavigatorStepAlreadyPerformedImageIndex
+                                        thisNode.ImageIndex = pg.WizardNavigatorDeselectedImageIndex
                                     End If
                                 Else
                                     thisNode.NodeFont = WizardNavigatorDeselectedFont
-                                    thisNode.ImageIndex = pg.WizardNavigatorDeselectedImageIndex
+                                    thisNode.ImageIndex = pg.WizardNavigatorStepAlreadyPerformedImageIndex
                                     thisNode.ForeColor = WizardNavigator.ForeColor
                                 End If
                                 ' Reassigning the text makes the tree re-measure the node after

@@ -29,7 +29,7 @@ Namespace Wizard
         ''' hooked so its button requests are passed on, then Changed is raised.
         ''' </summary>
         Public Function Add(ByVal value As WizardPage) As Integer
-            Dim result As Integer
+            Dim result As Integer = -1
             Try
                 result = Me.List.Add(value)
                 ' A page's ItemChanged is passed on as Changed, keeping the page's own sender and
@@ -97,6 +97,8 @@ Namespace Wizard
         End Sub
         Public Sub Remove(ByVal value As WizardPage)
             Try
+                ' Nothing or a page not in the list is left alone and raises no events.
+                If Not Me.List.Contains(value) Then Return
                 Dim wp As Control = Nothing
                 Try
                     If Not (value Is Nothing) Then
@@ -110,6 +112,11 @@ Namespace Wizard
                 ' still find it during the event.
                 OnItemRemoved(value, New EventArgs)
                 Me.List.Remove(value)
+                RemoveHandler value.ItemChanged, New WizardPage.ItemChangedEventHandler(AddressOf OnChanged)
+                RemoveHandler value.FinishButtonStateChange, New WizardPage.FinishButtonStateChangeEventHandler(AddressOf OnFinishButtonStateChange)
+                RemoveHandler value.NextButtonStateChange, New WizardPage.NextButtonStateChangeEventHandler(AddressOf OnNextButtonStateChange)
+                RemoveHandler value.CancelButtonStateChange, New WizardPage.CancelButtonStateChangeEventHandler(AddressOf OnCancelButtonStateChange)
+                RemoveHandler value.PreviousButtonStateChange, New WizardPage.PreviousButtonStateChangeEventHandler(AddressOf OnPreviousButtonStateChange)
                 ' The parameter is ByVal, so this clears only the local reference.
                 value = Nothing
             Catch exp As System.Exception
