@@ -166,29 +166,31 @@ Namespace Wizard
 				' ComponentChanged events. For a complete list of these events, see the
 				' MSDN documentation for IComponentChangeService.
 				Dim ccs As IComponentChangeService = CType(GetService(GetType(IComponentChangeService)), IComponentChangeService)
-				Using dt As DesignerTransaction = host.CreateTransaction("Add Item")
+				Dim dt As DesignerTransaction = host.CreateTransaction("Add Item")
 
-					page = m_WizardControl.CurrentPage
+				page = m_WizardControl.CurrentPage
 
-					If Not page Is Nothing Then
+				If Not page Is Nothing Then
 
-						' notify change service that we are about to change this component.
-						' see MSDN for more information about the OnComponentChanging event.
-						ccs.OnComponentChanging(m_WizardControl.CurrentPage, Nothing)
+					' notify change service that we are about to change this component.
+					' see MSDN for more information about the OnComponentChanging event.
+					ccs.OnComponentChanging(m_WizardControl.CurrentPage, Nothing)
 
-						If page.PageStyle = PageStyle.eWPS_Exterior Then
-							page.PageStyle = PageStyle.eWPS_Interior
-						Else
-							page.PageStyle = PageStyle.eWPS_Exterior
-						End If
-
-
-						' notify the change service that the change was completed.
-						ccs.OnComponentChanged(m_WizardControl.CurrentPage, Nothing, Nothing, Nothing)
-						dt.Commit()
-						m_WizardControl.CurrentPage.Invalidate(True)
+					If page.PageStyle = PageStyle.eWPS_Exterior Then
+						page.PageStyle = PageStyle.eWPS_Interior
+					Else
+						page.PageStyle = PageStyle.eWPS_Exterior
 					End If
-				End Using
+
+
+					' notify the change service that the change was completed.
+					ccs.OnComponentChanged(m_WizardControl.CurrentPage, Nothing, Nothing, Nothing)
+					dt.Commit()
+					m_WizardControl.CurrentPage.Invalidate(True)
+				Else
+					' With no current page nothing changed, so the transaction is cancelled.
+					dt.Cancel()
+				End If
 				m_WizardControl.Invalidate(True)
 				m_WizardControl.UpdateDesignTimeComponents()
 			Catch ex As Exception
