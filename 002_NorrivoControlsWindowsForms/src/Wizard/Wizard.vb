@@ -810,7 +810,7 @@ Public Property WizardFramePreviousButtonText() As String
         Set(ByVal value As Integer)
             m_lStartItem = value
 
-            If m_lStartItem >= Pages.Count Then m_lStartItem = Pages.Count
+            If m_lStartItem >= Pages.Count Then m_lStartItem = Pages.Count - 1
             If m_lStartItem < 0 Then m_lStartItem = 0
 
             m_lCurrentItem = m_lStartItem
@@ -870,10 +870,10 @@ Public Property WizardFramePreviousButtonText() As String
     ''' </summary>
     Public Sub GotoPage(ByVal Index As Integer)
         Try
-            If Index < 0 Or Index > Pages.Count Then Throw New Exception("No panel with that index exists!")
+            If Index < 0 Or Index >= Pages.Count Then Throw New Exception("No panel with that index exists!")
             m_lCurrentItem = Index
 
-            If m_lCurrentItem >= Pages.Count Then m_lCurrentItem = Pages.Count
+            If m_lCurrentItem >= Pages.Count Then m_lCurrentItem = Pages.Count - 1
             If m_lCurrentItem < 0 Then m_lCurrentItem = 0
 
             DisplayCurrentPage()
@@ -940,7 +940,7 @@ Public Property WizardFramePreviousButtonText() As String
                     PreviousButton.Enabled = m_lCurrentItem > 0 And SelectedPane.ButtonPreviousEnabled
                 End If
                 If NextButton.Enabled Then
-                    NextButton.Enabled = m_lCurrentItem <= Pages.Count
+                    NextButton.Enabled = m_lCurrentItem < Pages.Count - 1
                 End If
             Else
                 FinishButton.Enabled = False
@@ -1011,6 +1011,7 @@ Public Property WizardFramePreviousButtonText() As String
     End Sub
 
     Protected Overrides Sub OnControlAdded(ByVal e As ControlEventArgs)
+        MyBase.OnControlAdded(e)
         Try
             DisplayCurrentPage()
             Invalidate()
@@ -1025,6 +1026,7 @@ Public Property WizardFramePreviousButtonText() As String
     ''' are not matched.
     ''' </summary>
     Protected Overrides Sub OnControlRemoved(ByVal e As ControlEventArgs)
+        MyBase.OnControlRemoved(e)
         If e.Control.GetType() Is GetType(WizardPage) Then
             ' Removing the current page steps back one page, never below 0.
             If Me.Pages.IndexOf(CType(e.Control, WizardPage)) = m_lCurrentItem Then
@@ -1051,6 +1053,7 @@ Public Property WizardFramePreviousButtonText() As String
     ''' Passes focus on to the current page.
     ''' </summary>
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+        MyBase.OnGotFocus(e)
         If Not (SelectedPane Is Nothing) Then
             CType(SelectedPane, Control).Focus()
         End If
@@ -1225,11 +1228,11 @@ Public Property WizardFramePreviousButtonText() As String
                                         ' Colouring a later step DimGray is what stops
                                         ' BeforeSelect from letting the user jump ahead through
                                         ' the tree.
-                                        thisNode.ImageIndex = pg.WizardNavigatorStepAlreadyPerformedImageIndex
+                                        thisNode.ImageIndex = pg.WizardNavigatorDeselectedImageIndex
                                     End If
                                 Else
                                     thisNode.NodeFont = WizardNavigatorDeselectedFont
-                                    thisNode.ImageIndex = pg.WizardNavigatorDeselectedImageIndex
+                                    thisNode.ImageIndex = pg.WizardNavigatorStepAlreadyPerformedImageIndex
                                     thisNode.ForeColor = WizardNavigator.ForeColor
                                 End If
                                 ' Reassigning the text makes the tree re-measure the node after
@@ -1312,8 +1315,9 @@ Public Property WizardFramePreviousButtonText() As String
         Dim currentIndex As Integer
         For Each itm As WizardPage In Pages
             ' DimGray nodes are skipped, in case one gets selected without going through
-            ' BeforeSelect.
-            If CType(itm, WizardPage).Name.ToLower() = e.Node.Name.ToLower() And e.Node.ForeColor <> Color.DimGray Then
+            ' BeforeSelect. The current page's node is skipped too: DisplayCurrentPage selects it
+            ' after Next, Previous and GotoPage, which is no pick by the user.
+            If CType(itm, WizardPage).Name.ToLower() = e.Node.Name.ToLower() And e.Node.ForeColor <> Color.DimGray And currentIndex <> m_lCurrentItem Then
                 GotoPage(currentIndex)
                 RaiseEvent OnMoveNext(itm)
                 Return

@@ -25,11 +25,11 @@ Namespace Wizard
             End Set
         End Property
         ''' <summary>
-        ''' The page goes into the list first, then its events are hooked so its button requests are
-        ''' passed on, then Changed and Added are raised.
+        ''' The page goes into the list first (OnInsertComplete raises Added), then its events are
+        ''' hooked so its button requests are passed on, then Changed is raised.
         ''' </summary>
         Public Function Add(ByVal value As WizardPage) As Integer
-            Dim result As Integer
+            Dim result As Integer = -1
             Try
                 result = Me.List.Add(value)
                 ' A page's ItemChanged is passed on as Changed, keeping the page's own sender and
@@ -40,7 +40,6 @@ Namespace Wizard
                 AddHandler value.CancelButtonStateChange, New WizardPage.CancelButtonStateChangeEventHandler(AddressOf OnCancelButtonStateChange)
                 AddHandler value.PreviousButtonStateChange, New WizardPage.PreviousButtonStateChangeEventHandler(AddressOf OnPreviousButtonStateChange)
                 OnChanged(Me, New EventArgs)
-                OnAdded(value)
             Catch exp As System.Exception
             End Try
             Return result
@@ -89,10 +88,17 @@ Namespace Wizard
         ''' </summary>
         Public Sub Insert(ByVal index As Integer, ByVal value As WizardPage)
             Me.List.Insert(index, value)
+            AddHandler value.ItemChanged, New WizardPage.ItemChangedEventHandler(AddressOf OnChanged)
+            AddHandler value.FinishButtonStateChange, New WizardPage.FinishButtonStateChangeEventHandler(AddressOf OnFinishButtonStateChange)
+            AddHandler value.NextButtonStateChange, New WizardPage.NextButtonStateChangeEventHandler(AddressOf OnNextButtonStateChange)
+            AddHandler value.CancelButtonStateChange, New WizardPage.CancelButtonStateChangeEventHandler(AddressOf OnCancelButtonStateChange)
+            AddHandler value.PreviousButtonStateChange, New WizardPage.PreviousButtonStateChangeEventHandler(AddressOf OnPreviousButtonStateChange)
             OnChanged(Me, New EventArgs)
         End Sub
         Public Sub Remove(ByVal value As WizardPage)
             Try
+                ' Nothing or a page not in the list is left alone and raises no events.
+                If Not Me.List.Contains(value) Then Return
                 Dim wp As Control = Nothing
                 Try
                     If Not (value Is Nothing) Then
@@ -106,6 +112,11 @@ Namespace Wizard
                 ' still find it during the event.
                 OnItemRemoved(value, New EventArgs)
                 Me.List.Remove(value)
+                RemoveHandler value.ItemChanged, New WizardPage.ItemChangedEventHandler(AddressOf OnChanged)
+                RemoveHandler value.FinishButtonStateChange, New WizardPage.FinishButtonStateChangeEventHandler(AddressOf OnFinishButtonStateChange)
+                RemoveHandler value.NextButtonStateChange, New WizardPage.NextButtonStateChangeEventHandler(AddressOf OnNextButtonStateChange)
+                RemoveHandler value.CancelButtonStateChange, New WizardPage.CancelButtonStateChangeEventHandler(AddressOf OnCancelButtonStateChange)
+                RemoveHandler value.PreviousButtonStateChange, New WizardPage.PreviousButtonStateChangeEventHandler(AddressOf OnPreviousButtonStateChange)
                 ' The parameter is ByVal, so this clears only the local reference.
                 value = Nothing
             Catch exp As System.Exception

@@ -187,6 +187,9 @@ Namespace Wizard
 					ccs.OnComponentChanged(m_WizardControl.CurrentPage, Nothing, Nothing, Nothing)
 					dt.Commit()
 					m_WizardControl.CurrentPage.Invalidate(True)
+				Else
+					' With no current page nothing changed, so the transaction is cancelled.
+					dt.Cancel()
 				End If
 				m_WizardControl.Invalidate(True)
 				m_WizardControl.UpdateDesignTimeComponents()
