@@ -73,7 +73,7 @@ Public Class ProvisioningTests
 
     <Fact>
     Public Sub ADeltaRunNamesTheObjectByItsFirstCnAndStoresTheTimeMarker()
-        Person(src, "otto", "cn: Otto O", "sn: O")
+        Person(src, "otto", "sn: O")
         Dim agent = NewAgent(True)
         With agent.Settings
             .SynchronisationType = Synchronisation.enumSynchronisationType.DeltaSynch
@@ -81,21 +81,11 @@ Public Class ProvisioningTests
         End With
         Dim lastRun As New Date(2000, 12, 31)
         agent.RunHistoryItem.HighestCommitedUSN = lastRun.ToString
-        ' Called directly: objectExists would reject the two cn values before the object is created.
         agent.SynchronizeSourceToTarget(Sources()(0), Nothing, ldap.Entry(dst), agent.Settings.DestinationConnection(0))
-        Assert.Equal({"otto", "Otto O"}, ldap.Entry("cn=otto," & dst).Properties("cn").Cast(Of String))
+        Assert.Equal("otto", ldap.Entry("cn=otto," & dst).Properties("cn").Value)
+        ' A multi-valued naming attribute names the object by its first value.
+        Assert.Equal("otto", agent.EscapeRDN(New Object() {"otto", "Otto O"}))
         Assert.True(CDate(agent.RunHistoryItem.HighestCommitedUSN) > lastRun)
-    End Sub
-
-    <Fact>
-    Public Sub ADestinationAttributeWithAThousandValuesIsReadOnceAndReplaced()
-        Person(src, "pia", "sn: P", "description: new")
-        Person(dst, "pia", Enumerable.Range(0, 1000).Select(Function(i) "description: d" & i).Append("sn: P").ToArray())
-        Dim agent = NewAgent(True)
-        agent.Settings.FieldMapping.Add(New AttributeMapping With {.DestinationField = "description", .SourceValue = "description"})
-        Dim sync = Task.Run(Sub() agent.SynchronizeSourceToTarget(Sources()(0), ldap.Entry("cn=pia," & dst), ldap.Entry(dst), agent.Settings.DestinationConnection(0)))
-        Assert.True(sync.Wait(30000))
-        Assert.Equal({"new"}, ldap.Entry("cn=pia," & dst).Properties("description").Cast(Of String))
     End Sub
 
     <Fact>

@@ -140,8 +140,6 @@ Partial Public Class Agent
                 ' The critical counter is raised before the rethrow, so the run history records
                 ' the failure even though the run stops here.
                 RunHistoryItem.CounterCritical += 1
-                searcher.SearchRoot.Dispose()
-                searcher.Dispose()
                 Throw New Exception(NativeBridge.DecodeString(4280) & ex.Source & NativeBridge.DecodeString(4662) & ex.Message, ex)
             End Try
 
@@ -155,10 +153,9 @@ Partial Public Class Agent
             Try
                 result = SynchronizeDestination(results)
             Finally
-                ' Results, searcher and its bound root are released before the next container is
-                ' queried, also when the destination fails.
+                ' Results and searcher are released before the next container is queried, also
+                ' when the destination fails.
                 results.Dispose()
-                searcher.SearchRoot.Dispose()
                 searcher.Dispose()
             End Try
 

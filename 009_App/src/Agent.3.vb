@@ -249,10 +249,7 @@ Partial Public Class Agent
                 Return True
             End If
         Finally
-            If SearchedDirectoryEntry IsNot Nothing Then SearchedDirectoryEntry.Dispose()
             results.Dispose()
-            searcher.SearchRoot.Dispose()
-            searcher.Dispose()
         End Try
 
     End Function

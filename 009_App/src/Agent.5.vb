@@ -115,7 +115,6 @@ Partial Public Class Agent
 
                 searcherDNBase.Dispose()
                 searcherDNBase = Nothing
-                srchRoot.Dispose()
                 searchresultcollectionDNBase.Dispose()
                 searchresultcollectionDNBase = Nothing
             End If
@@ -244,9 +243,6 @@ Partial Public Class Agent
                 End If
 
                 searchResultCollection.Dispose()
-                searcher.SearchRoot.Dispose()
-                searcher.Dispose()
-                srchRoot.Dispose()
 
             Catch ex As Exception
                 ' Catching per reference lets one failing lookup leave the other references

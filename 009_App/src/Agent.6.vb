@@ -36,8 +36,6 @@ Partial Public Class Agent
                     ' The error number is kept, and the message gets the server and field name,
                     ' but the original exception object is not passed on.
                     Err.Raise(Err.Number, , NativeBridge.DecodeString(31478) & Me.Settings.SourceConnection.DirectoryServer & NativeBridge.DecodeString(31700) & Me.Settings.DirectoryDeltaSynchronizationFieldName & NativeBridge.DecodeString(31744) & Err.Description)
-                Finally
-                    If sourceObject IsNot Nothing Then sourceObject.Dispose()
                 End Try
         End Select
 

@@ -161,9 +161,6 @@ Partial Public Class Agent
             objFound = Nothing
         End If
         objSearchResults.Dispose()
-        objsearch.SearchRoot.Dispose()
-        ' Under Mono a found entry keeps using the searcher's connection, which Dispose closes.
-        If objFound Is Nothing Then objsearch.Dispose()
         Return objFound
     End Function
 
