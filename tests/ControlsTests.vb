@@ -61,15 +61,9 @@ Public Class ControlsTests
             Next
             window.Controls.Add(wizard)
             window.Show()
-            Dim moves = 0, boxes = 0
+            Dim moves = 0
             AddHandler wizard.OnMoveNext, Sub(p) moves += 1
-            Dim closer As New Timer With {.Interval = 200, .Enabled = True}
-            AddHandler closer.Tick, Sub()
-                                        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot window).ToList()
-                                            boxes += 1
-                                            box.Close()
-                                        Next
-                                    End Sub
+            Dim boxes As New BoxAnswerer(window)
             ' Next raises OnMoveNext once; Previous raises none, also with the navigator tree shown.
             window.Controls.Find("NextButton", True).OfType(Of Button).Single().PerformClick()
             Assert.Equal(1, wizard.CurrentPageIndex)
@@ -81,8 +75,8 @@ Public Class ControlsTests
             Assert.Equal(0, wizard.CurrentPageIndex)
             wizard.StartItemIndex = 3
             Assert.Same(wizard.Pages(2), wizard.CurrentPage)
-            closer.Dispose()
-            Assert.Equal(0, boxes)
+            boxes.Dispose()
+            Assert.Equal(0, boxes.Count)
         End Using
     End Sub
 

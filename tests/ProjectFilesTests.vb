@@ -83,18 +83,11 @@ Public Class ProjectFilesTests
             ' The list's selection, which fills the XML view, arrives through the message loop.
             Application.DoEvents()
             Dim txtXML = form.Controls.Find("txtXML", True).Single()
-            Dim boxes = 0
-            Dim closer As New Timer With {.Interval = 200, .Enabled = True}
-            AddHandler closer.Tick, Sub()
-                                        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
-                                            boxes += 1
-                                            box.Close()
-                                        Next
-                                    End Sub
+            Dim boxes As New BoxAnswerer(form)
             Dim good = txtXML.Text.Replace("<Name>People</Name>", "<Name>Renamed</Name>")
             txtXML.Text = good.Substring(0, good.Length - 30)
             Assert.False(form.ParseXML())
-            Assert.Equal(1, boxes)
+            Assert.Equal(1, boxes.Count)
             Assert.Same(def, project.Synchronisations(0))
             Assert.Equal("People", def.Name)
 
@@ -102,7 +95,7 @@ Public Class ProjectFilesTests
             Assert.True(form.ParseXML())
             Assert.Equal("Renamed", project.Synchronisations(0).Name)
             Assert.Equal({"mail", "proxyAddresses"}, project.Synchronisations(0).FieldMapping("mail").UniquenessToBeCheckedInFields)
-            closer.Dispose()
+            boxes.Dispose()
         End Using
     End Sub
 

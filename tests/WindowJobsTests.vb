@@ -77,7 +77,7 @@ Public Class WindowJobsTests
             CallByName(form.Controls.Find("grpHistory", True).Single(), "Collapsed", CallType.Let, False)
             Dim list = CType(form.Controls.Find("lstvwRunHistory", True).Single(), ListView)
             Dim buttons = {"btnDetails", "btnOpenLog", "btnDelete", "btnDeleteHistory"}.Select(Function(n) CType(form.Controls.Find(n, True).Single(), Button)).ToArray()
-            Dim yes = AnswerYes(form)
+            Dim yes As New BoxAnswerer(form, DialogResult.Yes)
             list.Items(0).Selected = True
             Assert.True(buttons.All(Function(b) b.Enabled))
             buttons(3).PerformClick()
@@ -93,17 +93,6 @@ Public Class WindowJobsTests
         End Using
     End Sub
 
-    ''' <summary>Answers Yes to each box that opens over the window.</summary>
-    Private Shared Function AnswerYes(window As Form) As Timer
-        Dim yes As New Timer With {.Interval = 200, .Enabled = True}
-        AddHandler yes.Tick, Sub()
-                                 For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot window).ToList()
-                                     box.DialogResult = DialogResult.Yes
-                                 Next
-                             End Sub
-        Return yes
-    End Function
-
     Private Shared Function Buttons(c As Control) As IEnumerable(Of Button)
         Return c.Controls.OfType(Of Button).Concat(c.Controls.Cast(Of Control).SelectMany(AddressOf Buttons))
     End Function
@@ -116,7 +105,7 @@ Public Class WindowJobsTests
             form.SynchronisationProject = project
             form.FilePath = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"), "project.adsp")
             form.Dirty = True
-            Dim yes = AnswerYes(form)
+            Dim yes As New BoxAnswerer(form, DialogResult.Yes)
             ' Yes to "save the changes?", then the save fails in the missing folder.
             Buttons(form).First(Function(b) b.Text = "New" & vbLf & "sync project").PerformClick()
             Assert.Same(project, form.SynchronisationProject)
