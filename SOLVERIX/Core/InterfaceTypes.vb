@@ -1,4 +1,4 @@
-' The types 001's interfaces name in their signatures; nothing uses a member of them.
+' The types this library's interfaces name in their signatures; nothing uses a member of them.
 Namespace Core.SOLVERIXEventArgs
     Public Class StringChangedEventArgs
         Inherits EventArgs
