@@ -140,7 +140,7 @@ Public Class Browser
                 Stream.Flush()
                 ' The stream is rewound after writing so the reader starts at the first byte.
                 Stream.Position = 0
-                Dim readXml As Xml.XmlReader = XmlReader.Create(CType(Stream, System.IO.Stream))
+                Dim readXml As Xml.XmlReader = XmlReader.Create(Stream)
                 Dim ser As XmlSerializer = New XmlSerializer(GetType(Connections))
                 FromXml = CType(ser.Deserialize(readXml), Connections)
                 Return FromXml
@@ -156,13 +156,13 @@ Public Class Browser
         Public Overloads Function ToString() As String
             Dim ser As New XmlSerializer(GetType(Connections))
             Dim s As New System.IO.MemoryStream()
-            Dim writer As New XmlTextWriter(CType(s, System.IO.Stream), System.Text.Encoding.Unicode)
+            Dim writer As New XmlTextWriter(s, System.Text.Encoding.Unicode)
 
             writer.Formatting = System.Xml.Formatting.Indented
             ser.Serialize(writer, Me)
             ' The stream is rewound so the reader returns the whole serialized document.
             s.Seek(0, System.IO.SeekOrigin.Begin)
-            Dim sr As New System.IO.StreamReader(CType(s, System.IO.Stream))
+            Dim sr As New System.IO.StreamReader(s)
             Return sr.ReadToEnd
 
         End Function
@@ -243,7 +243,7 @@ Public Class Browser
                 Stream.Write(Bytes, 0, Bytes.Length)
                 Stream.Flush()
                 Stream.Position = 0
-                Dim readXml As XmlReader = XmlReader.Create(CType(Stream, System.IO.Stream))
+                Dim readXml As XmlReader = XmlReader.Create(Stream)
                 Dim ser As XmlSerializer = New XmlSerializer(GetType(Queries))
                 FromXml = CType(ser.Deserialize(readXml), Queries)
                 Return FromXml
@@ -255,11 +255,11 @@ Public Class Browser
         Public Overloads Function ToString() As String
             Dim ser As New XmlSerializer(GetType(Queries))
             Dim s As New System.IO.MemoryStream()
-            Dim writer As New XmlTextWriter(CType(s, System.IO.Stream), System.Text.Encoding.Unicode)
+            Dim writer As New XmlTextWriter(s, System.Text.Encoding.Unicode)
             writer.Formatting = Formatting.Indented
             ser.Serialize(writer, Me)
             s.Seek(0, System.IO.SeekOrigin.Begin)
-            Dim sr As New System.IO.StreamReader(CType(s, System.IO.Stream))
+            Dim sr As New System.IO.StreamReader(s)
             Return sr.ReadToEnd
 
         End Function
@@ -314,7 +314,7 @@ Public Class Browser
                 Stream.Write(Bytes, 0, Bytes.Length)
                 Stream.Flush()
                 Stream.Position = 0
-                Dim readXml As XmlReader = XmlReader.Create(CType(Stream, System.IO.Stream))
+                Dim readXml As XmlReader = XmlReader.Create(Stream)
                 Dim ser As XmlSerializer = New XmlSerializer(GetType(PropertyColls))
                 FromXml = CType(ser.Deserialize(readXml), PropertyColls)
                 Return FromXml
@@ -326,12 +326,12 @@ Public Class Browser
         Public Overloads Function ToString() As String
             Dim ser As New XmlSerializer(GetType(PropertyColls))
             Dim s As New System.IO.MemoryStream()
-            Dim writer As New XmlTextWriter(CType(s, System.IO.Stream), System.Text.Encoding.Unicode)
+            Dim writer As New XmlTextWriter(s, System.Text.Encoding.Unicode)
 
             writer.Formatting = Formatting.Indented
             ser.Serialize(writer, Me)
             s.Seek(0, System.IO.SeekOrigin.Begin)
-            Dim sr As New System.IO.StreamReader(CType(s, System.IO.Stream))
+            Dim sr As New System.IO.StreamReader(s)
             Return sr.ReadToEnd
 
         End Function
