@@ -177,69 +177,69 @@ Public Class Properties
             ' typed editor.
             Dim o As Object = mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value
             If TypeOf o Is String Then
-                x = New StringProp(ListView1.SelectedItems(0).Text)
-                x.Value = CStr(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value)
+                mSelectedProp = New StringProp(ListView1.SelectedItems(0).Text)
+                mSelectedProp.Value = CStr(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value)
             ElseIf TypeOf o Is Boolean Then
-                x = New BoolProp(ListView1.SelectedItems(0).Text)
-                x.Value = CBool(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value)
+                mSelectedProp = New BoolProp(ListView1.SelectedItems(0).Text)
+                mSelectedProp.Value = CBool(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value)
             ElseIf TypeOf o Is Date Then
-                x = New DateProp(ListView1.SelectedItems(0).Text)
-                x.Value = CDate(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value)
+                mSelectedProp = New DateProp(ListView1.SelectedItems(0).Text)
+                mSelectedProp.Value = CDate(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value)
             ElseIf TypeOf o Is Integer Then
-                x = New IntProp(ListView1.SelectedItems(0).Text)
-                x.Value = CInt(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value)
+                mSelectedProp = New IntProp(ListView1.SelectedItems(0).Text)
+                mSelectedProp.Value = CInt(mDirEntry.Properties(Me.ListView1.SelectedItems(0).Text).Value)
             ElseIf IsArray(o) = True Then
                 If TypeOf o(0) Is String Then
-                    x = New StringArray(ListView1.SelectedItems(0).Text)
-                    x.Value = CType(o, System.Array).Cast(Of Object).Select(Function(v) CStr(v)).ToArray()
+                    mSelectedProp = New StringArray(ListView1.SelectedItems(0).Text)
+                    mSelectedProp.Value = CType(o, System.Array).Cast(Of Object).Select(Function(v) CStr(v)).ToArray()
                 ElseIf TypeOf o(0) Is Boolean Then
-                    x = New BoolArrayProp(ListView1.SelectedItems(0).Text)
+                    mSelectedProp = New BoolArrayProp(ListView1.SelectedItems(0).Text)
                     Dim ob(CType(o, System.Array).Length - 1) As Boolean
                     Dim i As Integer = 0
                     For Each bo As Boolean In CType(o, System.Array)
                         ob(i) = bo
                         i = i + 1
                     Next
-                    x.Value = ob
+                    mSelectedProp.Value = ob
                 ElseIf TypeOf o(0) Is Date Then
-                    x = New DateArrayProp(ListView1.SelectedItems(0).Text)
+                    mSelectedProp = New DateArrayProp(ListView1.SelectedItems(0).Text)
                     Dim ob(CType(o, System.Array).Length - 1) As Date
                     Dim i As Integer = 0
                     For Each bo As Date In CType(o, System.Array)
                         ob(i) = bo
                         i = i + 1
                     Next
-                    x.Value = ob
+                    mSelectedProp.Value = ob
                 ElseIf TypeOf o(0) Is Integer Then
-                    x = New IntArrayProp(ListView1.SelectedItems(0).Text)
+                    mSelectedProp = New IntArrayProp(ListView1.SelectedItems(0).Text)
                     Dim ob(CType(o, System.Array).Length - 1) As Integer
                     Dim i As Integer = 0
                     For Each bo As Integer In CType(o, System.Array)
                         ob(i) = bo
                         i = i + 1
                     Next
-                    x.Value = ob
+                    mSelectedProp.Value = ob
                 Else
-                    x = New xprop(ListView1.SelectedItems(0).Text)
-                    x.Value = GetValue(ListView1.SelectedItems(0).Text, Me.mDirEntry)
+                    mSelectedProp = New xprop(ListView1.SelectedItems(0).Text)
+                    mSelectedProp.Value = GetValue(ListView1.SelectedItems(0).Text, Me.mDirEntry)
                 End If
 
             Else
-                x = New xprop(ListView1.SelectedItems(0).Text)
-                x.Value = GetValue(ListView1.SelectedItems(0).Text, Me.mDirEntry)
+                mSelectedProp = New xprop(ListView1.SelectedItems(0).Text)
+                mSelectedProp.Value = GetValue(ListView1.SelectedItems(0).Text, Me.mDirEntry)
 
             End If
         Catch ex As Exception
             Try
-                x = New xprop(ListView1.SelectedItems(0).Text)
-                x.Value = GetValue(ListView1.SelectedItems(0).Text, Me.mDirEntry)
+                mSelectedProp = New xprop(ListView1.SelectedItems(0).Text)
+                mSelectedProp.Value = GetValue(ListView1.SelectedItems(0).Text, Me.mDirEntry)
             Catch ex2 As Exception
-                x = Nothing
+                mSelectedProp = Nothing
                 MsgBox(ex2.Message)
             End Try
 
         End Try
-        PropertyGrid1.SelectedObject = x
+        PropertyGrid1.SelectedObject = mSelectedProp
 
     End Sub
 
@@ -397,7 +397,7 @@ Public Class Properties
     ''' <summary>
     ''' Holds the object currently shown in the grid. It is replaced on every selection change.
     ''' </summary>
-    Dim x As xprop
+    Dim mSelectedProp As xprop
 
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         ' The button is check-on-click, so its state becomes the filter and the list reloads.
