@@ -90,11 +90,9 @@ Public Class Encryption
     Public Function EncryptData( _
      ByVal PlainText As String, _
      ByVal Password As String) As String
-        Dim T As String
         Dim S As New SymEncryption(Password)
-        T = S.EncryptData(PlainText)
 
-        Return T
+        Return S.EncryptData(PlainText)
 
     End Function 'EncryptData
 
