@@ -59,8 +59,8 @@ Public Class UserPreferences
                         ByVal DefaultValue As Object) As Object
 
         InitCache()
-        If m_Preferences.ContainsKey(CInt(SettingData.HashCode(Key))) Then
-            Dim setting As SettingData = CType(m_Preferences(CInt(SettingData.HashCode(Key))), SettingData)
+        If m_Preferences.ContainsKey(SettingData.HashCode(Key)) Then
+            Dim setting As SettingData = CType(m_Preferences(SettingData.HashCode(Key)), SettingData)
             Dim strValue As String = setting.Value
 
             If strValue Is Nothing Then
