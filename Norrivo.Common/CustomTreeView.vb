@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 
 #Region "  StateTreeView  "
 <CLSCompliant(True)> _
-Public Class TreeStateTreeView
+Public Class StateTreeView
   Inherits TreeView
 
   Public Sub New()
