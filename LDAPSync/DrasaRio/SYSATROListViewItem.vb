@@ -73,8 +73,8 @@ Public Class SYSATROListViewItem
                                     ' Array values go through ByteArrayToString (hex digits, no
                                     ' separator) rather than CStr.
                                     If IsArray(propValue) Then
-                                        Me.Text = CStr(Global.Agent.ByteArrayToString( _
-                                        value.Properties(colName).Value))
+                                        Me.Text = Global.Agent.ByteArrayToString( _
+                                        value.Properties(colName).Value)
                                     Else
                                         Me.Text = CStr(propValue)
                                     End If
@@ -95,7 +95,7 @@ Public Class SYSATROListViewItem
                             Case "objectguid"
                                 Me.SubItems.Add(value.NativeGuid)
                             Case "path"
-                                Me.SubItems.Add(CStr(value.Path))
+                                Me.SubItems.Add(value.Path)
                             Case "adspath"
                                 Me.SubItems.Add(value.Path)
                             Case "schemaclassname"
