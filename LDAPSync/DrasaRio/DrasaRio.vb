@@ -32,10 +32,7 @@ Namespace DrasaRio
         End Sub
 
         Public Sub AddBitmap(ByVal oImageList As ImageList, ByVal oBmpSource As System.Drawing.Bitmap)
-            Dim oIcon As System.Drawing.Icon
-
-            oIcon = System.Drawing.Icon.FromHandle(oBmpSource.GetHicon)
-            oImageList.Images.Add(oIcon)
+            oImageList.Images.Add(System.Drawing.Icon.FromHandle(oBmpSource.GetHicon))
         End Sub
 
         ''' <summary>
@@ -44,11 +41,9 @@ Namespace DrasaRio
         ''' </summary>
         ''' <param name="strName">image name as specified in Resource file</param>
         Public Function GetMyResourcesImage(ByVal strName As String) As Drawing.Image
-            Dim oReturn As Object
             ' GetObject returns Nothing for an unknown name, and that comes back as Nothing. A
             ' resource that is not an Image makes the cast throw.
-            oReturn = My.Resources.ResourceManager.GetObject(strName)
-            Return DirectCast(oReturn, Drawing.Image)
+            Return DirectCast(My.Resources.ResourceManager.GetObject(strName), Drawing.Image)
         End Function
 
         Private WithEvents mDirectoryEntry As System.DirectoryServices.DirectoryEntry
