@@ -10,10 +10,10 @@ Public Class SYSATROTreeNode
 
     Private _boLoaded As Boolean
 
-    Public Event OnBeforeExpandByVal(ByVal e As TreeViewCancelEventArgs)
+    Public Event OnBeforeExpand(ByVal e As TreeViewCancelEventArgs)
 
     Friend Sub fireOnBeforeExpand(ByVal e As TreeViewCancelEventArgs)
-        RaiseEvent OnBeforeExpandByVal(e)
+        RaiseEvent OnBeforeExpand(e)
 
         Me.TreeView.Cursor = Cursors.WaitCursor
         ' Children load once; listeners are notified on every expand.
