@@ -360,7 +360,7 @@ Partial Public Class Wizard
             Return Header.HeaderStyle
         End Get
         Set(ByVal Value As HeaderStyle)
-            Header.HeaderStyle = CType(Value, HeaderStyle)
+            Header.HeaderStyle = Value
             DisplayCurrentPage()
             Invalidate()
         End Set
@@ -411,7 +411,7 @@ Partial Public Class Wizard
             Return WizardFrame.HeaderStyle
         End Get
         Set(ByVal Value As HeaderStyle)
-            Me.WizardFrame.HeaderStyle = CType(Value, HeaderStyle)
+            Me.WizardFrame.HeaderStyle = Value
             DisplayCurrentPage()
             Invalidate()
         End Set
@@ -891,7 +891,7 @@ Public Property WizardFramePreviousButtonText() As String
         Dim CurrentIndex As Integer
 
         For Each obj As WizardPage In Pages
-            If CType(obj, WizardPage).Name.ToLower() = Name.ToLower() Then
+            If obj.Name.ToLower() = Name.ToLower() Then
                 m_lCurrentItem = CurrentIndex
                 DisplayCurrentPage()
                 Invalidate()
@@ -1317,7 +1317,7 @@ Public Property WizardFramePreviousButtonText() As String
             ' DimGray nodes are skipped, in case one gets selected without going through
             ' BeforeSelect. The current page's node is skipped too: DisplayCurrentPage selects it
             ' after Next, Previous and GotoPage, which is no pick by the user.
-            If CType(itm, WizardPage).Name.ToLower() = e.Node.Name.ToLower() And e.Node.ForeColor <> Color.DimGray And currentIndex <> m_lCurrentItem Then
+            If itm.Name.ToLower() = e.Node.Name.ToLower() And e.Node.ForeColor <> Color.DimGray And currentIndex <> m_lCurrentItem Then
                 GotoPage(currentIndex)
                 RaiseEvent OnMoveNext(itm)
                 Return

@@ -316,7 +316,6 @@ Namespace Wizard
 
 		Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destType As System.Type) As Object
 			If (destType Is GetType(InstanceDescriptor)) AndAlso (TypeOf value Is WizardPage) Then
-				Dim TabPage As WizardPage = CType(value, WizardPage)
 				' New Type(-1) {} is an empty array, which selects the parameterless constructor.
 				Dim cInfo As Reflection.ConstructorInfo = GetType(WizardPage).GetConstructor(New Type(-1) {})
 				' isComplete False tells the serializer that the constructor alone does not
