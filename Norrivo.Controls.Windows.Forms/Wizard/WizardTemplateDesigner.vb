@@ -122,9 +122,8 @@ Namespace Wizard
 				sName = "New Tab Item "
 				iInt = 1
 				While ContainsWizardPage(sName & iInt.ToString)
-					' Interlocked.Increment adds one to iInt on each pass. With "New Tab Item 1"
-					' and "New Tab Item 2" taken, the new page gets "New Tab Item 3".
-					Math.Min(Threading.Interlocked.Increment(iInt), iInt - 1)
+					' With "New Tab Item 1" and "New Tab Item 2" taken, the new page gets "New Tab Item 3".
+					iInt += 1
 				End While
 
 				' This is the only difference from OnAddCommand. WizardPage itself defaults to
@@ -234,7 +233,7 @@ Namespace Wizard
 				sName = "New Tab Item "
 				iInt = 1
 				While ContainsWizardPage(sName & iInt.ToString)
-					Math.Min(Threading.Interlocked.Increment(iInt), iInt - 1)
+					iInt += 1
 				End While
 
 				page.Text = sName & iInt.ToString
