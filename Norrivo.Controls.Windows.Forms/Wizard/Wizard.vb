@@ -710,16 +710,16 @@ Public Property WizardFramePreviousButtonText() As String
     ''' Both fonts default to the navigator's font the first time they are read. After that they
     ''' keep that value even if WizardNavigatorFont changes later.
     ''' </summary>
-    Private tmpSelectedFont As Font
-    Private tmpDeselectedFont As Font
+    Private m_SelectedFont As Font
+    Private m_DeselectedFont As Font
     <Category("WizardNavigator")> _
      Public Property WizardNavigatorSelectedFont() As Drawing.Font
         Get
-            If tmpSelectedFont Is Nothing Then tmpSelectedFont = WizardNavigator.Font
-            Return tmpSelectedFont
+            If m_SelectedFont Is Nothing Then m_SelectedFont = WizardNavigator.Font
+            Return m_SelectedFont
         End Get
         Set(ByVal Value As Drawing.Font)
-            tmpSelectedFont = Value
+            m_SelectedFont = Value
             WizardNavigator.Invalidate()
             DisplayCurrentPage()
             Invalidate()
@@ -729,11 +729,11 @@ Public Property WizardFramePreviousButtonText() As String
     <Category("WizardNavigator")> _
         Public Property WizardNavigatorDeselectedFont() As Drawing.Font
         Get
-            If tmpDeselectedFont Is Nothing Then tmpDeselectedFont = WizardNavigator.Font
-            Return tmpDeselectedFont
+            If m_DeselectedFont Is Nothing Then m_DeselectedFont = WizardNavigator.Font
+            Return m_DeselectedFont
         End Get
         Set(ByVal Value As System.Drawing.Font)
-            tmpDeselectedFont = Value
+            m_DeselectedFont = Value
             WizardNavigator.Invalidate()
             DisplayCurrentPage()
             Invalidate()
