@@ -360,7 +360,7 @@ Partial Public Class Wizard
             Return Header.HeaderStyle
         End Get
         Set(ByVal Value As HeaderStyle)
-            Header.HeaderStyle = CType(Value, HeaderStyle)
+            Header.HeaderStyle = Value
             DisplayCurrentPage()
             Invalidate()
         End Set
@@ -411,7 +411,7 @@ Partial Public Class Wizard
             Return WizardFrame.HeaderStyle
         End Get
         Set(ByVal Value As HeaderStyle)
-            Me.WizardFrame.HeaderStyle = CType(Value, HeaderStyle)
+            Me.WizardFrame.HeaderStyle = Value
             DisplayCurrentPage()
             Invalidate()
         End Set
@@ -710,16 +710,16 @@ Public Property WizardFramePreviousButtonText() As String
     ''' Both fonts default to the navigator's font the first time they are read. After that they
     ''' keep that value even if WizardNavigatorFont changes later.
     ''' </summary>
-    Private tmpSelectedFont As Font
-    Private tmpDeselectedFont As Font
+    Private m_SelectedFont As Font
+    Private m_DeselectedFont As Font
     <Category("WizardNavigator")> _
      Public Property WizardNavigatorSelectedFont() As Drawing.Font
         Get
-            If tmpSelectedFont Is Nothing Then tmpSelectedFont = WizardNavigator.Font
-            Return tmpSelectedFont
+            If m_SelectedFont Is Nothing Then m_SelectedFont = WizardNavigator.Font
+            Return m_SelectedFont
         End Get
         Set(ByVal Value As Drawing.Font)
-            tmpSelectedFont = Value
+            m_SelectedFont = Value
             WizardNavigator.Invalidate()
             DisplayCurrentPage()
             Invalidate()
@@ -729,11 +729,11 @@ Public Property WizardFramePreviousButtonText() As String
     <Category("WizardNavigator")> _
         Public Property WizardNavigatorDeselectedFont() As Drawing.Font
         Get
-            If tmpDeselectedFont Is Nothing Then tmpDeselectedFont = WizardNavigator.Font
-            Return tmpDeselectedFont
+            If m_DeselectedFont Is Nothing Then m_DeselectedFont = WizardNavigator.Font
+            Return m_DeselectedFont
         End Get
         Set(ByVal Value As System.Drawing.Font)
-            tmpDeselectedFont = Value
+            m_DeselectedFont = Value
             WizardNavigator.Invalidate()
             DisplayCurrentPage()
             Invalidate()
@@ -891,7 +891,7 @@ Public Property WizardFramePreviousButtonText() As String
         Dim CurrentIndex As Integer
 
         For Each obj As WizardPage In Pages
-            If CType(obj, WizardPage).Name.ToLower() = Name.ToLower() Then
+            If obj.Name.ToLower() = Name.ToLower() Then
                 m_lCurrentItem = CurrentIndex
                 DisplayCurrentPage()
                 Invalidate()
@@ -1317,7 +1317,7 @@ Public Property WizardFramePreviousButtonText() As String
             ' DimGray nodes are skipped, in case one gets selected without going through
             ' BeforeSelect. The current page's node is skipped too: DisplayCurrentPage selects it
             ' after Next, Previous and GotoPage, which is no pick by the user.
-            If CType(itm, WizardPage).Name.ToLower() = e.Node.Name.ToLower() And e.Node.ForeColor <> Color.DimGray And currentIndex <> m_lCurrentItem Then
+            If itm.Name.ToLower() = e.Node.Name.ToLower() And e.Node.ForeColor <> Color.DimGray And currentIndex <> m_lCurrentItem Then
                 GotoPage(currentIndex)
                 RaiseEvent OnMoveNext(itm)
                 Return
