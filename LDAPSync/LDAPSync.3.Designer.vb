@@ -1,4 +1,0 @@
-Partial Class LDAPSync
-	Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
-
-End Class
