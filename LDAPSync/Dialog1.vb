@@ -240,7 +240,7 @@ Public Class Dialog1
         End Set
     End Property
 
-    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBreak.Click
+    Private Sub btnBreak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBreak.Click
         ' Stopped is set before the event so the Status setter later reports the user stop.
         ' Refresh and DoEvents paint "Stopping..." before the synchronous RequestingStop handlers
         ' run.
@@ -255,7 +255,7 @@ Public Class Dialog1
     End Sub
 
 
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         DialogResult = System.Windows.Forms.DialogResult.OK
         Close()
     End Sub
@@ -307,7 +307,7 @@ Public Class Dialog1
         lnkLogFile.Text = "Show Details"
         logText.Visible = False
     End Sub
-    Private Sub lnkShowLog_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDetails.LinkClicked
+    Private Sub lnkDetails_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDetails.LinkClicked
 
         ' The "show" prefix is also tested by the Status setter. Hiding clears the buffered
         ' entries.

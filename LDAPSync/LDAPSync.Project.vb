@@ -369,7 +369,7 @@ Partial Public Class LDAPSync
         Return True
     End Function
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub LDAPSync_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is cancelled when the user cancels the save prompt or the Save As dialog, or
         ' when the save fails.
         e.Cancel = Not CloseFile()
@@ -585,7 +585,7 @@ Partial Public Class LDAPSync
 
     End Property
 
-    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRemove.Click
+    Private Sub mnuRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRemove.Click
         Try
 
             Dim response As MsgBoxResult = Common.MsgBox(Me, "Do you want to export the synchronisation before removing it from the synchronisation project?".Translate, MessageBoxButtons.YesNoCancel)

@@ -73,7 +73,7 @@ Partial Public Class LDAPSync
         End If
     End Sub
 
-    Private Sub btnDeleteHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' The removal only reaches the project file on save. Dirty marks the project as needing
         ' that.
         If SOLVERIX.Common.MsgBox(Me, GeneralExtensions.Translate("Are you sure, you want to delete the selected run history entry? (This change will only be finally once you save your project.)", ""), MessageBoxButtons.YesNo, "", Nothing, Nothing) = DialogResult.Yes Then
@@ -88,7 +88,7 @@ Partial Public Class LDAPSync
 
     End Sub
 
-    Private Sub btnDeleteAllHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteHistory.Click
+    Private Sub btnDeleteHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteHistory.Click
         If SOLVERIX.Common.MsgBox(Me, GeneralExtensions.Translate("Are you sure, you want to empty the run history? (This change will only be finally once you save your project.)", ""), MessageBoxButtons.YesNo, "", Nothing, Nothing) = DialogResult.Yes Then
             ' The project collection and the list view are cleared together so they stay aligned.
             Me.SynchronisationProject.RunHistory.Clear()
@@ -177,7 +177,7 @@ Partial Public Class LDAPSync
         runSelected(False)
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClose.Click
+    Private Sub mnuClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClose.Click
         Me.Close()
     End Sub
 
@@ -310,7 +310,7 @@ Partial Public Class LDAPSync
         End Try
     End Sub
 
-    Private Sub KryptonContextMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAbout.Click
+    Private Sub btnAbout_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAbout.Click
         SOLVERIX.Common.SplashScreen.ShowDialog(Me)
     End Sub
 
@@ -322,7 +322,7 @@ Partial Public Class LDAPSync
         feedback = Nothing
     End Sub
 
-    Private Sub btnConfigure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuControlPanel.Click
+    Private Sub mnuControlPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuControlPanel.Click
         Dim cp As New SOLVERIX.GUI.Forms.ControlPanel
         cp.ShowDialog(Me)
         ' Dispose is needed for the same reason as with the feedback form.
@@ -330,7 +330,7 @@ Partial Public Class LDAPSync
     End Sub
 
 
-    Private Sub KryptonContextMenuItem3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSupport.Click
+    Private Sub btnSupport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSupport.Click
         System.Diagnostics.Process.Start(SOLVERIX.GUI.Customization.SupportURL)
     End Sub
 
@@ -374,7 +374,7 @@ Partial Public Class LDAPSync
     End Sub
 
     Private Sub RemoveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveToolStripMenuItem.Click
-        btnDelete_Click(Nothing, New System.EventArgs)
+        mnuRemove_Click(Nothing, New System.EventArgs)
     End Sub
 End Class
 
