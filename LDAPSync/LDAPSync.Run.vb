@@ -20,7 +20,7 @@ Partial Public Class LDAPSync
     Private Sub RunSynchronisations(ByVal synchs As IList(Of Synchronisation), ByVal commitChanges As Boolean)
         Dim failed, licenceStopped As Boolean
         Synch = New Agent With {.SynchronisationProject = SynchronisationProject}
-        LogPopUp = New Dialog1 With {.SynchronizationProject = SynchronisationProject, .SynchRunning = True}
+        LogPopUp = New SynchronisationLog With {.SynchronizationProject = SynchronisationProject, .SynchRunning = True}
         LogPopUp.Show(Me)
         For Each s As Synchronisation In synchs
             ' A counter of 0 makes the window show a single run as "1 of 1".

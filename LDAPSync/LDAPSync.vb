@@ -20,7 +20,7 @@ Partial Public Class LDAPSync
     Private WithEvents mSynchronisationProject As SynchronisationProject
     Private WithEvents mCurrentSynchronisation As Synchronisation
 
-    Dim WithEvents LogPopUp As Dialog1
+    Dim WithEvents LogPopUp As SynchronisationLog
     Dim mFileName As String
     Dim mFilePath As String
     Dim mDirty As Boolean

@@ -54,7 +54,7 @@ Public Class RunsTests
             Assert.Contains("Critical error, the run ends", File.ReadAllText(entry.LogFilePath))
             Assert.Equal(entry.LogFilePath, CType(form.Controls.Find("lstvwRunHistory", True).Single(), ListView).Items.Cast(Of ListViewItem).Single().SubItems(10).Text)
             Assert.True(form.Dirty)
-            Dim log = Application.OpenForms.OfType(Of Dialog1).Single()
+            Dim log = Application.OpenForms.OfType(Of SynchronisationLog).Single()
             Assert.Equal({"False", "FinishedWithErrors", entry.LogFilePath}, {log.SynchRunning.ToString, log.Status.ToString, log.Controls.Find("lnkLogFile", True).Single().Text})
             log.Close()
         End Using

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Dialog1
+Partial Class SynchronisationLog
     Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
@@ -20,7 +20,7 @@ Partial Class Dialog1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Dialog1))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SynchronisationLog))
         Me.AlphaGradientPanel1 = New Norrivo.Controls.Windows.Form.GradientPanel.AlphaGradientPanel
         Me.ColorWithAlpha1 = New Norrivo.Controls.Windows.Form.GradientPanel.ColorWithAlpha
         Me.ColorWithAlpha2 = New Norrivo.Controls.Windows.Form.GradientPanel.ColorWithAlpha
@@ -512,7 +512,7 @@ Partial Class Dialog1
         '
         Me.Timer1.Interval = 1000
         '
-        'Dialog1
+        'SynchronisationLog
         '
         Me.AcceptButton = Me.btnOK
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -526,7 +526,7 @@ Partial Class Dialog1
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MinimizeBox = False
         Me.MinimumSize = New System.Drawing.Size(730, 180)
-        Me.Name = "Dialog1"
+        Me.Name = "SynchronisationLog"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Synchronisation Log"
         Me.AlphaGradientPanel1.ResumeLayout(False)

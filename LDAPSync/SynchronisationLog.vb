@@ -2,7 +2,7 @@ Imports Norrivo.Controls.Windows.Forms.Task.enumStatus
 Imports SOLVERIX.Common
 Imports SOLVERIX.LDAPSync
 
-Public Class Dialog1
+Public Class SynchronisationLog
 
     Event RequestingStop()
 
@@ -260,7 +260,7 @@ Public Class Dialog1
         Close()
     End Sub
 
-    Private Sub Dialog1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub SynchronisationLog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' SynchRunning is a public field. The caller must clear it, or the form can never be
         ' closed.
         If SynchRunning Then
@@ -414,7 +414,7 @@ Public Class Dialog1
 
     End Sub
 
-    Private Sub Dialog1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub SynchronisationLog_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         If Me.WindowState = FormWindowState.Maximized Then
             ' This fills the height left beside the two step panels. For example, 900 - 300 - 94 -
             ' 94 = 412.
