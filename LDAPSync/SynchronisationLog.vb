@@ -400,11 +400,11 @@ Public Class SynchronisationLog
 
         ' Speed is the change in Value since the previous tick divided by the seconds between
         ' ticks, rounded to two places. For example, 300 at the last tick and 500 one second later
-        ' gives 200/s. MedianTime starts at construction, so the first sample spans all the time
+        ' gives 200/s. PreviousTickTime starts at construction, so the first sample spans all the time
         ' since the form was created.
-        ObjPerSeconds = Math.Round((Value - MedianValue) / (Now - MedianTime).TotalSeconds, 2)
-        MedianTime = Now
-        MedianValue = Value
+        ObjPerSeconds = Math.Round((Value - PreviousTickValue) / (Now - PreviousTickTime).TotalSeconds, 2)
+        PreviousTickTime = Now
+        PreviousTickValue = Value
 
     End Sub
 
@@ -451,7 +451,7 @@ Public Class SynchronisationLog
     Dim StartTime As Date
     Dim mSynchronizationProject As SynchronisationProject
     Private mSynchronization As Synchronisation
-    Dim MedianTime As Date = Now
-    Dim MedianValue As Integer = 0
+    Dim PreviousTickTime As Date = Now
+    Dim PreviousTickValue As Integer = 0
     Dim ObjPerSeconds As Single = 0
 End Class
