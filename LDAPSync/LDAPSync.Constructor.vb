@@ -88,7 +88,7 @@ Partial Public Class LDAPSync
                 btn.Tag = template.FullName
                 btn.Image = My.Resources.ldapsync32
                 AddHandler btn.Click, AddressOf openTemplate
-                KryptonContextMenuItems2.Items.Add(btn)
+                mnuTemplateItems.Items.Add(btn)
             Next
         End If
         ' A new empty project is opened in every case: with no templates, or after a logged

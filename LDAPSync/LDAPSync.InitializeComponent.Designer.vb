@@ -21,7 +21,7 @@ Partial Public Class LDAPSync
         Me.ColorWithAlpha5 = New Norrivo.Controls.Windows.Form.GradientPanel.ColorWithAlpha
         Me.ColorWithAlpha7 = New Norrivo.Controls.Windows.Form.GradientPanel.ColorWithAlpha
         Me.ColorWithAlpha8 = New Norrivo.Controls.Windows.Form.GradientPanel.ColorWithAlpha
-        Me.CheckBox1 = New System.Windows.Forms.CheckBox
+        Me.chkCreateProjectFolder = New System.Windows.Forms.CheckBox
         Me.lstvwRunHistory = New System.Windows.Forms.ListView
         Me.ColumnHeader13 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
         Me.ColumnHeader3 = CType(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
@@ -87,7 +87,7 @@ Partial Public Class LDAPSync
         Me.KryptonRibbonGroupTriple1 = New ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
         Me.KryptonRibbonGroupButton1 = New ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
         Me.mnuTemplates = New ComponentFactory.Krypton.Toolkit.KryptonContextMenu
-        Me.KryptonContextMenuItems2 = New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+        Me.mnuTemplateItems = New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
         Me.btnAdd = New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
         Me.KryptonContextMenuSeparator1 = New ComponentFactory.Krypton.Toolkit.KryptonContextMenuSeparator
         Me.KryptonRibbonGroup2 = New ComponentFactory.Krypton.Ribbon.KryptonRibbonGroup
@@ -120,7 +120,7 @@ Partial Public Class LDAPSync
         Me.KryptonRibbonGroupTriple10 = New ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupTriple
         Me.btnAddIns = New ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
         Me.mnuAddIns = New ComponentFactory.Krypton.Toolkit.KryptonContextMenu
-        Me.KryptonContextMenuItems4 = New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+        Me.mnuAddInItems = New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
         Me.KryptonHeaderGroup1 = New ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
         Me.KryptonSplitContainer1 = New ComponentFactory.Krypton.Toolkit.KryptonSplitContainer
         Me.grpHistory = New ComponentFactory.Krypton.Toolkit.KryptonHeaderGroup
@@ -210,18 +210,18 @@ Partial Public Class LDAPSync
         Me.ColorWithAlpha8.Color = System.Drawing.Color.White
         Me.ColorWithAlpha8.Parent = Nothing
         '
-        'CheckBox1
+        'chkCreateProjectFolder
         '
-        Me.CheckBox1.AutoSize = True
-        Me.CheckBox1.BackColor = System.Drawing.Color.Transparent
-        Me.CheckBox1.Checked = True
-        Me.CheckBox1.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.CheckBox1.Location = New System.Drawing.Point(19, 51)
-        Me.CheckBox1.Name = "CheckBox1"
-        Me.CheckBox1.Size = New System.Drawing.Size(175, 17)
-        Me.CheckBox1.TabIndex = 12
-        Me.CheckBox1.Text = "Create project folder for Logfiles"
-        Me.CheckBox1.UseVisualStyleBackColor = False
+        Me.chkCreateProjectFolder.AutoSize = True
+        Me.chkCreateProjectFolder.BackColor = System.Drawing.Color.Transparent
+        Me.chkCreateProjectFolder.Checked = True
+        Me.chkCreateProjectFolder.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkCreateProjectFolder.Location = New System.Drawing.Point(19, 51)
+        Me.chkCreateProjectFolder.Name = "chkCreateProjectFolder"
+        Me.chkCreateProjectFolder.Size = New System.Drawing.Size(175, 17)
+        Me.chkCreateProjectFolder.TabIndex = 12
+        Me.chkCreateProjectFolder.Text = "Create project folder for Logfiles"
+        Me.chkCreateProjectFolder.UseVisualStyleBackColor = False
         '
         'lstvwRunHistory
         '
@@ -612,11 +612,11 @@ Partial Public Class LDAPSync
         '
         'mnuTemplates
         '
-        Me.mnuTemplates.Items.AddRange(New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItemBase() {Me.KryptonContextMenuItems2})
+        Me.mnuTemplates.Items.AddRange(New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItemBase() {Me.mnuTemplateItems})
         '
-        'KryptonContextMenuItems2
+        'mnuTemplateItems
         '
-        Me.KryptonContextMenuItems2.Items.AddRange(New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItemBase() {Me.btnAdd, Me.KryptonContextMenuSeparator1})
+        Me.mnuTemplateItems.Items.AddRange(New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItemBase() {Me.btnAdd, Me.KryptonContextMenuSeparator1})
         '
         'btnAdd
         '
@@ -786,7 +786,7 @@ Partial Public Class LDAPSync
         '
         'mnuAddIns
         '
-        Me.mnuAddIns.Items.AddRange(New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItemBase() {Me.KryptonContextMenuItems4})
+        Me.mnuAddIns.Items.AddRange(New ComponentFactory.Krypton.Toolkit.KryptonContextMenuItemBase() {Me.mnuAddInItems})
         '
         'KryptonHeaderGroup1
         '
@@ -902,7 +902,7 @@ Partial Public Class LDAPSync
         '
         'grpProperties.Panel
         '
-        Me.grpProperties.Panel.Controls.Add(Me.CheckBox1)
+        Me.grpProperties.Panel.Controls.Add(Me.chkCreateProjectFolder)
         Me.grpProperties.Panel.Controls.Add(Me.Label7)
         Me.grpProperties.Panel.Controls.Add(Me.txtProjectName)
         Me.grpProperties.Panel.Controls.Add(Me.txtProjectDesc)

@@ -186,12 +186,12 @@ Partial Public Class LDAPSync
 
                 txtProjectName.Text = ""
                 txtProjectDesc.Text = ""
-                CheckBox1.Checked = False
+                chkCreateProjectFolder.Checked = False
 
             Else
                 txtProjectName.Text = mSynchronisationProject.Name
                 txtProjectDesc.Text = mSynchronisationProject.Description
-                CheckBox1.Checked = mSynchronisationProject.CreateProjectFolder
+                chkCreateProjectFolder.Checked = mSynchronisationProject.CreateProjectFolder
                 For Each Synch As Synchronisation In mSynchronisationProject.Synchronisations
                     Dim lst As ListViewItem = lstvwSynchronisations.Items.Add(Synch.uniqueID, Synch.Name, 0)
                     lst.SubItems.Add(Synch.Description)
@@ -658,9 +658,9 @@ Partial Public Class LDAPSync
         ' Reading the name back shows the value the project actually stores.
         SynchronisationProject.Name = txtProjectName.Text
         txtProjectName.Text = SynchronisationProject.Name
-        ' An empty project name clears CheckBox1, which is bound to CreateProjectFolder.
+        ' An empty project name clears chkCreateProjectFolder, which is bound to CreateProjectFolder.
         If txtProjectName.Text = "" Then
-            CheckBox1.Checked = False
+            chkCreateProjectFolder.Checked = False
 
 
         End If
@@ -682,7 +682,7 @@ Partial Public Class LDAPSync
         ' Setting Nothing clears the lists and buttons. The next read of SynchronisationProject
         ' (from txtProjectName's TextChanged) lazily creates an empty project.
         SynchronisationProject = Nothing
-        CheckBox1.Checked = True
+        chkCreateProjectFolder.Checked = True
         txtProjectName.Text = "Untitled LDAPSync Project".Translate
 
         FileName = "Untitled LDAPSync Project File".Translate

@@ -26,7 +26,7 @@ Partial Class LDAPSync
     Friend WithEvents SaveFileDialog2 As System.Windows.Forms.SaveFileDialog
     Friend WithEvents OpenFileDialog2 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents ColorWithAlpha7 As Norrivo.Controls.Windows.Form.GradientPanel.ColorWithAlpha
-    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCreateProjectFolder As System.Windows.Forms.CheckBox
     Friend WithEvents lstvwRunHistory As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader13 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
@@ -104,7 +104,7 @@ Partial Class LDAPSync
     Friend WithEvents btnExport As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
     Friend WithEvents btnImport As ComponentFactory.Krypton.Ribbon.KryptonRibbonGroupButton
     Friend WithEvents mnuTemplates As ComponentFactory.Krypton.Toolkit.KryptonContextMenu
-    Friend WithEvents KryptonContextMenuItems2 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents mnuTemplateItems As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
     Friend WithEvents btnAdd As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
     Friend WithEvents KryptonContextMenuSeparator1 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuSeparator
     Friend WithEvents KryptonContextMenuItems1 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
@@ -134,6 +134,6 @@ Partial Class LDAPSync
     Friend WithEvents MoveDownToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents RemoveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents KryptonContextMenuItems4 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
+    Friend WithEvents mnuAddInItems As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItems
     Friend WithEvents KryptonContextMenuItem1 As ComponentFactory.Krypton.Toolkit.KryptonContextMenuItem
 End Class

@@ -53,9 +53,9 @@ Partial Public Class LDAPSync
         Next
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCreateProjectFolder.CheckedChanged
         ' The setting only reaches the project file on save.
-        Me.SynchronisationProject.CreateProjectFolder = Me.CheckBox1.Checked
+        Me.SynchronisationProject.CreateProjectFolder = Me.chkCreateProjectFolder.Checked
         Me.Dirty = True
     End Sub
 
@@ -240,7 +240,7 @@ Partial Public Class LDAPSync
         Get
             ' This returns the menu's live collection, so entries added through it appear in the
             ' menu.
-            Return Me.KryptonContextMenuItems4.Items
+            Return Me.mnuAddInItems.Items
         End Get
 
     End Property
