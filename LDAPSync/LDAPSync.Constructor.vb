@@ -31,7 +31,7 @@ Partial Public Class LDAPSync
         Try
             ' Pumps pending window messages before the startup steps below hold the UI thread.
             Application.DoEvents()
-            SOLVERIXLog.TraceInformation("", Translate("Appl. loaded ", "") & ControlPanelApplets.Count & Translate(" control panel applets.", ""), 0, "")
+            SOLVERIXLog.TraceInformation("", "Appl. loaded ".Translate & ControlPanelApplets.Count & " control panel applets.".Translate, 0, "")
             Status = "Application Version: " & My.Application.Info.Version.ToString()
             ' The engine version is logged only when LDAPSync.dll sits next to the executable. If
             ' the file is present but cannot be loaded, the Catch below ends the application.

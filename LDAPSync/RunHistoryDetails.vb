@@ -14,10 +14,10 @@ Public Class RunHistoryDetails
                 ' Opens the log in whatever program Windows associates with its file type.
                 System.Diagnostics.Process.Start("""" & lblLog.Text & """")
             Catch ex As Exception
-                MsgBox(Me, ex.Source & ":" & ex.Message, MessageBoxButtons.OK, "", Nothing, Nothing)
+                MsgBox(Me, ex.Source & ":" & ex.Message)
             End Try
         Else
-            MsgBox(Me, "Could not open the File: " & lblLog.Text, MessageBoxButtons.OK, "", Nothing, Nothing)
+            MsgBox(Me, "Could not open the File: " & lblLog.Text)
         End If
     End Sub
 End Class

@@ -264,7 +264,7 @@ Public Class SynchronisationLog
         ' SynchRunning is a public field. The caller must clear it, or the form can never be
         ' closed.
         If SynchRunning Then
-            MsgBox(Me, "Please wait until the synchronisations have stopped. Click BREAK to stop the current synchronisation in the project.", MessageBoxButtons.OK, "", Nothing, Nothing)
+            MsgBox(Me, "Please wait until the synchronisations have stopped. Click BREAK to stop the current synchronisation in the project.")
 
             e.Cancel = True
         End If
@@ -273,7 +273,7 @@ Public Class SynchronisationLog
 
 
     Public Sub showMessage(ByVal Message As String)
-        MsgBox(Me, Message, MessageBoxButtons.OK, "", Nothing, Nothing)
+        MsgBox(Me, Message)
 
     End Sub
     Private Sub lnkLogFile_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkLogFile.LinkClicked
@@ -283,10 +283,10 @@ Public Class SynchronisationLog
                 ' name.
                 Process.Start("""" & lnkLogFile.Text & """")
             Catch ex As Exception
-                MsgBox(Me, ex.Source & ":" & ex.Message, MessageBoxButtons.OK, "", Nothing, Nothing)
+                MsgBox(Me, ex.Source & ":" & ex.Message)
             End Try
         Else
-            MsgBox(Me, "Could not open the File: " & lnkLogFile.Text, MessageBoxButtons.OK, "", Nothing, Nothing)
+            MsgBox(Me, "Could not open the File: " & lnkLogFile.Text)
         End If
 
     End Sub

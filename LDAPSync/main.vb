@@ -76,7 +76,7 @@ Partial Public Class LDAPSync
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' The removal only reaches the project file on save. Dirty marks the project as needing
         ' that.
-        If SOLVERIX.Common.MsgBox(Me, GeneralExtensions.Translate("Are you sure, you want to delete the selected run history entry? (This change will only be finally once you save your project.)", ""), MessageBoxButtons.YesNo, "", Nothing, Nothing) = DialogResult.Yes Then
+        If SOLVERIX.Common.MsgBox(Me, "Are you sure, you want to delete the selected run history entry? (This change will only be finally once you save your project.)".Translate, MessageBoxButtons.YesNo) = DialogResult.Yes Then
             ' The list row index is used as the RunHistory index, so list rows must stay in the
             ' order UpdateRunHistory built them. The collection entry is removed before the row
             ' because the row's Index is not valid once the row is removed. A row must be
@@ -89,7 +89,7 @@ Partial Public Class LDAPSync
     End Sub
 
     Private Sub btnDeleteHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteHistory.Click
-        If SOLVERIX.Common.MsgBox(Me, GeneralExtensions.Translate("Are you sure, you want to empty the run history? (This change will only be finally once you save your project.)", ""), MessageBoxButtons.YesNo, "", Nothing, Nothing) = DialogResult.Yes Then
+        If SOLVERIX.Common.MsgBox(Me, "Are you sure, you want to empty the run history? (This change will only be finally once you save your project.)".Translate, MessageBoxButtons.YesNo) = DialogResult.Yes Then
             ' The project collection and the list view are cleared together so they stay aligned.
             Me.SynchronisationProject.RunHistory.Clear()
             Me.lstvwRunHistory.Items.Clear()
@@ -107,13 +107,13 @@ Partial Public Class LDAPSync
             Try
                 ' Quotes keep a path with spaces as one argument. Errors from starting the process
                 ' are shown to the user, not raised.
-                System.Diagnostics.Process.Start(GeneralExtensions.Translate("notepad.exe", ""), Chr(34) & path & Chr(34))
+                System.Diagnostics.Process.Start("notepad.exe".Translate, Chr(34) & path & Chr(34))
             Catch ex As Exception
-                SOLVERIX.Common.MsgBox(Me, ex.Source & ":" & ex.Message, MessageBoxButtons.OK, "", Nothing, Nothing)
+                SOLVERIX.Common.MsgBox(Me, ex.Source & ":" & ex.Message)
             End Try
 
         Else
-            SOLVERIX.Common.MsgBox(Me, GeneralExtensions.Translate("Could not open the File: [", "") & path & "]", MessageBoxButtons.OK, "", Nothing, Nothing)
+            SOLVERIX.Common.MsgBox(Me, "Could not open the File: [".Translate & path & "]")
         End If
 
     End Sub
