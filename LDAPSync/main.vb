@@ -53,9 +53,9 @@ Partial Public Class LDAPSync
         Next
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCreateProjectFolder.CheckedChanged
         ' The setting only reaches the project file on save.
-        Me.SynchronisationProject.CreateProjectFolder = Me.CheckBox1.Checked
+        Me.SynchronisationProject.CreateProjectFolder = Me.chkCreateProjectFolder.Checked
         Me.Dirty = True
     End Sub
 
@@ -73,10 +73,10 @@ Partial Public Class LDAPSync
         End If
     End Sub
 
-    Private Sub btnDeleteHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' The removal only reaches the project file on save. Dirty marks the project as needing
         ' that.
-        If SOLVERIX.Common.MsgBox(Me, GeneralExtensions.Translate("Are you sure, you want to delete the selected run history entry? (This change will only be finally once you save your project.)", ""), MessageBoxButtons.YesNo, "", Nothing, Nothing) = DialogResult.Yes Then
+        If SOLVERIX.Common.MsgBox(Me, "Are you sure, you want to delete the selected run history entry? (This change will only be finally once you save your project.)".Translate, MessageBoxButtons.YesNo) = DialogResult.Yes Then
             ' The list row index is used as the RunHistory index, so list rows must stay in the
             ' order UpdateRunHistory built them. The collection entry is removed before the row
             ' because the row's Index is not valid once the row is removed. A row must be
@@ -88,8 +88,8 @@ Partial Public Class LDAPSync
 
     End Sub
 
-    Private Sub btnDeleteAllHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteHistory.Click
-        If SOLVERIX.Common.MsgBox(Me, GeneralExtensions.Translate("Are you sure, you want to empty the run history? (This change will only be finally once you save your project.)", ""), MessageBoxButtons.YesNo, "", Nothing, Nothing) = DialogResult.Yes Then
+    Private Sub btnDeleteHistory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteHistory.Click
+        If SOLVERIX.Common.MsgBox(Me, "Are you sure, you want to empty the run history? (This change will only be finally once you save your project.)".Translate, MessageBoxButtons.YesNo) = DialogResult.Yes Then
             ' The project collection and the list view are cleared together so they stay aligned.
             Me.SynchronisationProject.RunHistory.Clear()
             Me.lstvwRunHistory.Items.Clear()
@@ -107,13 +107,13 @@ Partial Public Class LDAPSync
             Try
                 ' Quotes keep a path with spaces as one argument. Errors from starting the process
                 ' are shown to the user, not raised.
-                System.Diagnostics.Process.Start(GeneralExtensions.Translate("notepad.exe", ""), Chr(34) & path & Chr(34))
+                System.Diagnostics.Process.Start("notepad.exe".Translate, Chr(34) & path & Chr(34))
             Catch ex As Exception
-                SOLVERIX.Common.MsgBox(Me, ex.Source & ":" & ex.Message, MessageBoxButtons.OK, "", Nothing, Nothing)
+                SOLVERIX.Common.MsgBox(Me, ex.Source & ":" & ex.Message)
             End Try
 
         Else
-            SOLVERIX.Common.MsgBox(Me, GeneralExtensions.Translate("Could not open the File: [", "") & path & "]", MessageBoxButtons.OK, "", Nothing, Nothing)
+            SOLVERIX.Common.MsgBox(Me, "Could not open the File: [".Translate & path & "]")
         End If
 
     End Sub
@@ -177,7 +177,7 @@ Partial Public Class LDAPSync
         runSelected(False)
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClose.Click
+    Private Sub mnuClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClose.Click
         Me.Close()
     End Sub
 
@@ -240,7 +240,7 @@ Partial Public Class LDAPSync
         Get
             ' This returns the menu's live collection, so entries added through it appear in the
             ' menu.
-            Return Me.KryptonContextMenuItems4.Items
+            Return Me.mnuAddInItems.Items
         End Get
 
     End Property
@@ -310,7 +310,7 @@ Partial Public Class LDAPSync
         End Try
     End Sub
 
-    Private Sub KryptonContextMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAbout.Click
+    Private Sub btnAbout_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAbout.Click
         SOLVERIX.Common.SplashScreen.ShowDialog(Me)
     End Sub
 
@@ -322,7 +322,7 @@ Partial Public Class LDAPSync
         feedback = Nothing
     End Sub
 
-    Private Sub btnConfigure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuControlPanel.Click
+    Private Sub mnuControlPanel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuControlPanel.Click
         Dim cp As New SOLVERIX.GUI.Forms.ControlPanel
         cp.ShowDialog(Me)
         ' Dispose is needed for the same reason as with the feedback form.
@@ -330,7 +330,7 @@ Partial Public Class LDAPSync
     End Sub
 
 
-    Private Sub KryptonContextMenuItem3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSupport.Click
+    Private Sub btnSupport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSupport.Click
         System.Diagnostics.Process.Start(SOLVERIX.GUI.Customization.SupportURL)
     End Sub
 
@@ -374,7 +374,7 @@ Partial Public Class LDAPSync
     End Sub
 
     Private Sub RemoveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveToolStripMenuItem.Click
-        btnDelete_Click(Nothing, New System.EventArgs)
+        mnuRemove_Click(Nothing, New System.EventArgs)
     End Sub
 End Class
 

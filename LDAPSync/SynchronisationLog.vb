@@ -2,7 +2,7 @@ Imports Norrivo.Controls.Windows.Forms.Task.enumStatus
 Imports SOLVERIX.Common
 Imports SOLVERIX.LDAPSync
 
-Public Class Dialog1
+Public Class SynchronisationLog
 
     Event RequestingStop()
 
@@ -240,7 +240,7 @@ Public Class Dialog1
         End Set
     End Property
 
-    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBreak.Click
+    Private Sub btnBreak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBreak.Click
         ' Stopped is set before the event so the Status setter later reports the user stop.
         ' Refresh and DoEvents paint "Stopping..." before the synchronous RequestingStop handlers
         ' run.
@@ -255,16 +255,16 @@ Public Class Dialog1
     End Sub
 
 
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         DialogResult = System.Windows.Forms.DialogResult.OK
         Close()
     End Sub
 
-    Private Sub Dialog1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub SynchronisationLog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' SynchRunning is a public field. The caller must clear it, or the form can never be
         ' closed.
         If SynchRunning Then
-            MsgBox(Me, "Please wait until the synchronisations have stopped. Click BREAK to stop the current synchronisation in the project.", MessageBoxButtons.OK, "", Nothing, Nothing)
+            MsgBox(Me, "Please wait until the synchronisations have stopped. Click BREAK to stop the current synchronisation in the project.")
 
             e.Cancel = True
         End If
@@ -273,7 +273,7 @@ Public Class Dialog1
 
 
     Public Sub showMessage(ByVal Message As String)
-        MsgBox(Me, Message, MessageBoxButtons.OK, "", Nothing, Nothing)
+        MsgBox(Me, Message)
 
     End Sub
     Private Sub lnkLogFile_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkLogFile.LinkClicked
@@ -283,10 +283,10 @@ Public Class Dialog1
                 ' name.
                 Process.Start("""" & lnkLogFile.Text & """")
             Catch ex As Exception
-                MsgBox(Me, ex.Source & ":" & ex.Message, MessageBoxButtons.OK, "", Nothing, Nothing)
+                MsgBox(Me, ex.Source & ":" & ex.Message)
             End Try
         Else
-            MsgBox(Me, "Could not open the File: " & lnkLogFile.Text, MessageBoxButtons.OK, "", Nothing, Nothing)
+            MsgBox(Me, "Could not open the File: " & lnkLogFile.Text)
         End If
 
     End Sub
@@ -307,7 +307,7 @@ Public Class Dialog1
         lnkLogFile.Text = "Show Details"
         logText.Visible = False
     End Sub
-    Private Sub lnkShowLog_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDetails.LinkClicked
+    Private Sub lnkDetails_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDetails.LinkClicked
 
         ' The "show" prefix is also tested by the Status setter. Hiding clears the buffered
         ' entries.
@@ -400,11 +400,11 @@ Public Class Dialog1
 
         ' Speed is the change in Value since the previous tick divided by the seconds between
         ' ticks, rounded to two places. For example, 300 at the last tick and 500 one second later
-        ' gives 200/s. MedianTime starts at construction, so the first sample spans all the time
+        ' gives 200/s. PreviousTickTime starts at construction, so the first sample spans all the time
         ' since the form was created.
-        ObjPerSeconds = Math.Round((Value - MedianValue) / (Now - MedianTime).TotalSeconds, 2)
-        MedianTime = Now
-        MedianValue = Value
+        ObjPerSeconds = Math.Round((Value - PreviousTickValue) / (Now - PreviousTickTime).TotalSeconds, 2)
+        PreviousTickTime = Now
+        PreviousTickValue = Value
 
     End Sub
 
@@ -414,7 +414,7 @@ Public Class Dialog1
 
     End Sub
 
-    Private Sub Dialog1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub SynchronisationLog_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         If Me.WindowState = FormWindowState.Maximized Then
             ' This fills the height left beside the two step panels. For example, 900 - 300 - 94 -
             ' 94 = 412.
@@ -451,7 +451,7 @@ Public Class Dialog1
     Dim StartTime As Date
     Dim mSynchronizationProject As SynchronisationProject
     Private mSynchronization As Synchronisation
-    Dim MedianTime As Date = Now
-    Dim MedianValue As Integer = 0
+    Dim PreviousTickTime As Date = Now
+    Dim PreviousTickValue As Integer = 0
     Dim ObjPerSeconds As Single = 0
 End Class
