@@ -53,7 +53,7 @@ Partial Public Class LDAPSync
         Next
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCreateProjectFolder.CheckedChanged
+    Private Sub chkCreateProjectFolder_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCreateProjectFolder.CheckedChanged
         ' The setting only reaches the project file on save.
         Me.SynchronisationProject.CreateProjectFolder = Me.chkCreateProjectFolder.Checked
         Me.Dirty = True
