@@ -157,7 +157,7 @@ Partial Public Class Agent
         If Not bPass Then
             ' The problems are written to the log before the exception is thrown, so they are
             ' recorded whatever the caller does with the exception.
-            Me.LogToFile(NativeBridge.DecodeString(55670) & Join(_licenseGuard.iCollToArray(sPass), NativeBridge.DecodeString(55710)) & NativeBridge.DecodeString(55718))
+            Me.LogToFile(NativeBridge.DecodeString(55670) & Join(_utilities.iCollToArray(sPass), NativeBridge.DecodeString(55710)) & NativeBridge.DecodeString(55718))
 
             ' Five parts, indices 0 to 4: group name, separator text, settings name, lead-in text
             ' and the joined problems.
@@ -166,7 +166,7 @@ Partial Public Class Agent
             sError(1) = NativeBridge.DecodeString(55758)
             sError(2) = Me.Settings.Name
             sError(3) = NativeBridge.DecodeString(55764)
-            sError(4) = Join(_licenseGuard.iCollToArray(sPass), NativeBridge.DecodeString(55876))
+            sError(4) = Join(_utilities.iCollToArray(sPass), NativeBridge.DecodeString(55876))
             Throw New Exception(String.Concat(sError))
         End If
 

@@ -18,11 +18,11 @@ Partial Public Class Agent
         Dim currentRange As PropertyValueCollection
         Dim value As Object
         Dim stepWidth As Integer
-        Dim currentValueVersion As Integer
+        Dim rangeEndError As Integer
         Dim currentStepCount As Integer
 
         stepWidth = 1000
-        currentValueVersion = -2147016672
+        rangeEndError = -2147016672
         If Not entry.Properties.Contains(attributeName) Then
             If Me.DebugMode Then
                 Me.LogToFile("Attribute is not in the property cache, refreshing attribute " & attributeName & " of object " & entry.Path)
@@ -44,7 +44,7 @@ Partial Public Class Agent
         End If
 
         ret = New ArrayList(1000)
-        ' The loop ends when RefreshCache reports the range past the last value (currentValueVersion,
+        ' The loop ends when RefreshCache reports the range past the last value (rangeEndError,
         ' 0x80072020); any other error is passed on rather than returning part of the values.
         Do While (True)
             previousHighIndex = currentStepCount * stepWidth
@@ -53,7 +53,7 @@ Partial Public Class Agent
             rangedRetrieval = [String].Format("{0};range={1}-{2}", attributeName, previousHighIndex, newHighIndex)
             Try
                 entry.RefreshCache((New String() {rangedRetrieval}))
-            Catch ex As System.Runtime.InteropServices.COMException When ex.ErrorCode = currentValueVersion
+            Catch ex As System.Runtime.InteropServices.COMException When ex.ErrorCode = rangeEndError
                 Exit Do
             End Try
             ' The values of the requested range are read back under the plain attribute name.
@@ -86,13 +86,13 @@ Partial Public Class Agent
         Dim strTemp As String
         Dim charCounter As Integer
         Dim currentChar As String
-        Dim firstChar As Integer
+        Dim invalidCharCount As Integer
         invalidChars = "\/:*?""<>|"
         resVar = fileName
         strTemp = invalidChars
         charCounter = 0
-        firstChar = Len(strTemp)
-        While (charCounter < firstChar)
+        invalidCharCount = Len(strTemp)
+        While (charCounter < invalidCharCount)
             currentChar = CStr(strTemp.Chars(charCounter))
             resVar = Replace(resVar, currentChar, "")
             charCounter = charCounter + 1
@@ -189,9 +189,9 @@ Partial Public Class Agent
         Dim SourceTable As Hashtable
         Dim TargetTable As Hashtable
         Dim TargetRunner As Object
-        Dim RightStuffHere As ArgumentException
+        Dim sourceDuplicate As ArgumentException
         Dim SourceRunner As Object
-        Dim ExceptionIsHereForSure2 As ArgumentException
+        Dim targetDuplicate As ArgumentException
 
         Try
             If SourceArray Is Nothing And Not (TargetArray Is Nothing) Or TargetArray Is Nothing And Not (SourceArray Is Nothing) Then
@@ -209,7 +209,7 @@ Partial Public Class Agent
                 For SourceIndex = LBound(SourceArray) To UBound(SourceArray)
                     Try
                         SourceTable.Add(SourceArray(SourceIndex), SourceArray(SourceIndex))
-                    Catch RightStuffHere
+                    Catch sourceDuplicate
                         If Me.Settings.Verbose Then
                             Me.LogToFile("ArraysAreEqual Source " & SourceArray(SourceIndex) & " occurs more than once and is compared only once")
                         End If
@@ -218,7 +218,7 @@ Partial Public Class Agent
                 For TargetIndex = LBound(TargetArray) To UBound(TargetArray)
                     Try
                         TargetTable.Add(TargetArray(TargetIndex), TargetArray(TargetIndex))
-                    Catch ExceptionIsHereForSure2
+                    Catch targetDuplicate
                         If Me.Settings.Verbose Then
                             Me.LogToFile("ArraysAreEqual Target " & TargetArray(TargetIndex) & " occurs more than once and is compared only once")
                         End If

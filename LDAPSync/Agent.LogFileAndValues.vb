@@ -230,13 +230,13 @@ Partial Public Class Agent
 
                 Case Else
 
-                    ' The three branches cover every case. A name in neither the file map nor the
-                    ' result is read from the directory entry. A name in the file map but missing
+                    ' The three branches cover every case. A name in neither the source attribute map
+                    ' nor the result is read from the directory entry. A name in that map but missing
                     ' from the result returns Nothing. Anything present in the result is read from
                     ' it.
-                    If Not _fileMap.ContainsValue(PropertyName) And Not obj.Properties.Contains(PropertyName) Then
+                    If Not _sourceAttributeMap.ContainsValue(PropertyName) And Not obj.Properties.Contains(PropertyName) Then
                         Return GetAllAttributeValues(obj.GetDirectoryEntry(), PropertyName)
-                    ElseIf _fileMap.ContainsValue(PropertyName) And Not obj.Properties.Contains(PropertyName) Then
+                    ElseIf _sourceAttributeMap.ContainsValue(PropertyName) And Not obj.Properties.Contains(PropertyName) Then
                         If DebugMode Then
                             LogToFile("Lese Propertyname (NACH Dem NotInsertedProperty) " & PropertyName & " von " & obj.Path)
                         End If

@@ -165,16 +165,16 @@ Partial Public Class Agent
     End Function
 
     Public Function authDirectoryEntry(ByVal Path As String, ByVal User As String, ByVal PWD As String, ByVal Binding As AuthenticationTypes) As DirectoryEntry
-        Dim Destinationobjects As DirectoryEntry
+        Dim entry As DirectoryEntry
         ' With no user name, the entry binds with the current process credentials. The debug log
         ' never includes the password.
         If User = "" Then
             If Me.DebugMode Then
                 LogToFile("new DirectoryEntry(" & Path & ") AuthenticationType=" & Binding.ToString)
             End If
-            Destinationobjects = New DirectoryEntry(Path)
-            Destinationobjects.AuthenticationType = Binding
-            Return Destinationobjects
+            entry = New DirectoryEntry(Path)
+            entry.AuthenticationType = Binding
+            Return entry
         End If
         If Me.DebugMode Then
             LogToFile("new DirectoryEntry(" & Path & "," & User & "," & Binding.ToString)

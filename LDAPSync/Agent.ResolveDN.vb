@@ -254,7 +254,7 @@ Partial Public Class Agent
 
         ' A single value is returned unwrapped rather than as a one-element array.
         If arlFoundDN.Count > 1 Then
-            oMultivalueResult = _licenseGuard.iCollToArray(arlFoundDN)
+            oMultivalueResult = _utilities.iCollToArray(arlFoundDN)
         ElseIf arlFoundDN.Count = 1 Then
             'no multiple value
             oMultivalueResult = arlFoundDN(0)

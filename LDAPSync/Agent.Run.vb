@@ -13,7 +13,7 @@ Partial Public Class Agent
 
         StopRequested = False
         _forceFullSync = False
-        _fileMap.Clear() : _destinationAttributeMap.Clear() : _dnCache.Clear()
+        _sourceAttributeMap.Clear() : _destinationAttributeMap.Clear() : _dnCache.Clear()
         RunHistoryItem = New RunHistoryItem With {.SynchronisationID = Settings.Name, .RunStartDate = Now, .RunByUser = Environment.UserName, .RunAtComputerName = Environment.MachineName, .HighestCommitedUSN = "0"}
         RaiseEvent StatusChanges(enumStatus.Preparing, Settings.Name)
         Try

@@ -102,31 +102,30 @@ Partial Public Class Agent
 
     Public Function SynchronizeSourceToTarget(ByVal searchResult As SearchResult, ByVal destObject As DirectoryEntry, ByVal destContainer As DirectoryEntry, ByVal destConnection As DirectoryConnection) As enumProcessingOptions
         Dim SynchronizationResult As enumProcessingOptions
-        Dim destObjID As String = ""
+        Dim changeMarker As String = ""
 
-        ' destObjID holds the source's change marker, not a target identifier. It feeds both the
-        ' update decision and HighestCommitedUSN.
-        destObjID = GetSourceObjectDeltaChangeIndicator(searchResult)
+        ' The source's change marker feeds both the update decision and HighestCommitedUSN.
+        changeMarker = GetSourceObjectDeltaChangeIndicator(searchResult)
 
         ' No target object means the create path. A uniqueness hit on any object then counts as a
         ' conflict.
         If destObject Is Nothing Then
             If AttributeSingularityFulfilled(searchResult, destObject, destConnection) Then
-                SynchronizationResult = SynchronizeObjectAttributes(True, searchResult, destObject, destContainer, destObjID, destConnection)
+                SynchronizationResult = SynchronizeObjectAttributes(True, searchResult, destObject, destContainer, changeMarker, destConnection)
             ElseIf StopRequested Then
                 Exit Function
             Else
                 LogToFile("SynchronizeSourceToTarget: Unique constraint violated, target object is not created.")
                 Me.RunHistoryItem.CounterUniquenessConflicts = Me.RunHistoryItem.CounterUniquenessConflicts + 1
             End If
-        ElseIf CBool(ObjectNeedsUpdating(destObjID, destObject)) Then
+        ElseIf CBool(ObjectNeedsUpdating(changeMarker, destObject)) Then
             Try
                 If DebugMode Then
-                    LogToFile("SynchronizeSourceToTarget: Refreshing cache of " & destObject.Path & " for attributes " & Join(_commandArgs, ", "))
+                    LogToFile("SynchronizeSourceToTarget: Refreshing cache of " & destObject.Path & " for attributes " & Join(_destinationAttributes, ", "))
                 End If
-                ' Reloads only the attributes in _commandArgs. If that fails, the whole object is
+                ' Reloads only the attributes in _destinationAttributes. If that fails, the whole object is
                 ' reloaded instead.
-                destObject.RefreshCache(_commandArgs)
+                destObject.RefreshCache(_destinationAttributes)
                 If DebugMode Then
                     LogToFile("SynchronizeSourceToTarget: Cache refreshed.")
                 End If
@@ -143,7 +142,7 @@ Partial Public Class Agent
             PrepareScript(searchResult, destObject)
 
             If AttributeSingularityFulfilled(searchResult, destObject, destConnection) Then
-                SynchronizationResult = SynchronizeObjectAttributes(True, searchResult, destObject, destContainer, destObjID, destConnection)
+                SynchronizationResult = SynchronizeObjectAttributes(True, searchResult, destObject, destContainer, changeMarker, destConnection)
             ElseIf StopRequested Then
                 Exit Function
             Else
@@ -165,11 +164,11 @@ Partial Public Class Agent
             If Settings.SynchronisationType <> Synchronisation.enumSynchronisationType.FullSynch Then
                 ' Val compares numerically. For example, "1000" beats "999", which a string
                 ' comparison would reverse. Date markers (whenChanged) compare as dates.
-                If If(IsDate(destObjID) AndAlso IsDate(Me.RunHistoryItem.HighestCommitedUSN), CDate(destObjID) > CDate(Me.RunHistoryItem.HighestCommitedUSN), Val(destObjID) > Val(Me.RunHistoryItem.HighestCommitedUSN)) Then
+                If If(IsDate(changeMarker) AndAlso IsDate(Me.RunHistoryItem.HighestCommitedUSN), CDate(changeMarker) > CDate(Me.RunHistoryItem.HighestCommitedUSN), Val(changeMarker) > Val(Me.RunHistoryItem.HighestCommitedUSN)) Then
                     If DebugMode Then
-                        LogToFile("SynchronizeSourceToTarget: Delta change indicator " & destObjID & " is higher than highest committed USN " & Me.RunHistoryItem.HighestCommitedUSN & ", storing new value.")
+                        LogToFile("SynchronizeSourceToTarget: Delta change indicator " & changeMarker & " is higher than highest committed USN " & Me.RunHistoryItem.HighestCommitedUSN & ", storing new value.")
                     End If
-                    Me.RunHistoryItem.HighestCommitedUSN = destObjID
+                    Me.RunHistoryItem.HighestCommitedUSN = changeMarker
                 End If
             End If
         Catch ex As Exception

@@ -31,9 +31,9 @@ Partial Public Class Agent
                 Select Case mapping.SourceValue.ToUpper
                     Case "DNBASE", NativeBridge.DecodeString(2874), NativeBridge.DecodeString(2888)     'Pseudofields
                     Case Else
-                        If Not _fileMap.ContainsKey(mapping.SourceValue.ToLower) Then
+                        If Not _sourceAttributeMap.ContainsKey(mapping.SourceValue.ToLower) Then
                             If DebugMode Then LogToFile(NativeBridge.DecodeString(2900) & mapping.SourceValue.ToLower)
-                            _fileMap.Add(mapping.SourceValue.ToLower, mapping.SourceValue.ToLower)
+                            _sourceAttributeMap.Add(mapping.SourceValue.ToLower, mapping.SourceValue.ToLower)
                         End If
                 End Select
             End If
@@ -44,9 +44,9 @@ Partial Public Class Agent
         Select Case Settings.ObjectDeltaSynchronizationFieldName.ToLower
             Case NativeBridge.DecodeString(2984), ""
             Case Else
-                If Not _fileMap.ContainsKey(Settings.ObjectDeltaSynchronizationFieldName.ToLower) Then
+                If Not _sourceAttributeMap.ContainsKey(Settings.ObjectDeltaSynchronizationFieldName.ToLower) Then
                     If DebugMode Then LogToFile(NativeBridge.DecodeString(2994) & Settings.ObjectDeltaSynchronizationFieldName.ToLower)
-                    _fileMap.Add(Settings.ObjectDeltaSynchronizationFieldName.ToLower, Settings.ObjectDeltaSynchronizationFieldName.ToLower)
+                    _sourceAttributeMap.Add(Settings.ObjectDeltaSynchronizationFieldName.ToLower, Settings.ObjectDeltaSynchronizationFieldName.ToLower)
                 End If
         End Select
 
@@ -73,7 +73,7 @@ Partial Public Class Agent
 
         ' The array is taken only after every destination field has been collected, so it must
         ' stay after both loops.
-        _commandArgs = _licenseGuard.iCollToArray(_destinationAttributeMap.Keys)
+        _destinationAttributes = _utilities.iCollToArray(_destinationAttributeMap.Keys)
 #End Region
 
 #Region "Apply LDAP filter"
@@ -121,10 +121,10 @@ Partial Public Class Agent
 
             RaiseEvent StatusChanges(enumStatus.QueryingSourceForChanges, path)
             LogToFile(NativeBridge.DecodeString(3754) & path & NativeBridge.DecodeString(3834))
-            If DebugMode Then LogToFile(NativeBridge.DecodeString(3884) & path & NativeBridge.DecodeString(3956) & strFilter & NativeBridge.DecodeString(3990) & Join(_licenseGuard.iCollToArray(_fileMap.Keys), NativeBridge.DecodeString(4020)) & NativeBridge.DecodeString(4026) & Settings.SourceSearchScope & NativeBridge.DecodeString(4064) & Settings.SourceConnection.User)
+            If DebugMode Then LogToFile(NativeBridge.DecodeString(3884) & path & NativeBridge.DecodeString(3956) & strFilter & NativeBridge.DecodeString(3990) & Join(_utilities.iCollToArray(_sourceAttributeMap.Keys), NativeBridge.DecodeString(4020)) & NativeBridge.DecodeString(4026) & Settings.SourceSearchScope & NativeBridge.DecodeString(4064) & Settings.SourceConnection.User)
 
             Try
-                searcher = New DirectorySearcher(AuthDirectoryEntry(path, Settings.SourceConnection.User, Settings.SourceConnection.Password, Settings.SourceConnection.BindingOptions), strFilter, _licenseGuard.iCollToArray(_fileMap.Keys), Settings.SourceSearchScope)
+                searcher = New DirectorySearcher(AuthDirectoryEntry(path, Settings.SourceConnection.User, Settings.SourceConnection.Password, Settings.SourceConnection.BindingOptions), strFilter, _utilities.iCollToArray(_sourceAttributeMap.Keys), Settings.SourceSearchScope)
                 ' Paging applies only to Active Directory, so a search can return more entries
                 ' than one server page holds.
                 If Settings.SourceConnection.DirectoryType = DirectoryConnection.enumDirectoryType.ActiveDirectory Then searcher.PageSize = 100

@@ -17,7 +17,7 @@ Partial Public Class Agent
     Public Event StatusChanges As StatusChangesEventHandler
 
     'Fields
-    Private _licenseGuard As New CompressionUtilities()
+    Private _utilities As New CompressionUtilities()
     Private _currentLogFile As String
     Private _counter As Integer
     Private _pendingCount As Integer
@@ -38,8 +38,8 @@ Partial Public Class Agent
     Public SynchronisationProject As SynchronisationProject
 
     Private _pendingFiles As New StringCollection()
-    Private _fileMap As New StringDictionary()
-    Private _commandArgs As String()
+    Private _sourceAttributeMap As New StringDictionary()
+    Private _destinationAttributes As String()
     Private _destinationAttributeMap As New StringDictionary()
     Private _dnCache As New StringDictionary()
     Private _isDirty As Boolean
