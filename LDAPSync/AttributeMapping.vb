@@ -5,8 +5,8 @@ Option Compare Text
 Public Class AttributeMapping
     Inherits AttributeMappingBase
 
-    Private oo As enumOverallSingularity
-    Private mvtCache() As String
+    Private _uniquenessOfAttributeValue As enumOverallSingularity
+    Private _uniquenessToBeCheckedInFields() As String
     Private mvb As enumMultiValueBehavior
     Private mvs As enumMultiValueSingularity
     Private _UpdateType As enumUpdateType
@@ -127,7 +127,7 @@ Public Class AttributeMapping
     <System.ComponentModel.Category("4. Value Singularity")> _
     Public Property UniquenessToBeCheckedInFields() As String()
         Get
-            Return mvtCache
+            Return _uniquenessToBeCheckedInFields
         End Get
         Set(ByVal value As String())
             Dim s As String = ""
@@ -142,19 +142,19 @@ Public Class AttributeMapping
             ' An empty or all-blank array is stored as Nothing, so the getter returns Nothing
             ' rather than an empty array.
             If s = "" Then
-                mvtCache = Nothing
+                _uniquenessToBeCheckedInFields = Nothing
             Else
-                mvtCache = s.Split(";"c)
+                _uniquenessToBeCheckedInFields = s.Split(";"c)
             End If
         End Set
     End Property
     <System.ComponentModel.Category("4. Value Singularity")> _
     Public Property UniquenessOfAttributeValue() As enumOverallSingularity
         Get
-            Return oo
+            Return _uniquenessOfAttributeValue
         End Get
         Set(ByVal Value As enumOverallSingularity)
-            oo = Value
+            _uniquenessOfAttributeValue = Value
         End Set
     End Property
 

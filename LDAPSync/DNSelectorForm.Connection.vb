@@ -31,7 +31,7 @@ Partial Public Class DNSelectorForm
         End Get
         Set(ByVal value As DirectoryConnection)
             Dim waitForm As Waiting
-            Dim LicenseString As String
+            Dim rootPath As String
             Dim SelectedNode As TreeNode
 
             Me._connection = value
@@ -60,17 +60,17 @@ Partial Public Class DNSelectorForm
 
                     ' The bind path is the server, or server and partition: "host" and "dc=x" give
                     ' "host/dc=x".
-                    LicenseString = Me._connection.DirectoryServer
+                    rootPath = Me._connection.DirectoryServer
                     If Me._connection.Partition <> "" Then
-                        LicenseString = LicenseString & "/" & Me._connection.Partition
+                        rootPath = rootPath & "/" & Me._connection.Partition
                     End If
 
                     ' Credentials and binding options are used only when a password is stored;
                     ' otherwise the entry binds with the current security context.
                     If Me._connection.Password <> "" Then
-                        Me.DrasaRio1.RootDirectoryEntry = New DirectoryEntry(LicenseString, Me._connection.User, Me._connection.Password, Me._connection.BindingOptions)
+                        Me.DrasaRio1.RootDirectoryEntry = New DirectoryEntry(rootPath, Me._connection.User, Me._connection.Password, Me._connection.BindingOptions)
                     Else
-                        Me.DrasaRio1.RootDirectoryEntry = New DirectoryEntry(LicenseString)
+                        Me.DrasaRio1.RootDirectoryEntry = New DirectoryEntry(rootPath)
                     End If
 
                     Me.DrasaRio1.TopNode.ExpandAll()

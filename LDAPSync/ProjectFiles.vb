@@ -130,9 +130,9 @@ Public Module ProjectFiles
 
             xmlStream = XmlReader.Create(msContent)
 
-            Dim I As New XmlSerializer(GetType(SynchronisationProject))
+            Dim serializer As New XmlSerializer(GetType(SynchronisationProject))
 
-            objSP = I.Deserialize(xmlStream)
+            objSP = serializer.Deserialize(xmlStream)
 
             ' Only the first synchronisation's version and application are checked. The check is
             ' skipped when override is set or the list is empty.
@@ -213,10 +213,10 @@ Public Module ProjectFiles
             msContent.Dispose()
             xmlStream.Close()
         Else
-            Dim I As New XmlSerializer(GetType(SynchronisationProject))
+            Dim serializer As New XmlSerializer(GetType(SynchronisationProject))
             Dim xmlFile As XmlReader = XmlReader.Create(strFileName)
 
-            objSP = I.Deserialize(xmlFile)
+            objSP = serializer.Deserialize(xmlFile)
             xmlFile.Close()
 
             objSP.Path = New IO.FileInfo(strFileName).Directory.FullName
@@ -235,7 +235,7 @@ Public Module ProjectFiles
             encrypted = True
         End If
 
-        Dim I As New XmlSerializer(GetType(SynchronisationProject))
+        Dim serializer As New XmlSerializer(GetType(SynchronisationProject))
 
         ' This changes the caller's object, so a later load compares against the saving program's
         ' version.
@@ -253,7 +253,7 @@ Public Module ProjectFiles
 
             xmlwrite.Formatting = Formatting.Indented
 
-            I.Serialize(xmlwrite, SynchronisationProject)
+            serializer.Serialize(xmlwrite, SynchronisationProject)
 
             memstream.Seek(0, IO.SeekOrigin.Begin)
 
@@ -275,7 +275,7 @@ Public Module ProjectFiles
             Dim xmlStream As IO.Stream
 
             xmlStream = IO.File.Create(strFileName)
-            I.Serialize(xmlStream, SynchronisationProject)
+            serializer.Serialize(xmlStream, SynchronisationProject)
             xmlStream.Close()
 
             Dim objDoc As New XmlDocument
