@@ -118,8 +118,8 @@ Partial Public Class Agent
         'check if all attributes necessary to generate a consistent attribute mapping is in place
         If currentSettings.ObjectUniqueIdentifyingAttributeMapping.ContainsMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()) Then
             ' The lookup key is the destination field name in lower case.
-            If Not CType(currentSettings.FieldMapping, System.Collections.ObjectModel.KeyedCollection(Of String, AttributeMapping)).Contains(CStr(currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()).DestinationField).ToLower()) Then
-                sPass.Add(NativeBridge.DecodeString(54698) & CStr(currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(CStr(Me.Settings.DestObjectClass).ToLower()).DestinationField).ToLower() & NativeBridge.DecodeString(54892))
+            If Not currentSettings.FieldMapping.Contains(currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()).DestinationField.ToLower()) Then
+                sPass.Add(NativeBridge.DecodeString(54698) & currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()).DestinationField.ToLower() & NativeBridge.DecodeString(54892))
                 bPass = False
             End If
         Else
@@ -143,7 +143,7 @@ Partial Public Class Agent
             End If
         Next currentUniquenessAttributeMapping
 
-        For Each currentUniqueObjectAttributeMapping In CType(currentSettings.ObjectUniqueIdentifyingAttributeMapping, System.Collections.ObjectModel.Collection(Of ObjectUniqueIdentifyingAttributeMapping))
+        For Each currentUniqueObjectAttributeMapping In currentSettings.ObjectUniqueIdentifyingAttributeMapping
             ' An identifying mapping is incomplete if any of its four values is empty.
             If currentUniqueObjectAttributeMapping.DestinationField = "" Or currentUniqueObjectAttributeMapping.DestinationObjectClass = "" Or currentUniqueObjectAttributeMapping.SourceValue = "" Or currentUniqueObjectAttributeMapping.SourceObjectClass = "" Then
                 sPass.Add(NativeBridge.DecodeString(55378))

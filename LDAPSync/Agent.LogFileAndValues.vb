@@ -40,7 +40,7 @@ Partial Public Class Agent
         LogToFile("")
         LogToFile(Settings.Name & " - " & FormatDateTime(Now))
         LogToFile("SCRIPT INFORMATION")
-        LogToFile(My.Application.Info.ProductName & " - Kennung: " & Settings.UniqueId & " - Änderungen übernehmen: " & CStr(Settings.CommitChanges) & " - Synchronisationstyp: " & DirectCast(Settings, Synchronisation).SynchronisationType.ToString)
+        LogToFile(My.Application.Info.ProductName & " - Kennung: " & Settings.UniqueId & " - Änderungen übernehmen: " & CStr(Settings.CommitChanges) & " - Synchronisationstyp: " & Settings.SynchronisationType.ToString)
         LogToFile("Copyright: " & My.Application.Info.Copyright & " - Version: " & strVersion & " - Hersteller: " & My.Application.Info.CompanyName)
         LogToFile("")
 

@@ -13,7 +13,7 @@ Partial Public Class Agent
         Dim Attachment As String = Nothing
         Dim objMail As Mail
         Try
-            If CStr(Settings.MailSender) = "" Or Settings.MailServer = "" Or Settings.MailRecipient = "" Then
+            If Settings.MailSender = "" Or Settings.MailServer = "" Or Settings.MailRecipient = "" Then
                 ' No Mail server Info
                 LogToFile("No mail server information available, no mail sent.")
                 Exit Sub
@@ -28,10 +28,10 @@ Partial Public Class Agent
             ' With SendReportsOnChanges, a run with no creations, changes, deletions, errors or
             ' critical events sends no mail; DoNotSendReports sends none.
             If Settings.OnlySendReportOnChanges = Synchronisation.enumMailOptions.AlwaysSendReports Or (Settings.OnlySendReportOnChanges = Synchronisation.enumMailOptions.SendReportsOnChanges And (RunHistoryItem.CounterCreated > 0 Or RunHistoryItem.CounterChanged > 0 Or RunHistoryItem.CounterDelete > 0 Or RunHistoryItem.CounterError > 0 Or RunHistoryItem.CounterCritical > 0)) Then
-                LogToFile("Sending mail: Server=" & Settings.MailServer & ", Sender=" & CStr(Settings.MailSender) & ", Recipient=" & Settings.MailRecipient & ", Subject=" & My.Application.Info.ProductName & " - " & CStr(Settings.Name) & RunHistoryItem.Alert & ", Attachment=" & Attachment & ".")
+                LogToFile("Sending mail: Server=" & Settings.MailServer & ", Sender=" & Settings.MailSender & ", Recipient=" & Settings.MailRecipient & ", Subject=" & My.Application.Info.ProductName & " - " & Settings.Name & RunHistoryItem.Alert & ", Attachment=" & Attachment & ".")
                 ' Credentials are passed only when a mail user is configured. Otherwise empty
                 ' strings are sent.
-                If CStr(Settings.MailUser) <> "" Then
+                If Settings.MailUser <> "" Then
                     If Settings.AttachLogFile Then
                         objMail.SendMail(Settings.MailServer, Settings.MailSender, Settings.MailRecipient, My.Application.Info.ProductName & " - " & Settings.Name & RunHistoryItem.Alert, tmpText, tmpHTML, Attachment, Settings.MailUser, Settings.MailPassword)
                     Else
@@ -40,7 +40,7 @@ Partial Public Class Agent
                 ElseIf Settings.AttachLogFile Then
                     objMail.SendMail(Settings.MailServer, Settings.MailSender, Settings.MailRecipient, My.Application.Info.ProductName & " - " & Settings.Name & RunHistoryItem.Alert, tmpText, tmpHTML, Attachment, "", "")
                 Else
-                    objMail.SendMail(Settings.MailServer, Settings.MailSender, Settings.MailRecipient, My.Application.Info.ProductName & " - " & CStr(Settings.Name) & RunHistoryItem.Alert, tmpText, tmpHTML, Nothing, "", "")
+                    objMail.SendMail(Settings.MailServer, Settings.MailSender, Settings.MailRecipient, My.Application.Info.ProductName & " - " & Settings.Name & RunHistoryItem.Alert, tmpText, tmpHTML, Nothing, "", "")
                 End If
             End If
         Catch ex As Exception
@@ -74,15 +74,15 @@ Partial Public Class Agent
         Dim UpperDestinationField As String
 
         'Retrieve the unique identifying attribute for the destination object class
-        UniqueIdentifyAttribute = CType(Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Settings.DestObjectClass), ObjectUniqueIdentifyingAttributeMapping)
+        UniqueIdentifyAttribute = Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Settings.DestObjectClass)
         DestinationField = UniqueIdentifyAttribute.DestinationField
         UpperDestinationField = DestinationField.ToUpper
 
         ' When the unique field is the naming attribute, the object is looked up by RDN among the
         ' direct children of destContainer only, not in a subtree search.
-        If UpperDestinationField = CStr(Settings.DestObjectCategoryRDNAttributeName).ToUpper Then
+        If UpperDestinationField = Settings.DestObjectCategoryRDNAttributeName.ToUpper Then
             ' The field mapping is keyed by the lower-case attribute name.
-            destValue = GetSourceValueForAttributeMapping(CType(Settings.FieldMapping, KeyedCollection(Of String, AttributeMapping))(CStr(Settings.DestObjectCategoryRDNAttributeName.ToLower)), searchResult, dirCon)
+            destValue = GetSourceValueForAttributeMapping(Settings.FieldMapping(Settings.DestObjectCategoryRDNAttributeName.ToLower), searchResult, dirCon)
             ' Nothing is turned into an empty string so the empty check below catches it. Arrays
             ' are rejected because a single value is needed to build the RDN or filter.
             If destValue Is Nothing Then destValue = ""
@@ -95,12 +95,12 @@ Partial Public Class Agent
                 Throw New Exception("The source value of the object category attribute is empty.")
             End If
             If Settings.Verbose Then
-                LogToFile("Searching object of class " & CStr(Settings.DestObjectClass) & " by " & CStr(Settings.DestObjectCategoryRDNAttributeName) & "=" & EscapeRDN(destValue))
+                LogToFile("Searching object of class " & Settings.DestObjectClass & " by " & Settings.DestObjectCategoryRDNAttributeName & "=" & EscapeRDN(destValue))
             End If
             Try
                 ' Children.Find throws when nothing matches (Mono returns Nothing), so not found
                 ' becomes Nothing here; a server, network or access error goes to the caller.
-                objFound = CType(destContainer.Children.Find(Settings.DestObjectCategoryRDNQualifier & "=" & EscapeRDN(destValue), Settings.DestObjectClass), DirectoryEntry)
+                objFound = destContainer.Children.Find(Settings.DestObjectCategoryRDNQualifier & "=" & EscapeRDN(destValue), Settings.DestObjectClass)
             Catch ex As DirectoryServicesCOMException When ex.ErrorCode = &H80072030
                 objFound = Nothing
                 LogToFile("Object not found in the destination container")
@@ -137,7 +137,7 @@ Partial Public Class Agent
             LogToFile("Searching in " & dirCon.ConnectionString & " for " & DestinationField & "=" & destValue)
         End If
         'Create the Searcher with the searchfilter, property and scope
-        objsearch = New DirectorySearcher(authDirectoryEntry(dirCon.ConnectionString, dirCon.User, dirCon.Password, dirCon.BindingOptions), CStr("(" & DestinationField & "=" & EscapeLdapFilterValue(CStr(destValue)) & ")"), New String() {CStr(Settings.DestObjectCategoryRDNAttributeName)}, SearchScope.Subtree)
+        objsearch = New DirectorySearcher(authDirectoryEntry(dirCon.ConnectionString, dirCon.User, dirCon.Password, dirCon.BindingOptions), "(" & DestinationField & "=" & EscapeLdapFilterValue(CStr(destValue)) & ")", New String() {Settings.DestObjectCategoryRDNAttributeName}, SearchScope.Subtree)
         If dirCon.DirectoryType = DirectoryConnection.enumDirectoryType.ActiveDirectory Then
             ' Paging lets Active Directory return results beyond the server's size limit. Other
             ' directory types search without paging.
@@ -229,15 +229,15 @@ Partial Public Class Agent
         End If
         ' Walk the list backwards so that removing an entry does not shift the entries still to be
         ' checked.
-        For RunIndex = CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem)).Count - 1 To 0 Step -1
+        For RunIndex = SynchronisationProject.RunHistory.Count - 1 To 0 Step -1
             ' Only runs older than KeepLogInDays whole days whose SynchronisationID matches the
             ' current synchronisation name, ignoring case, are removed. Runs of other
             ' synchronisations in the same project are kept.
-            SpanAge = DateAndTime.Now - CDate(CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem))(RunIndex).RunStartDate)
+            SpanAge = DateAndTime.Now - SynchronisationProject.RunHistory(RunIndex).RunStartDate
             'Check if the run belongs to the current Synchronisation
-            If SpanAge.Days > Settings.KeepLogInDays And CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem))(RunIndex).SynchronisationID.ToLower = CStr(Settings.Name.ToLower) Then
+            If SpanAge.Days > Settings.KeepLogInDays And SynchronisationProject.RunHistory(RunIndex).SynchronisationID.ToLower = Settings.Name.ToLower Then
                 If Settings.CommitChanges Then
-                    CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem)).Remove(CType(SynchronisationProject.RunHistory, List(Of RunHistoryItem))(RunIndex))
+                    SynchronisationProject.RunHistory.Remove(SynchronisationProject.RunHistory(RunIndex))
                 End If
             End If
         Next

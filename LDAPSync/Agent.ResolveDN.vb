@@ -154,7 +154,7 @@ Partial Public Class Agent
                     Continue For
                 End If
 
-                ouiaDNBase = CType(Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForSourceObjectClass(sSchemaClassName), ObjectUniqueIdentifyingAttributeMapping)
+                ouiaDNBase = Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForSourceObjectClass(sSchemaClassName)
                 ' This identifier is what links the source object to its counterpart. It is matched
                 ' against ouiaDNBase.DestinationField in the destination.
                 sSourceObjectIDValue = CStr(GetSourceValueForAttributeMapping(ouiaDNBase, srchRoot, destConnection))

@@ -189,8 +189,6 @@ Partial Public Class Agent
 
         Dim results As SearchResultCollection
 
-        Dim counterStat As RunHistoryItem
-
         ' Without a partition the search root is the server alone.
         If TargetDirConnection.Partition = "" Then
             strSearchLocation = "LDAP://" & TargetDirConnection.DirectoryServer
@@ -204,7 +202,7 @@ Partial Public Class Agent
 
         strSearchfilter = "(" & FieldName & "=" & EscapeLdapFilterValue(Value) & ")"
         ' Only distinguishedName is loaded. The Split yields a one-element array.
-        searcher = New DirectorySearcher(CType(authDirectoryEntry(strSearchLocation, TargetDirConnection.User, TargetDirConnection.Password, TargetDirConnection.BindingOptions), DirectoryEntry), strSearchfilter, "distinguishedName".Split(New Char() {","c}), DirectoryServices.SearchScope.Subtree)
+        searcher = New DirectorySearcher(authDirectoryEntry(strSearchLocation, TargetDirConnection.User, TargetDirConnection.Password, TargetDirConnection.BindingOptions), strSearchfilter, "distinguishedName".Split(New Char() {","c}), DirectoryServices.SearchScope.Subtree)
 
         If TargetDirConnection.DirectoryType = DirectoryConnection.enumDirectoryType.ActiveDirectory Then
             ' Paging lets Active Directory return more results than its per-query size limit.
@@ -224,8 +222,7 @@ Partial Public Class Agent
 
             If results.Count > 1 Then
                 LogToFile("isObjectValueUnique - Mehrere Objekte in " & strSearchLocation & " haben den Wert """ & EscapeLdapFilterValue(Value) & """ im Feld """ & FieldName & """.")
-                counterStat = Me.RunHistoryItem
-                counterStat.CounterError += 1
+                Me.RunHistoryItem.CounterError += 1
                 Return False
             ElseIf results.Count = 1 Then
                 SearchedDirectoryEntry = results(0).GetDirectoryEntry

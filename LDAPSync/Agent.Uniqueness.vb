@@ -42,13 +42,10 @@ Partial Public Class Agent
                     ' An empty source value skips this mapping and does not count as a failure.
                     ret = ret And True
                 Else
-                    Dim packets As String()
-
                     ' A single value is wrapped in a one-element array so the loops below handle
                     ' single and multiple values alike.
                     If Not IsArray(result) AndAlso result.ToString <> "" Then
-                        packets = New String() {CStr(result)}
-                        result = packets
+                        result = New String() {CStr(result)}
                     End If
 
 
@@ -66,11 +63,8 @@ Partial Public Class Agent
                         'Interenterprise-Eindeutigkeit
 
                         For Each destinationConnection As DirectoryConnection In Me.Settings.DestAdditionalServerToCheckForMailAddresses
-                            Dim value As String()
-
                             If Not IsArray(result) AndAlso result.ToString <> "" Then
-                                value = New String() {CStr(result)}
-                                result = value
+                                result = New String() {CStr(result)}
                             End If
 
                             For Each val2 As Object In result

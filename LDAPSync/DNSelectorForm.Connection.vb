@@ -164,7 +164,7 @@ Partial Public Class DNSelectorForm
         ' The details list is refreshed only while its pane is open; opening the pane loads the
         ' current selection.
         If Not Me.SplitContainer1.Panel2Collapsed Then
-            CurrentEntry = CType(Me.DrasaRio1.SelectedDirectoryEntry, DirectoryEntry)
+            CurrentEntry = Me.DrasaRio1.SelectedDirectoryEntry
 
             Try
                 ' Errors here, such as no selected entry, are ignored so selection still updates
@@ -281,7 +281,7 @@ Partial Public Class DNSelectorForm
 
         Dim CheckedNode As TreeNode
 
-        CheckedNode = CType(e.Node, TreeNode)
+        CheckedNode = e.Node
 
         If Not CheckedNode.Parent Is Nothing Then
             If Not CheckedNode.Checked Then
