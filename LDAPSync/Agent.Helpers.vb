@@ -144,7 +144,7 @@ Partial Public Class Agent
 
     Public Function BinaryCompare(ByVal SourceArray As Object, ByVal TargetArray As Object) As Boolean
         Dim Index As Integer
-        Dim ArrayDeserialized() As String
+        Dim wrapped() As String
         Dim intArrayLength As Integer
 
         ' And binds tighter than Or, so this is true only when exactly one argument is Nothing.
@@ -153,14 +153,14 @@ Partial Public Class Agent
         End If
         ' A single value is wrapped in a one-element array so it compares like a list.
         If Not IsArray(SourceArray) Then
-            ReDim ArrayDeserialized(0)
-            ArrayDeserialized(0) = CStr(SourceArray)
-            SourceArray = ArrayDeserialized
+            ReDim wrapped(0)
+            wrapped(0) = CStr(SourceArray)
+            SourceArray = wrapped
         End If
         If Not IsArray(TargetArray) Then
-            ReDim ArrayDeserialized(0)
-            ArrayDeserialized(0) = CStr(TargetArray)
-            TargetArray = ArrayDeserialized
+            ReDim wrapped(0)
+            wrapped(0) = CStr(TargetArray)
+            TargetArray = wrapped
         End If
         If SourceArray.Length <> TargetArray.Length Then
             Return False
