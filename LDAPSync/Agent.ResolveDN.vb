@@ -154,7 +154,7 @@ Partial Public Class Agent
                     Continue For
                 End If
 
-                ouiaDNBase = CType(Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForSourceObjectClass(sSchemaClassName), ObjectUniqueIdentifyingAttributeMapping)
+                ouiaDNBase = Settings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForSourceObjectClass(sSchemaClassName)
                 ' This identifier is what links the source object to its counterpart. It is matched
                 ' against ouiaDNBase.DestinationField in the destination.
                 sSourceObjectIDValue = CStr(GetSourceValueForAttributeMapping(ouiaDNBase, srchRoot, destConnection))
@@ -254,7 +254,7 @@ Partial Public Class Agent
 
         ' A single value is returned unwrapped rather than as a one-element array.
         If arlFoundDN.Count > 1 Then
-            oMultivalueResult = _licenseGuard.iCollToArray(arlFoundDN)
+            oMultivalueResult = _utilities.iCollToArray(arlFoundDN)
         ElseIf arlFoundDN.Count = 1 Then
             'no multiple value
             oMultivalueResult = arlFoundDN(0)

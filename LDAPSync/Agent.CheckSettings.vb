@@ -118,8 +118,8 @@ Partial Public Class Agent
         'check if all attributes necessary to generate a consistent attribute mapping is in place
         If currentSettings.ObjectUniqueIdentifyingAttributeMapping.ContainsMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()) Then
             ' The lookup key is the destination field name in lower case.
-            If Not CType(currentSettings.FieldMapping, System.Collections.ObjectModel.KeyedCollection(Of String, AttributeMapping)).Contains(CStr(currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()).DestinationField).ToLower()) Then
-                sPass.Add(NativeBridge.DecodeString(54698) & CStr(currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(CStr(Me.Settings.DestObjectClass).ToLower()).DestinationField).ToLower() & NativeBridge.DecodeString(54892))
+            If Not currentSettings.FieldMapping.Contains(currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()).DestinationField.ToLower()) Then
+                sPass.Add(NativeBridge.DecodeString(54698) & currentSettings.ObjectUniqueIdentifyingAttributeMapping.GetMappingForDestinationObjectClass(Me.Settings.DestObjectClass.ToLower()).DestinationField.ToLower() & NativeBridge.DecodeString(54892))
                 bPass = False
             End If
         Else
@@ -143,7 +143,7 @@ Partial Public Class Agent
             End If
         Next currentUniquenessAttributeMapping
 
-        For Each currentUniqueObjectAttributeMapping In CType(currentSettings.ObjectUniqueIdentifyingAttributeMapping, System.Collections.ObjectModel.Collection(Of ObjectUniqueIdentifyingAttributeMapping))
+        For Each currentUniqueObjectAttributeMapping In currentSettings.ObjectUniqueIdentifyingAttributeMapping
             ' An identifying mapping is incomplete if any of its four values is empty.
             If currentUniqueObjectAttributeMapping.DestinationField = "" Or currentUniqueObjectAttributeMapping.DestinationObjectClass = "" Or currentUniqueObjectAttributeMapping.SourceValue = "" Or currentUniqueObjectAttributeMapping.SourceObjectClass = "" Then
                 sPass.Add(NativeBridge.DecodeString(55378))
@@ -157,7 +157,7 @@ Partial Public Class Agent
         If Not bPass Then
             ' The problems are written to the log before the exception is thrown, so they are
             ' recorded whatever the caller does with the exception.
-            Me.LogToFile(NativeBridge.DecodeString(55670) & Join(_licenseGuard.iCollToArray(sPass), NativeBridge.DecodeString(55710)) & NativeBridge.DecodeString(55718))
+            Me.LogToFile(NativeBridge.DecodeString(55670) & Join(_utilities.iCollToArray(sPass), NativeBridge.DecodeString(55710)) & NativeBridge.DecodeString(55718))
 
             ' Five parts, indices 0 to 4: group name, separator text, settings name, lead-in text
             ' and the joined problems.
@@ -166,7 +166,7 @@ Partial Public Class Agent
             sError(1) = NativeBridge.DecodeString(55758)
             sError(2) = Me.Settings.Name
             sError(3) = NativeBridge.DecodeString(55764)
-            sError(4) = Join(_licenseGuard.iCollToArray(sPass), NativeBridge.DecodeString(55876))
+            sError(4) = Join(_utilities.iCollToArray(sPass), NativeBridge.DecodeString(55876))
             Throw New Exception(String.Concat(sError))
         End If
 
